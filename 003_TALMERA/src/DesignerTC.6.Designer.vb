@@ -1,0 +1,56 @@
+Partial Class DesignerTC
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents InsertRowToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DeleteRowToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DeleteRowsToTheEndToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DeleteRowsToTheEndToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EditRowToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EditRowToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnForward As NineRays.Windows.Forms.Magnetic.MagneticPanel
+    Friend WithEvents grdForwardReadOnly As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents grdForwardReadOnly_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents pnReverseReadOnly As NineRays.Windows.Forms.Magnetic.MagneticPanel
+    Friend WithEvents grdReverseReadOnly As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents grdReverseReadOnly_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents lblGridtext As System.Windows.Forms.Label
+    Friend WithEvents lblGridtextR As System.Windows.Forms.Label
+    Friend WithEvents mnuShow As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents mnuShowForwardReadOnlyGrid As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuShowReverseReadOnlyGrid As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHistory As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnuExcel As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnuTapeGraphs As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents grdTCSettings As System.Windows.Forms.DataGridView
+    Friend WithEvents lblClickItem As System.Windows.Forms.Label
+    Friend WithEvents SerialPort1 As System.IO.Ports.SerialPort
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents PushPatternName As NineRays.Windows.Forms.Magnetic.Push3DButton
+    Friend WithEvents PushPatternDropDown As NineRays.Windows.Forms.Magnetic.Push3DButton
+    Friend WithEvents PushInitialSettings As NineRays.Windows.Forms.Magnetic.Push3DButton
+    Friend WithEvents PushCmdFAdd As NineRays.Windows.Forms.Magnetic.Push3DButton
+    Friend WithEvents mnuHelpQ As System.Windows.Forms.ToolStripButton
+    Friend WithEvents C1SuperTooltip As C1.Win.C1SuperTooltip.C1SuperTooltip
+    Friend WithEvents FpLane As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents FpLane_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents lbl55 As System.Windows.Forms.Label
+    Friend WithEvents lbl45 As System.Windows.Forms.Label
+    Friend WithEvents lbl35 As System.Windows.Forms.Label
+    Friend WithEvents lbl25 As System.Windows.Forms.Label
+    Friend WithEvents lbl15 As System.Windows.Forms.Label
+    Friend WithEvents lbl5 As System.Windows.Forms.Label
+    Friend WithEvents C1CommandDock1 As C1.Win.C1Command.C1CommandDock
+    Friend WithEvents C1DockingTab As C1.Win.C1Command.C1DockingTab
+    Friend WithEvents tbOilTotals As C1.Win.C1Command.C1DockingTabPage
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents lblOVT As System.Windows.Forms.Label
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents lblOVF As System.Windows.Forms.Label
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents lblOVR As System.Windows.Forms.Label
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+End Class

@@ -1,0 +1,7 @@
+''' <summary>
+''' Forward is 0, so an unset Direction reads as Forward.
+''' </summary>
+Public Enum Direction
+    Forward = 0
+    Reverse = 1
+End Enum

@@ -1,0 +1,57 @@
+Partial Class OmronDriverDesignerTC
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents DeleteRowToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DeleteRowsToTheEndToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DeleteRowsToTheEndToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EditRowToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EditRowToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnForward As NineRays.Windows.Forms.Magnetic.MagneticPanel
+    Friend WithEvents grdForwardReadOnly As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents grdForwardReadOnly_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents pnReverseReadOnly As NineRays.Windows.Forms.Magnetic.MagneticPanel
+    Friend WithEvents grdReverseReadOnly As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents grdReverseReadOnly_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents lblGridtext As Label
+    Friend WithEvents lblGridtextR As Label
+    Friend WithEvents mnuShow As ToolStripDropDownButton
+    Friend WithEvents mnuShowForwardReadOnlyGrid As ToolStripMenuItem
+    Friend WithEvents mnuShowReverseReadOnlyGrid As ToolStripMenuItem
+    Friend WithEvents mnuHistory As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnuExcel As ToolStripButton
+    Friend WithEvents mnuTapeGraphs As ToolStripMenuItem
+    Friend WithEvents grdTCSettings As DataGridView
+    Friend WithEvents lblClickItem As Label
+    Friend WithEvents SerialPort1 As System.IO.Ports.SerialPort
+    Friend WithEvents Timer1 As Timer
+    Friend WithEvents PushPatternName As NineRays.Windows.Forms.Magnetic.Push3DButton
+    Friend WithEvents PushPatternDropDown As NineRays.Windows.Forms.Magnetic.Push3DButton
+    Friend WithEvents PushInitialSettings As NineRays.Windows.Forms.Magnetic.Push3DButton
+    Friend WithEvents PushCmdFAdd As NineRays.Windows.Forms.Magnetic.Push3DButton
+    Friend WithEvents mnuHelpQ As ToolStripButton
+    Friend WithEvents FpLane As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents FpLane_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents lbl55 As Label
+    Friend WithEvents lbl45 As Label
+    Friend WithEvents lbl35 As Label
+    Friend WithEvents lbl25 As Label
+    Friend WithEvents lbl15 As Label
+    Friend WithEvents lbl5 As Label
+    Friend WithEvents C1CommandDock1 As C1.Win.C1Command.C1CommandDock
+    Friend WithEvents C1DockingTab As C1.Win.C1Command.C1DockingTab
+    Friend WithEvents tbOilTotals As C1.Win.C1Command.C1DockingTabPage
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents lblOVT As Label
+    Friend WithEvents Label39 As Label
+    Friend WithEvents Label34 As Label
+    Friend WithEvents lblOVF As Label
+    Friend WithEvents Label37 As Label
+    Friend WithEvents lblOVR As Label
+    Friend WithEvents Label32 As Label
+    Friend WithEvents Label45 As Label
+    Friend WithEvents Panel2 As Panel
+    Friend WithEvents Label1 As Label
+    Friend WithEvents Label44 As Label
+    Friend WithEvents lblBCF As Label
+End Class

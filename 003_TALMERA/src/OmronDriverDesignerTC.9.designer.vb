@@ -1,0 +1,57 @@
+Partial Class OmronDriverDesignerTC
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents txtName As System.Windows.Forms.TextBox
+    Friend WithEvents mnuMain As System.Windows.Forms.ToolStrip
+    Friend WithEvents mnuFile As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents mnuNewPattern As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuOpenPattern As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSavePattern As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSavePatternAs As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TransferBrushConversionToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnusep1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuGraph As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents mnuOverheadGraph As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents muCompositeGraph As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu3DGraph As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSep2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuSendtoMachine As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents mnuSep3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuReadFromMachine As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents cmdFCancel As System.Windows.Forms.Button
+    Friend WithEvents cmdFAdd As System.Windows.Forms.Button
+    Friend WithEvents drpFEnd As System.Windows.Forms.ComboBox
+    Friend WithEvents drpFSpeed As System.Windows.Forms.ComboBox
+    Friend WithEvents drpFLoads As System.Windows.Forms.ComboBox
+    Friend WithEvents drpFStop As System.Windows.Forms.ComboBox
+    Friend WithEvents drpFStart As System.Windows.Forms.ComboBox
+    Friend WithEvents lblFEnd As System.Windows.Forms.Label
+    Friend WithEvents lblFSpeed As System.Windows.Forms.Label
+    Friend WithEvents lblFLoads As System.Windows.Forms.Label
+    Friend WithEvents lblFStop As System.Windows.Forms.Label
+    Friend WithEvents lblFStart As System.Windows.Forms.Label
+    Friend WithEvents cmdRCancel As System.Windows.Forms.Button
+    Friend WithEvents cmdRAdd As System.Windows.Forms.Button
+    Friend WithEvents drpREnd As System.Windows.Forms.ComboBox
+    Friend WithEvents drpRSpeed As System.Windows.Forms.ComboBox
+    Friend WithEvents drpRLoads As System.Windows.Forms.ComboBox
+    Friend WithEvents drpRStop As System.Windows.Forms.ComboBox
+    Friend WithEvents drpRStart As System.Windows.Forms.ComboBox
+    Friend WithEvents lblREnd As System.Windows.Forms.Label
+    Friend WithEvents lblRSpeed As System.Windows.Forms.Label
+    Friend WithEvents lblRLoads As System.Windows.Forms.Label
+    Friend WithEvents lblRStop As System.Windows.Forms.Label
+    Friend WithEvents lblRStart As System.Windows.Forms.Label
+    Friend WithEvents FpForward As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents FpForward_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents FpReverse As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents FpReverse_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents cboPatternsFolder As System.Windows.Forms.ComboBox
+    Friend WithEvents mnuGridForward As ContextMenuStrip
+    Friend WithEvents InsertRowToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents DeleteRowToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents mnuGridReverse As ContextMenuStrip
+    Friend WithEvents InsertRowToolStripMenuItem2 As ToolStripMenuItem
+End Class
