@@ -146,7 +146,7 @@ Public Class CPM2A_C200_Extract
     ''' Each completed read either ends the dump or asks for the next 20 words. Reading stops once
     ''' exactly 300 messages are held, then the port closes and the file is saved.
     ''' </summary>
-    Private Sub mPLC_AfterReadDone(ByVal type As PelreLia.PLCX.MemoryType, ByVal Initial As String) Handles mPLC.AfterReadDone
+    Private Sub mPLC_AfterReadDone(ByVal type As PLCX.MemoryType, ByVal Initial As String) Handles mPLC.AfterReadDone
         If cMemmory.Count = 300 Then
             common.doBalloon(MLString.ml_string(1513, "Data Memory Read Finished"), 4)
             ClosePLC()
@@ -171,7 +171,7 @@ Public Class CPM2A_C200_Extract
         End If
     End Sub
 
-    Private Sub mPLC_ReadDone(ByVal type As PelreLia.PLCX.MemoryType, ByVal Initial As String, ByVal message As String, ByVal values() As Integer, ByVal valuesBCD() As Integer, ByVal stringValue As String) Handles mPLC.ReadDone
+    Private Sub mPLC_ReadDone(ByVal type As PLCX.MemoryType, ByVal Initial As String, ByVal message As String, ByVal values() As Integer, ByVal valuesBCD() As Integer, ByVal stringValue As String) Handles mPLC.ReadDone
         cMemmory.Add(message)
     End Sub
 

@@ -9,9 +9,9 @@ Public Class ClothSettingsC
     ''' dialog opens.
     ''' </summary>
     Dim PortNumber As Integer = My.Settings.Comm
-    Dim machine As Jalmeria.Machine
+    Dim machine As Machine
     Dim setting As Integer
-    Dim mModel As Jalmeria.MachineAndModel
+    Dim mModel As MachineAndModel
     Dim msg As String = ""
     Private Sub Header_MouseUp(sender As Object, e As System.Windows.Forms.MouseEventArgs) _
                               Handles Title.MouseUp
@@ -57,65 +57,65 @@ Public Class ClothSettingsC
     Private Sub ClothSettingsC_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         machine = Jalmeria.GetMachine(My.Settings.MT)
-        mModel = CType(My.Settings.MT, Jalmeria.MachineAndModel)
+        mModel = CType(My.Settings.MT, MachineAndModel)
 
         Select Case machine
-            Case Jalmeria.Machine.WalkerTC
+            Case Machine.WalkerTC
                 lblMachine.Text = "Walker Touch Screen - " & Jalmeria.EnumToMachineAndModelString(My.Settings.MT)
-            Case Jalmeria.Machine.IONTC
+            Case Machine.IONTC
                 lblMachine.Text = "ION Touch Screen - " & Jalmeria.EnumToMachineAndModelString(My.Settings.MT)
-            Case Jalmeria.Machine.KustodianPlus
+            Case Machine.KustodianPlus
                 lblMachine.Text = Jalmeria.EnumToMachineAndModelString(My.Settings.MT)
-            Case Jalmeria.Machine.KustodianION
+            Case Machine.KustodianION
                 lblMachine.Text = Jalmeria.EnumToMachineAndModelString(My.Settings.MT)
-            Case Jalmeria.Machine.KustodianWalker
+            Case Machine.KustodianWalker
                 lblMachine.Text = "Kustodian Walker - " & Jalmeria.EnumToMachineAndModelString(My.Settings.MT)
         End Select
         lblInfo.Text = "Choose which Kloth you have. This will Set your machine To the correct Default numbers. " &
             "Fine tuning the default value for Number of lanes on Kloth will still need done for each center that has the adjustment available." &
             vbCr & vbCr & "Caution! Using K3 defaults for K2 Kloth could cause stripping problems due to Not unwinding enough Kloth. "
         Select Case machine
-            Case Jalmeria.Machine.KustodianPlus, Jalmeria.Machine.KustodianION, Jalmeria.Machine.KustodianWalker,
-                 Jalmeria.Machine.WalkerTC, Jalmeria.Machine.IONTC
+            Case Machine.KustodianPlus, Machine.KustodianION, Machine.KustodianWalker,
+                 Machine.WalkerTC, Machine.IONTC
                 Select Case mModel
 
                     ' A range written with To matches on the enum's numeric values. Any member
                     ' whose value lies between the two bounds is included, whatever its name.
-                    Case Jalmeria.MachineAndModel.KustodianPlusP15 To Jalmeria.MachineAndModel.KustodianPlusP30,
-                        Jalmeria.MachineAndModel.KustodianIONI16,
-                        Jalmeria.MachineAndModel.KustodianIONI17,
-                        Jalmeria.MachineAndModel.KustodianIONI18,
-                        Jalmeria.MachineAndModel.KustodianIONI19,
-                        Jalmeria.MachineAndModel.KustodianIONI20,
-                        Jalmeria.MachineAndModel.KustodianIONI21,
-                        Jalmeria.MachineAndModel.KustodianIONI22,
-                        Jalmeria.MachineAndModel.KustodianWalkerZTR40,
-                        Jalmeria.MachineAndModel.KustodianWalkerZTR41,
-                        Jalmeria.MachineAndModel.KustodianWalkerZTR42,
-                        Jalmeria.MachineAndModel.KustodianWalkerZTR39,
-                        Jalmeria.MachineAndModel.KustodianWalkerZTR43,
-                        Jalmeria.MachineAndModel.KustodianWalkerZTR44,
-                        Jalmeria.MachineAndModel.KustodianWalkerZTR45,
-                        Jalmeria.MachineAndModel.KustodianWalkerZTR46,
-                        Jalmeria.MachineAndModel.KustodianWalkerZTR47
+                    Case MachineAndModel.KustodianPlus9K To MachineAndModel.KustodianPlusA1,
+                        MachineAndModel.KustodianIONI16,
+                        MachineAndModel.KustodianIONI17,
+                        MachineAndModel.KustodianIONI18,
+                        MachineAndModel.KustodianIONI19,
+                        MachineAndModel.KustodianIONI20,
+                        MachineAndModel.KustodianIONI21,
+                        MachineAndModel.KustodianIONI22,
+                        MachineAndModel.KustodianWalkerZTR40,
+                        MachineAndModel.KustodianWalkerZTR41,
+                        MachineAndModel.KustodianWalkerZTR42,
+                        MachineAndModel.KustodianWalkerZTR39,
+                        MachineAndModel.KustodianWalkerZTR43,
+                        MachineAndModel.KustodianWalkerZTR44,
+                        MachineAndModel.KustodianWalkerZTR45,
+                        MachineAndModel.KustodianWalkerZTR46,
+                        MachineAndModel.KustodianWalkerZTR47
                         LoadPLC()
 
-                    Case Jalmeria.MachineAndModel.KustodianPlusP31,
-                         Jalmeria.MachineAndModel.KustodianPlusP32,
-                         Jalmeria.MachineAndModel.KustodianIONI23,
-                         Jalmeria.MachineAndModel.KustodianIONI24,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR48,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR49,
-                         Jalmeria.MachineAndModel.WalkerM28,
-                         Jalmeria.MachineAndModel.WalkerM29,
-                         Jalmeria.MachineAndModel.WalkerM30,
-                         Jalmeria.MachineAndModel.WalkerM31,
-                         Jalmeria.MachineAndModel.WalkerM32L,
-                         Jalmeria.MachineAndModel.WalkerM31A,
-                         Jalmeria.MachineAndModel.WalkerM32,
-                         Jalmeria.MachineAndModel.WalkerM33,
-                         Jalmeria.MachineAndModel.WalkerM33A,
-                         Jalmeria.MachineAndModel.WalkerM34 To Jalmeria.MachineAndModel.WalkerM37A
+                    Case MachineAndModel.KustodianPlusA2,
+                         MachineAndModel.KustodianPlusA3,
+                         MachineAndModel.KustodianIONI23,
+                         MachineAndModel.KustodianIONI24,
+                         MachineAndModel.KustodianWalkerZTR48,
+                         MachineAndModel.KustodianWalkerZTR49,
+                         MachineAndModel.WalkerM28,
+                         MachineAndModel.WalkerM29,
+                         MachineAndModel.WalkerM30,
+                         MachineAndModel.WalkerM31,
+                         MachineAndModel.WalkerM32L,
+                         MachineAndModel.WalkerM31A,
+                         MachineAndModel.WalkerM32,
+                         MachineAndModel.WalkerM33,
+                         MachineAndModel.WalkerM33A,
+                         MachineAndModel.WalkerM34 To MachineAndModel.WalkerM37A
                         LoadPLC115200()
 
                 End Select
@@ -198,48 +198,48 @@ Public Class ClothSettingsC
     ''' </summary>
     Private Sub btnead_Click(sender As Object, e As EventArgs) Handles btnead.Click
         Select Case machine
-            Case Jalmeria.Machine.KustodianPlus, Jalmeria.Machine.KustodianION, Jalmeria.Machine.KustodianWalker,
-                 Jalmeria.Machine.WalkerTC, Jalmeria.Machine.IONTC
+            Case Machine.KustodianPlus, Machine.KustodianION, Machine.KustodianWalker,
+                 Machine.WalkerTC, Machine.IONTC
                 Select Case mModel
                     ' These models read over mPLC, matching the link LoadPLC opened for them in
                     ' Load.
-                    Case Jalmeria.MachineAndModel.KustodianPlusP15 To Jalmeria.MachineAndModel.KustodianPlusP30,
-                         Jalmeria.MachineAndModel.KustodianIONI16,
-                         Jalmeria.MachineAndModel.KustodianIONI17,
-                         Jalmeria.MachineAndModel.KustodianIONI18,
-                         Jalmeria.MachineAndModel.KustodianIONI19,
-                         Jalmeria.MachineAndModel.KustodianIONI20,
-                         Jalmeria.MachineAndModel.KustodianIONI21,
-                         Jalmeria.MachineAndModel.KustodianIONI22,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR40,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR41,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR42,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR39,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR43,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR44,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR45,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR46,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR47
+                    Case MachineAndModel.KustodianPlus9K To MachineAndModel.KustodianPlusA1,
+                         MachineAndModel.KustodianIONI16,
+                         MachineAndModel.KustodianIONI17,
+                         MachineAndModel.KustodianIONI18,
+                         MachineAndModel.KustodianIONI19,
+                         MachineAndModel.KustodianIONI20,
+                         MachineAndModel.KustodianIONI21,
+                         MachineAndModel.KustodianIONI22,
+                         MachineAndModel.KustodianWalkerZTR40,
+                         MachineAndModel.KustodianWalkerZTR41,
+                         MachineAndModel.KustodianWalkerZTR42,
+                         MachineAndModel.KustodianWalkerZTR39,
+                         MachineAndModel.KustodianWalkerZTR43,
+                         MachineAndModel.KustodianWalkerZTR44,
+                         MachineAndModel.KustodianWalkerZTR45,
+                         MachineAndModel.KustodianWalkerZTR46,
+                         MachineAndModel.KustodianWalkerZTR47
                         'read the number
                         mPLC.Read(PLC.MemoryType.DM, "0507", 1)
-                    Case Jalmeria.MachineAndModel.KustodianPlusP31,
-                         Jalmeria.MachineAndModel.KustodianPlusP32,
-                         Jalmeria.MachineAndModel.KustodianIONI23,
-                         Jalmeria.MachineAndModel.KustodianIONI24,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR48,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR49
+                    Case MachineAndModel.KustodianPlusA2,
+                         MachineAndModel.KustodianPlusA3,
+                         MachineAndModel.KustodianIONI23,
+                         MachineAndModel.KustodianIONI24,
+                         MachineAndModel.KustodianWalkerZTR48,
+                         MachineAndModel.KustodianWalkerZTR49
                         'read the number
                         mPLC115200.Read(PLCTC.MemoryType.DM, "0507", 1)
-                    Case Jalmeria.MachineAndModel.WalkerM28,
-                         Jalmeria.MachineAndModel.WalkerM29,
-                         Jalmeria.MachineAndModel.WalkerM30,
-                         Jalmeria.MachineAndModel.WalkerM31,
-                         Jalmeria.MachineAndModel.WalkerM32L,
-                         Jalmeria.MachineAndModel.WalkerM31A,
-                         Jalmeria.MachineAndModel.WalkerM32,
-                         Jalmeria.MachineAndModel.WalkerM33,
-                         Jalmeria.MachineAndModel.WalkerM33A,
-                         Jalmeria.MachineAndModel.WalkerM34 To Jalmeria.MachineAndModel.WalkerM37A
+                    Case MachineAndModel.WalkerM28,
+                         MachineAndModel.WalkerM29,
+                         MachineAndModel.WalkerM30,
+                         MachineAndModel.WalkerM31,
+                         MachineAndModel.WalkerM32L,
+                         MachineAndModel.WalkerM31A,
+                         MachineAndModel.WalkerM32,
+                         MachineAndModel.WalkerM33,
+                         MachineAndModel.WalkerM33A,
+                         MachineAndModel.WalkerM34 To MachineAndModel.WalkerM37A
                         'read the number
                         mPLC115200.Read(PLCTC.MemoryType.DM, "0031", 1)
                 End Select
@@ -263,50 +263,50 @@ Public Class ClothSettingsC
         btnSetK3.BackColor = Color.LightGray
         Dim buffer(0) As Integer
         Select Case machine
-            Case Jalmeria.Machine.KustodianPlus, Jalmeria.Machine.KustodianION, Jalmeria.Machine.KustodianWalker
+            Case Machine.KustodianPlus, Machine.KustodianION, Machine.KustodianWalker
                 Select Case mModel
-                    Case Jalmeria.MachineAndModel.KustodianIONI16,
-                         Jalmeria.MachineAndModel.KustodianIONI17,
-                         Jalmeria.MachineAndModel.KustodianIONI18,
-                         Jalmeria.MachineAndModel.KustodianIONI19,
-                         Jalmeria.MachineAndModel.KustodianIONI20,
-                         Jalmeria.MachineAndModel.KustodianIONI21,
-                         Jalmeria.MachineAndModel.KustodianIONI22,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR40,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR41,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR42,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR39,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR43,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR44,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR45,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR46,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR47
+                    Case MachineAndModel.KustodianIONI16,
+                         MachineAndModel.KustodianIONI17,
+                         MachineAndModel.KustodianIONI18,
+                         MachineAndModel.KustodianIONI19,
+                         MachineAndModel.KustodianIONI20,
+                         MachineAndModel.KustodianIONI21,
+                         MachineAndModel.KustodianIONI22,
+                         MachineAndModel.KustodianWalkerZTR40,
+                         MachineAndModel.KustodianWalkerZTR41,
+                         MachineAndModel.KustodianWalkerZTR42,
+                         MachineAndModel.KustodianWalkerZTR39,
+                         MachineAndModel.KustodianWalkerZTR43,
+                         MachineAndModel.KustodianWalkerZTR44,
+                         MachineAndModel.KustodianWalkerZTR45,
+                         MachineAndModel.KustodianWalkerZTR46,
+                         MachineAndModel.KustodianWalkerZTR47
                         buffer(0) = 8
                         mPLC.Write(PLC.MemoryType.DM, "0507", buffer)
-                    Case Jalmeria.MachineAndModel.KustodianPlusP31,
-                         Jalmeria.MachineAndModel.KustodianPlusP32,
-                         Jalmeria.MachineAndModel.KustodianIONI23,
-                         Jalmeria.MachineAndModel.KustodianIONI24,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR48,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR49
+                    Case MachineAndModel.KustodianPlusA2,
+                         MachineAndModel.KustodianPlusA3,
+                         MachineAndModel.KustodianIONI23,
+                         MachineAndModel.KustodianIONI24,
+                         MachineAndModel.KustodianWalkerZTR48,
+                         MachineAndModel.KustodianWalkerZTR49
                         ' Only the listed machine values set the buffer. Any other machine value
                         ' leaves buffer(0) at 0 when it is written.
                         Select Case machine
-                            Case Jalmeria.Machine.KustodianPlus
+                            Case Machine.KustodianPlus
                                 buffer(0) = 11
-                            Case Jalmeria.Machine.KustodianION,
-                                 Jalmeria.Machine.KustodianWalker
+                            Case Machine.KustodianION,
+                                 Machine.KustodianWalker
                                 buffer(0) = 8
                         End Select
 
                         mPLC115200.Write(PLCTC.MemoryType.DM, "0507", 1, buffer)
-                    Case Jalmeria.MachineAndModel.KustodianPlusP15 To Jalmeria.MachineAndModel.KustodianPlusP30
+                    Case MachineAndModel.KustodianPlus9K To MachineAndModel.KustodianPlusA1
                         buffer(0) = 11
                         mPLC.Write(PLC.MemoryType.DM, "0507", buffer)
                 End Select
             ' This branch writes to 0031 without checking the model. Load, by contrast, opens
             ' mPLC115200 for these machines only for the listed models.
-            Case Jalmeria.Machine.WalkerTC, Jalmeria.Machine.IONTC
+            Case Machine.WalkerTC, Machine.IONTC
                 buffer(0) = 8
                 mPLC115200.Write(PLCTC.MemoryType.DM, "0031", 1, buffer)
             Case Else
@@ -325,47 +325,47 @@ Public Class ClothSettingsC
         btnSetK2.BackColor = Color.LightGray
         Dim buffer(0) As Integer
         Select Case machine
-            Case Jalmeria.Machine.KustodianPlus, Jalmeria.Machine.KustodianION, Jalmeria.Machine.KustodianWalker
+            Case Machine.KustodianPlus, Machine.KustodianION, Machine.KustodianWalker
                 Select Case mModel
-                    Case Jalmeria.MachineAndModel.KustodianIONI16,
-                         Jalmeria.MachineAndModel.KustodianIONI17,
-                         Jalmeria.MachineAndModel.KustodianIONI18,
-                         Jalmeria.MachineAndModel.KustodianIONI19,
-                         Jalmeria.MachineAndModel.KustodianIONI20,
-                         Jalmeria.MachineAndModel.KustodianIONI21,
-                         Jalmeria.MachineAndModel.KustodianIONI22,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR40,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR41,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR42,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR39,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR43,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR44,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR45,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR46,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR47
+                    Case MachineAndModel.KustodianIONI16,
+                         MachineAndModel.KustodianIONI17,
+                         MachineAndModel.KustodianIONI18,
+                         MachineAndModel.KustodianIONI19,
+                         MachineAndModel.KustodianIONI20,
+                         MachineAndModel.KustodianIONI21,
+                         MachineAndModel.KustodianIONI22,
+                         MachineAndModel.KustodianWalkerZTR40,
+                         MachineAndModel.KustodianWalkerZTR41,
+                         MachineAndModel.KustodianWalkerZTR42,
+                         MachineAndModel.KustodianWalkerZTR39,
+                         MachineAndModel.KustodianWalkerZTR43,
+                         MachineAndModel.KustodianWalkerZTR44,
+                         MachineAndModel.KustodianWalkerZTR45,
+                         MachineAndModel.KustodianWalkerZTR46,
+                         MachineAndModel.KustodianWalkerZTR47
                         buffer(0) = 7
-                    Case Jalmeria.MachineAndModel.KustodianPlusP15 To Jalmeria.MachineAndModel.KustodianPlusP30,
-                         Jalmeria.MachineAndModel.KustodianPlusP31,
-                         Jalmeria.MachineAndModel.KustodianPlusP32
+                    Case MachineAndModel.KustodianPlus9K To MachineAndModel.KustodianPlusA1,
+                         MachineAndModel.KustodianPlusA2,
+                         MachineAndModel.KustodianPlusA3
                         buffer(0) = 10
-                    Case Jalmeria.MachineAndModel.KustodianIONI23,
-                         Jalmeria.MachineAndModel.KustodianIONI24,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR48,
-                         Jalmeria.MachineAndModel.KustodianWalkerZTR49
+                    Case MachineAndModel.KustodianIONI23,
+                         MachineAndModel.KustodianIONI24,
+                         MachineAndModel.KustodianWalkerZTR48,
+                         MachineAndModel.KustodianWalkerZTR49
                         buffer(0) = 7
                 End Select
                 ' This port choice must stay in step with the Select above. A model matched by
                 ' none of its cases still reaches the Else branch, with buffer(0) at its default
                 ' 0.
-                If mModel = Jalmeria.MachineAndModel.KustodianPlusP31 OrElse mModel = Jalmeria.MachineAndModel.KustodianPlusP32 OrElse
-                         mModel = Jalmeria.MachineAndModel.KustodianIONI23 OrElse mModel = Jalmeria.MachineAndModel.KustodianIONI24 OrElse
-                         mModel = Jalmeria.MachineAndModel.KustodianWalkerZTR48 OrElse mModel = Jalmeria.MachineAndModel.KustodianWalkerZTR49 Then
+                If mModel = MachineAndModel.KustodianPlusA2 OrElse mModel = MachineAndModel.KustodianPlusA3 OrElse
+                         mModel = MachineAndModel.KustodianIONI23 OrElse mModel = MachineAndModel.KustodianIONI24 OrElse
+                         mModel = MachineAndModel.KustodianWalkerZTR48 OrElse mModel = MachineAndModel.KustodianWalkerZTR49 Then
                     mPLC115200.Write(PLCTC.MemoryType.DM, "0507", 1, buffer)
                 Else
                     mPLC.Write(PLC.MemoryType.DM, "0507", buffer)
                 End If
 
-            Case Jalmeria.Machine.WalkerTC, Jalmeria.Machine.IONTC
+            Case Machine.WalkerTC, Machine.IONTC
                 buffer(0) = 7
                 mPLC115200.Write(PLCTC.MemoryType.DM, "0031", 1, buffer)
             Case Else
@@ -485,7 +485,7 @@ Public Class ClothSettingsC
                 mPLC115200.Read(PLCTC.MemoryType.DM, "0004", 1)
             Case "0004"
                 Select Case machine
-                    Case Jalmeria.Machine.KustodianWalker
+                    Case Machine.KustodianWalker
                         mPLC115200.Read(PLCTC.MemoryType.DM, "0702", 1)
                     Case Else
                         mPLC115200.Read(PLCTC.MemoryType.DM, "0047", 1)
@@ -522,7 +522,7 @@ Public Class ClothSettingsC
         If setting = WhatSetting.K2 Then
             Select Case Initial
                 Case "0507"
-                    If machine = Jalmeria.Machine.KustodianPlus Then
+                    If machine = Machine.KustodianPlus Then
                         buffer(0) = 35
 
                     Else
@@ -540,7 +540,7 @@ Public Class ClothSettingsC
         Else
             Select Case Initial
                 Case "0507"
-                    If machine = Jalmeria.Machine.KustodianPlus Then
+                    If machine = Machine.KustodianPlus Then
                         buffer(0) = 42 '26.5
                     Else
                         buffer(0) = 47 ' 30 -2/3 remainder
@@ -574,7 +574,7 @@ Public Class ClothSettingsC
         If setting = WhatSetting.K2 Then
             Select Case Initial
                 Case "0507"
-                    If machine = Jalmeria.Machine.KustodianPlus Then
+                    If machine = Machine.KustodianPlus Then
                         buffer(0) = 35
 
                     Else
@@ -586,7 +586,7 @@ Public Class ClothSettingsC
                     buffer(0) = 4
 
                     Select Case machine
-                        Case Jalmeria.Machine.KustodianWalker
+                        Case Machine.KustodianWalker
                             mPLC115200.Write(PLCTC.MemoryType.DM, "0702", 1, buffer)
                         Case Else
                             mPLC115200.Write(PLCTC.MemoryType.DM, "0047", 1, buffer)
@@ -617,7 +617,7 @@ Public Class ClothSettingsC
         Else
             Select Case Initial
                 Case "0507"
-                    If machine = Jalmeria.Machine.KustodianPlus Then
+                    If machine = Machine.KustodianPlus Then
                         buffer(0) = 42 '26.5
                     Else
                         buffer(0) = 47 ' 30 -2/3 remainder
@@ -628,7 +628,7 @@ Public Class ClothSettingsC
                     buffer(0) = 4
 
                     Select Case machine
-                        Case Jalmeria.Machine.KustodianWalker
+                        Case Machine.KustodianWalker
                             mPLC115200.Write(PLCTC.MemoryType.DM, "0702", 1, buffer)
                         Case Else
                             mPLC115200.Write(PLCTC.MemoryType.DM, "0047", 1, buffer)

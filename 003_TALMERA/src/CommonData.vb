@@ -1,5 +1,5 @@
 Imports TALMERA.Jalmeria
-Imports TALMERA.Jalmeria.PLC
+Imports TALMERA.PLC
 Imports Omron131.Omron
 Public Module CommonData
     ''' <summary>
@@ -21,6 +21,7 @@ Public Module CommonData
         Event PatternSent()
         Event PatternTimedOut()
         Event GotError(ByVal msg As String)
+        Property PLC() As PLCTC
         Sub SendPattern(ByVal slot As Integer, ByVal pattern As Pattern)
         Sub ReadPattern(ByVal slot As Integer)
     End Interface

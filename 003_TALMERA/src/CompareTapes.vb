@@ -44,7 +44,7 @@ Public Class CompareTapes
     Private Sub SetDatagrid(ByVal g As FarPoint.Win.Spread.FpSpread, ByVal dt As System.Data.DataTable)
         ' Invoke runs the fill on the form's thread and waits for it to finish, so the form's
         ' handle must exist.
-        Me.Invoke(New DataGridSetter(AddressOf common.FillDataGrid), g, dt)
+        Me.Invoke(New DataGridSetter(AddressOf common.FillGrid), g, dt)
     End Sub
 
     Private Sub OpenXMLFile()

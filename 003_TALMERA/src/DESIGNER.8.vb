@@ -379,7 +379,7 @@ Partial Public Class Designer
 
         ShowToolTips = False
         OpenPatternsDataset()
-        Dim Transfer As Transfer = My.Settings.TransferType
+        Dim Transfer As TransferTypeNum = My.Settings.TransferType
 
         ' The flag is true for the setup work between here and the end of this method.
         mIsLoading = True

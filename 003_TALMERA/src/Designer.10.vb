@@ -58,7 +58,7 @@ Partial Public Class Designer
       mPattern.OpenPatternFromFile(openFileDialog.FileName, True)
       mPatternPath = openFileDialog.FileName
 
-      txtName.Text = mPattern.cv
+      txtName.Text = mPattern.Pattern
       ' The tape graph menu is enabled only when Tapes\<pattern name>.xml exists. Otherwise
       ' tapePathandName is cleared.
       tapePathandName = AppPath() & "Tapes\" & txtName.Text & ".xml"
@@ -74,7 +74,7 @@ Partial Public Class Designer
         patt_name = patt_name.Substring(0, patt_name.Length - 4)
       End If
 
-      If mPattern.cv = patt_name Then
+      If mPattern.Pattern = patt_name Then
         mnuTapeGraphs.Enabled = True
       Else
         mnuTapeGraphs.Enabled = False

@@ -79,7 +79,7 @@ Partial Public Class Designer
     Private Sub mnuDeletePattern_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDeletePattern.Click
         ' The current text box name is copied into the pattern first, so Validate checks what is
         ' on screen.
-        mPattern.cv = txtName.Text
+        mPattern.Pattern = txtName.Text
 
         If mPattern.Validate = "" Then
             If DoQuestionBalloon("Are you sure you want to delete this pattern? ( it will be erased from your computer") = Windows.Forms.DialogResult.Yes Then
@@ -97,7 +97,7 @@ Partial Public Class Designer
     End Sub
     Private Sub mnuMovePattern_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMovePattern.Click
         Dim frm As MovePattern
-        mPattern.cv = txtName.Text
+        mPattern.Pattern = txtName.Text
         If mPattern.Validate = "" Then
             frm = New MovePattern(mPattern.Path)
             frm.ShowDialog()
@@ -411,7 +411,7 @@ Partial Public Class Designer
 #Region " _______________________ Form Events "
     Private Sub txtName_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtName.TextChanged
         If Not mIsLoading Then
-            mPattern.cv = txtName.Text
+            mPattern.Pattern = txtName.Text
             mChanged = True
         End If
     End Sub

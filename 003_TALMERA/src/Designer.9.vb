@@ -18,7 +18,7 @@ Partial Public Class Designer
 
         Else
             txtName.Text = sNewPatternName
-            mPattern.cv = sNewPatternName
+            mPattern.Pattern = sNewPatternName
             If txtName.Text = "" Then
                 common.doBalloon("Pattern Must Have a Name", 3)
             End If
@@ -341,7 +341,7 @@ Partial Public Class Designer
                     End If
                     ' The pattern name is taken from the chosen file name before writing, so the
                     ' file and the pattern inside it carry the same name.
-                    mPattern.cv = common.GetOnlyPatternNameFromFilePath(fDialog.FileName)
+                    mPattern.Pattern = common.GetOnlyPatternNameFromFilePath(fDialog.FileName)
                     mPattern.SaveAsTC(fDialog.FileName, common.CurrentMachine)
                     mChanged = False
                     ' Both drop-downs are refreshed so the new file can be picked at once.
@@ -379,7 +379,7 @@ Partial Public Class Designer
 
         mIsLoading = True
 
-        txtName.Text = mPattern.cv
+        txtName.Text = mPattern.Pattern
         txtNotes.Text = mPattern.Notes
         SetGridDataOnOpenPattern()
         SetLoadScreenCombos(0)
@@ -408,7 +408,7 @@ Partial Public Class Designer
     End Sub
 
     Private Sub SendPattern(ByVal slot As Integer)
-        msg = MLString.ml_string(845, "Download ") & mPattern.cv & MLString.ml_string(846, " to slot #") & slot.ToString & vbLf & MLString.ml_string(847, " in lane machine?")
+        msg = MLString.ml_string(845, "Download ") & mPattern.Pattern & MLString.ml_string(846, " to slot #") & slot.ToString & vbLf & MLString.ml_string(847, " in lane machine?")
 
         ' Nothing is sent unless the user answers Yes.
         If common.DoQuestionBalloon(msg) = Windows.Forms.DialogResult.Yes Then
@@ -573,7 +573,7 @@ Partial Public Class Designer
         End Try
 
         mPattern.OpenPatternFromFile(Path, True)
-        txtName.Text = mPattern.cv
+        txtName.Text = mPattern.Pattern
         ' The tape file is looked up by pattern name. For example, a pattern named Sport looks for
         ' AppPath\Tapes\Sport.xml.
         tapePathandName = common.AppPath & "Tapes\" & txtName.Text & ".xml"
@@ -594,7 +594,7 @@ Partial Public Class Designer
         End If
         ' The tape graph menu is enabled only when a matching tape file exists. Otherwise
         ' tapePathandName is cleared.
-        If mPattern.cv = tapename Then
+        If mPattern.Pattern = tapename Then
             mnuTapeGraphs.Enabled = True
         Else
             mnuTapeGraphs.Enabled = False

@@ -3,7 +3,7 @@ Option Explicit On
 Imports C1.C1Excel
 Imports C1.Win.FlexGrid
 Imports CodeBase.MiscUIFunctions
-Imports CommonData
+Imports TALMERA.CommonData
 Imports NineRays.Windows.Forms
 Imports Patterns
 Imports Microsoft.Office

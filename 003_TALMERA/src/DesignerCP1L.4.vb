@@ -274,7 +274,7 @@ Partial Public Class DesignerCP1L
 
     'Upon completion of the load Event the method below is called
     Private Sub Designer_LoadCompleted() Handles Me.LoadCompleted
-        Dim mType As mRecipe = mRecipe.Pattern  'Dim as Enum Type
+        Dim mType As TransferTypeNum = TransferTypeNum.Pattern  'Dim as Enum Type
 
         ' Turn Off Controls during Loading
         ShowToolTips = False
@@ -483,7 +483,7 @@ Partial Public Class DesignerCP1L
             Exit Sub
         Else
             txtName.Text = p
-            mPattern.cv = p
+            mPattern.Pattern = p
         End If
 
         ' Notes
@@ -671,7 +671,7 @@ Partial Public Class DesignerCP1L
                     End If
                     ' The pattern name is taken from the chosen file name, so the saved name
                     ' matches the file.
-                    mPattern.cv = GetOnlyPatternNameFromFilePath(sfd.FileName)
+                    mPattern.Pattern = GetOnlyPatternNameFromFilePath(sfd.FileName)
                     mPattern.SaveAsTC(sfd.FileName, CurrentMachine)
                     mChanged = False
                     ' Relisting both folders makes the new file appear in the dropdowns straight

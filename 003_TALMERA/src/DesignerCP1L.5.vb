@@ -53,7 +53,7 @@ Partial Public Class DesignerCP1L
 
         mIsLoading = True
 
-        txtName.Text = mPattern.cv    ' Pattern Create/Edit page
+        txtName.Text = mPattern.Pattern    ' Pattern Create/Edit page
         txtNotes.Text = mPattern.Notes
 
         SetGridDataOnOpenPattern()
@@ -91,7 +91,7 @@ Partial Public Class DesignerCP1L
     ''' </summary>
     Private Sub SendPattern(ByVal slot As Integer)
 
-        msg = MLString.ml_string(845, "Download ") & mPattern.cv & MLString.ml_string(846, " to slot #") & slot.ToString & vbLf & MLString.ml_string(847, " in lane machine?")
+        msg = MLString.ml_string(845, "Download ") & mPattern.Pattern & MLString.ml_string(846, " to slot #") & slot.ToString & vbLf & MLString.ml_string(847, " in lane machine?")
 
         If common.DoQuestionBalloon(msg) = DialogResult.Yes Then   'Question
 
@@ -256,7 +256,7 @@ Partial Public Class DesignerCP1L
 
             mPattern.OpenPatternFromFile(Path, True)         ' This is the real pattern
 
-            txtName.Text = mPattern.cv
+            txtName.Text = mPattern.Pattern
 
 
             '****   Tape
@@ -279,7 +279,7 @@ Partial Public Class DesignerCP1L
                 result = result.Substring(0, result.Length - 4)      ' this is the pattern name
             End If
 
-            If mPattern.cv = result Then
+            If mPattern.Pattern = result Then
                 mnuTapeGraphs.Enabled = True
             Else
                 mnuTapeGraphs.Enabled = False
@@ -396,7 +396,7 @@ Partial Public Class DesignerCP1L
                 mPattern.OpenPatternFromFile(openFileDialog1.FileName, True)         ' This is the real pattern
                 mPatternPath = openFileDialog1.FileName
 
-                txtName.Text = mPattern.cv
+                txtName.Text = mPattern.Pattern
 
 
 
@@ -416,7 +416,7 @@ Partial Public Class DesignerCP1L
                     result = result.Substring(0, result.Length - 4)      ' this is the pattern name
                 End If
 
-                If mPattern.cv = result Then
+                If mPattern.Pattern = result Then
                     mnuTapeGraphs.Enabled = True
                 Else
                     mnuTapeGraphs.Enabled = False
@@ -642,13 +642,13 @@ Partial Public Class DesignerCP1L
     ''' </summary>
     Private Sub CalculateOilTotals()
 
-        lblOVF.Text = mPattern.TotalOil(Jalmeria.Direction.Forward).ToString & " mL"
-        lblOVR.Text = mPattern.TotalOil(Jalmeria.Direction.Reverse).ToString & " mL"
-        lblOVT.Text = (mPattern.TotalOil(Jalmeria.Direction.Forward) + mPattern.TotalOil(Jalmeria.Direction.Reverse)).ToString & " mL"
+        lblOVF.Text = mPattern.TotalOil(Direction.Forward).ToString & " mL"
+        lblOVR.Text = mPattern.TotalOil(Direction.Reverse).ToString & " mL"
+        lblOVT.Text = (mPattern.TotalOil(Direction.Forward) + mPattern.TotalOil(Direction.Reverse)).ToString & " mL"
 
-        lblBCF.Text = mPattern.TotalCrossed(Jalmeria.Direction.Forward).ToString
-        lblBCR.Text = mPattern.TotalCrossed(Jalmeria.Direction.Reverse).ToString
-        lblBCT.Text = (mPattern.TotalCrossed(Jalmeria.Direction.Forward) + mPattern.TotalCrossed(Jalmeria.Direction.Reverse)).ToString
+        lblBCF.Text = mPattern.TotalCrossed(Direction.Forward).ToString
+        lblBCR.Text = mPattern.TotalCrossed(Direction.Reverse).ToString
+        lblBCT.Text = (mPattern.TotalCrossed(Direction.Forward) + mPattern.TotalCrossed(Direction.Reverse)).ToString
 
     End Sub
 

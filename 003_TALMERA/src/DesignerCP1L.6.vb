@@ -264,7 +264,7 @@ Partial Public Class DesignerCP1L
     End Sub
     Private Sub mnuDeletePattern_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDeletePattern.Click
         ' The name box is copied in first so that Validate sees the current name.
-        mPattern.cv = txtName.Text
+        mPattern.Pattern = txtName.Text
         If (mPattern.Validate() = "") Then
             If (common.DoQuestionBalloon("Are you sure you want to delete this pattern? ( it will be erased from your computer")) = DialogResult.Yes Then
                 If Not (mPattern Is Nothing) AndAlso System.IO.File.Exists(mPattern.Path) Then
@@ -283,7 +283,7 @@ Partial Public Class DesignerCP1L
 
     Private Sub mnuMovePattern_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMovePattern.Click
         Dim frm As MovePattern
-        mPattern.cv = txtName.Text
+        mPattern.Pattern = txtName.Text
         ' An invalid pattern ends here with no message.
         If (mPattern.Validate = "") Then
             frm = New MovePattern(mPattern.Path)
@@ -588,7 +588,7 @@ Partial Public Class DesignerCP1L
     End Sub
     Private Sub txtName_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtName.TextChanged
         If Not mIsLoading Then
-            mPattern.cv = txtName.Text
+            mPattern.Pattern = txtName.Text
             mChanged = True
         End If
     End Sub

@@ -55,8 +55,8 @@ Partial Public Class DesignerCP1L
 
             ' The combo's index is used directly in PatternArchive, so the combo items and
             ' PatternArchive must stay in the same order.
-            OpenPatternFromDropDown(PatternArchive.Item(cboPatternArchive.SelectedIndex))
-            mPatternPath = PatternArchive.Item(cboPatternArchive.SelectedIndex)
+            OpenPatternFromDropDown(PatternArchive(cboPatternArchive.SelectedIndex))
+            mPatternPath = PatternArchive(cboPatternArchive.SelectedIndex)
             Thread.Sleep(100)
         End If
     End Sub
@@ -64,8 +64,8 @@ Partial Public Class DesignerCP1L
         If cboPatternsFolder.Text <> "" Then
             ' Same index pairing as the archive combo: the combo items must follow the order of
             ' Patterns.
-            OpenPatternFromDropDown(Patterns.Item(cboPatternsFolder.SelectedIndex))
-            mPatternPath = Patterns.Item(cboPatternsFolder.SelectedIndex)
+            OpenPatternFromDropDown(Patterns(cboPatternsFolder.SelectedIndex))
+            mPatternPath = Patterns(cboPatternsFolder.SelectedIndex)
             Thread.Sleep(100)
         End If
     End Sub

@@ -59,7 +59,7 @@ Partial Public Class DesignerCP1L
     ''' <summary>
     ''' Handlers must match the signature of LoadCompletedEventHandler.
     ''' </summary>
-    Public Event LoadCompleted As LoadCompletedEventHandler
+    Private Event LoadCompleted As LoadCompletedEventHandler
     Dim tapePathandName As String
 #End Region
 

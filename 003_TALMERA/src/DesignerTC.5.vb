@@ -16,7 +16,7 @@ Imports System
 
 
 Imports TALMERA.SharedClass
-Imports CommonData
+Imports TALMERA.CommonData
 
 Imports TALMERA.Jalmeria
 

@@ -605,7 +605,7 @@ Partial Public Class DesignerTC
             mPattern.OpenPatternFromFile(openDialog.FileName, True)
 
             mPatternPath = openDialog.FileName
-            txtName.Text = mPattern.cv
+            txtName.Text = mPattern.Pattern
 
             ' *** tape path and name *** 
             tapePathandName = AppPath() & "Tapes\" & txtName.Text & ".xml"
@@ -627,7 +627,7 @@ Partial Public Class DesignerTC
 
             ' Check tape name match with pattern name
 
-            If mPattern.cv = patName Then
+            If mPattern.Pattern = patName Then
                 mnuTapeGraphs.Enabled = True
             Else
                 mnuTapeGraphs.Enabled = False

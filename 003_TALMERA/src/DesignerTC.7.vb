@@ -93,7 +93,7 @@ Partial Public Class DesignerTC
         ' mIsLoading stays True while controls are filled, and mChanged is cleared only after the
         ' grids are rebound, so a reloaded pattern starts out unchanged.
         mIsLoading = True
-        txtName.Text = mPattern.cv
+        txtName.Text = mPattern.Pattern
         txtNotes.Text = mPattern.Notes
         With grdTCSettings
             .Item(3, 0).Value = mPattern.FVPB
@@ -168,7 +168,7 @@ Partial Public Class DesignerTC
 
             If name <> "" Then
                 txtName.Text = name
-                mPattern.cv = name
+                mPattern.Pattern = name
 
                 If txtName.Text = "" Then
                     common.doBalloon("Pattern Must Have a Name", 3)
@@ -245,7 +245,7 @@ Partial Public Class DesignerTC
     Private Sub SendPattern(ByVal slot As Integer)
         'Send the current pattern to the machine.
         msg = MLString.ml_string(845, "Download ") & _
-            mPattern.cv & _
+            mPattern.Pattern & _
             MLString.ml_string(846, " to slot #") & _
             slot.ToString & _
             vbCr & _

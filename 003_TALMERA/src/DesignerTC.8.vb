@@ -259,7 +259,7 @@ Partial Public Class DesignerTC
 
         mPattern.OpenPatternFromFile(Path, True)
 
-        txtName.Text = mPattern.cv
+        txtName.Text = mPattern.Pattern
         ' The tape file is looked for under Tapes and named after the pattern. For example,
         ' pattern "House" gives ...\Tapes\House.xml.
         tapePathandName = AppPath() & "Tapes\" & txtName.Text & ".xml" 'preview tape path on graph page
@@ -280,7 +280,7 @@ Partial Public Class DesignerTC
         'ENABLE MENU PER PATTERN
         'This will prevent graphing of another pattern tape path
 
-        If mPattern.cv = tapeNAME Then
+        If mPattern.Pattern = tapeNAME Then
             mnuTapeGraphs.Enabled = True
 
         Else

@@ -296,7 +296,7 @@ Partial Public Class DesignerTC
     Private Sub txtName_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtName.TextChanged
         'MS-4588-PA_Variable Name
         If mIsLoading Then Exit Sub 'Me is called from Me_GotPattern Event
-        mPattern.cv = txtName.Text
+        mPattern.Pattern = txtName.Text
         mChanged = True
     End Sub
 
@@ -420,16 +420,16 @@ Partial Public Class DesignerTC
         If cboPatternsFolder.Text <> "" Then
             ' The combo's SelectedIndex is used as an index into Patterns, so both lists must hold
             ' entries in the same order.
-            OpenPatternFromDropDown(Patterns.Item(cboPatternsFolder.SelectedIndex))
-            mPatternPath = Patterns.Item(cboPatternsFolder.SelectedIndex)
+            OpenPatternFromDropDown(Patterns(cboPatternsFolder.SelectedIndex))
+            mPatternPath = Patterns(cboPatternsFolder.SelectedIndex)
             Thread.Sleep(100)
         End If
     End Sub
 
     Private Sub cboPatternArchive_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboPatternArchive.SelectedIndexChanged
         If cboPatternArchive.Text <> "" Then
-            OpenPatternFromDropDown(PatternArchive.Item(cboPatternArchive.SelectedIndex))
-            mPatternPath = PatternArchive.Item(cboPatternArchive.SelectedIndex)
+            OpenPatternFromDropDown(PatternArchive(cboPatternArchive.SelectedIndex))
+            mPatternPath = PatternArchive(cboPatternArchive.SelectedIndex)
             Thread.Sleep(100)
         End If
     End Sub
@@ -481,7 +481,7 @@ Partial Public Class DesignerTC
     Private Sub mnuDeletePattern_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDeletePattern.Click
         ' The typed name is copied into the pattern first, so Validate checks the name as shown.
         ' An empty result means the pattern is valid.
-        mPattern.cv = (txtName.Text)
+        mPattern.Pattern = (txtName.Text)
 
         If mPattern.Validate = "" Then
             If (DoQuestionBalloon("Are you sure you want to delete this pattern?" & Chr(13) & _
@@ -504,7 +504,7 @@ Partial Public Class DesignerTC
 
     End Sub
     Private Sub mnuMovePattern_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMovePattern.Click
-        mPattern.cv = (txtName.Text)
+        mPattern.Pattern = (txtName.Text)
 
         If mPattern.Validate = "" Then
             Dim frm As New MovePattern(mPattern.Path)

@@ -4,4 +4,5 @@
 Public Enum Direction
     Forward = 0
     Reverse = 1
+    Both = 2
 End Enum

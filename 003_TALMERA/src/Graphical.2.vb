@@ -680,7 +680,7 @@ Partial Public Class Graphical
             'Ex. send 4 screens (0,1,2,3), x will be incremented to 4 then
             'the loop will stop (0,1,2,3) orr if 1... 1< 4 then stop.
             For x = 0 To ScreensUsed - 1 '... so it stops at 3
-                If mMath = Jalmeria.MathType.English Then
+                If mMath = MathType.English Then
                     CommonData.REndFootage(x) = CInt(mPattern.Reverses(x).EndFootage)
                 Else
                     CommonData.REndFootage(x) = CInt(mPattern.Reverses(x).EndFootage * 10)
@@ -725,7 +725,7 @@ Partial Public Class Graphical
             'Ex. send 4 screens (0,1,2,3), x will be incremented to 4 then
             'the loop will stop (0,1,2,3) orr if 1... 1< 4 then stop.
             For x = 0 To ScreensUsed - 1 '... so it stops at 3
-                If mMath = Jalmeria.MathType.English Then
+                If mMath = MathType.English Then
                     CommonData.FEndFootage(x) = CInt(mPattern.Forwards(x).EndFootage)
                 Else
                     CommonData.FEndFootage(x) = CInt(mPattern.Forwards(x).EndFootage * 10)
@@ -734,7 +734,7 @@ Partial Public Class Graphical
 
             'Now fill the rest of the array with the travel distance
             For i = x To 14
-                If mMath = Jalmeria.MathType.English Then
+                If mMath = MathType.English Then
                     CommonData.FEndFootage(i) = mPattern.Travel
                 Else
                     ' Scaled by 10 to match the non-English end footage values above.
@@ -884,30 +884,30 @@ Partial Public Class Graphical
         ' Math type, machine and model all come from the same MT setting.
         mMath = Jalmeria.Machines.GetMathType(CInt(My.Settings.MT))
         mMachine = Jalmeria.Machines.GetMachine(CInt(My.Settings.MT))
-        mModel = CType(My.Settings.MT, Jalmeria.MachineAndModel)
+        mModel = CType(My.Settings.MT, MachineAndModel)
 
         ' The slot count follows the machine family: 4 for the Kustodian machines and 7 for the
         ' Phoenix and Standard machines. The sender is built with the COM number from settings.
         Select Case mMachine
-            Case Jalmeria.Machine.Kustodian
+            Case Machine.Kustodian
                 mSender = New KustPatternSR(CType(My.Settings.Comm, Integer), mModel, mThoughtware)
                 mSlots = 4
-            Case Jalmeria.Machine.KustodianPlus
+            Case Machine.KustodianPlus
                 mSender = New KustPlusPatternSR(CType(My.Settings.Comm, Integer), mModel)
                 mSlots = 4
-            Case Jalmeria.Machine.KustodianION
+            Case Machine.KustodianION
                 mSender = New KustIONPatternSR(CType(My.Settings.Comm, Integer), mModel)
                 mSlots = 4
-            Case Jalmeria.Machine.KustodianWalker
+            Case Machine.KustodianWalker
                 mSender = New KustWalkerPatternSR(CType(My.Settings.Comm, Integer), mModel)
                 mSlots = 4
-            Case Jalmeria.Machine.PhoenixSModelB
+            Case Machine.PhoenixSModelB
                 mSender = New PXSBPatternSR(CType(My.Settings.Comm, Integer), mModel)
                 mSlots = 7
-            Case Jalmeria.Machine.PhoenixSModelC
+            Case Machine.PhoenixSModelC
                 mSender = New PXSCPatternSR(CType(My.Settings.Comm, Integer), mModel)
                 mSlots = 7
-            Case Jalmeria.Machine.Standard
+            Case Machine.Standard
                 mSender = New StandardPatternSR(CType(My.Settings.Comm, Integer), mModel)
                 mSlots = 7
         End Select

@@ -42,7 +42,7 @@ Partial Public Class Graphical
             BuffPoints(2) = New PointF(CInt(mLength * 11.66) + 20, 170)
             BuffPoints(3) = AreaPoints(2)
             PB.Refresh()
-            txtName.Text = mPattern.cv
+            txtName.Text = mPattern.Pattern
             mPath = Path
         Catch ex As Exception
             MessageBoxEx.Show(ex.Message, "", MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1, fMessageBox.enuLanguage.English, 5, "")
@@ -80,7 +80,7 @@ Partial Public Class Graphical
                 BuffPoints(2) = New PointF(CInt(mLength * 11.66) + 20, 170)
                 BuffPoints(3) = AreaPoints(2)
                 PB.Refresh()
-                txtName.Text = mPattern.cv
+                txtName.Text = mPattern.Pattern
                 mPath = fd.FileName
             Catch ex As Exception
                 MessageBoxEx.Show(ex.Message, "", MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1, fMessageBox.enuLanguage.English, 5, "")
@@ -211,7 +211,7 @@ Partial Public Class Graphical
     End Sub
     Private Sub ReloadPattern()
         mIsLoading = True
-        txtName.Text = mPattern.cv
+        txtName.Text = mPattern.Pattern
         mIsLoading = False
         mChanged = False
         doBalloon(ml_string(841, "Read Successful"), 4)
@@ -277,7 +277,7 @@ Partial Public Class Graphical
             BuffPoints(2) = New PointF(CInt(mLength * 11.66) + 20, 170)
             BuffPoints(3) = AreaPoints(2)
             PB.Refresh()
-            txtName.Text = mPattern.cv
+            txtName.Text = mPattern.Pattern
         Catch ex As Exception
             MessageBoxEx.Show(ex.Message, "", MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1, fMessageBox.enuLanguage.English, 5, "")
             mPath = ""

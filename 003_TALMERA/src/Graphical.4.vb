@@ -1,4 +1,4 @@
-Imports CommonData
+Imports TALMERA.CommonData
 Partial Public Class Graphical
     Inherits System.Windows.Forms.Form
 

@@ -453,7 +453,7 @@ Partial Public Class Graphical
         msg = ReverseLoads()
 
         mPattern = New Jalmeria.Pattern(MathType.New_Math)
-        mPattern.cv = txtName.Text
+        mPattern.Pattern = txtName.Text
         mPattern.Travel = mLength
         mPattern.FVPB = 40
 
@@ -505,12 +505,12 @@ Partial Public Class Graphical
     End Function
 
     Private Sub txtName_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtName.TextChanged
-        mPattern.cv = txtName.Text
+        mPattern.Pattern = txtName.Text
     End Sub
 
     Private Sub SendPattern(ByVal slot As Integer)
 
-        msg = ml_string(845, "Download ") & mPattern.cv & ml_string(846, " to slot #") & slot.ToString _
+        msg = ml_string(845, "Download ") & mPattern.Pattern & ml_string(846, " to slot #") & slot.ToString _
             & vbLf & ml_string(847, " in lane machine?")
 
         If common.DoQuestionBalloon(msg) = Windows.Forms.DialogResult.Yes Then

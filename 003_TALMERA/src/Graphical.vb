@@ -1,5 +1,5 @@
 Imports System.Threading
-Imports CommonData
+Imports TALMERA.CommonData
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class Graphical

@@ -20,8 +20,8 @@ Partial Public Class GraphsC
 
         bcV = New ComplexBorderSide(Color.Black)
         bcH = New ComplexBorderSide(Color.Gray)
-        lblPattern.Text = mPattern.cv
-        Me.Text = mPattern.cv + MLString.ml_string(950, " Graphs")
+        lblPattern.Text = mPattern.Pattern
+        Me.Text = mPattern.Pattern + MLString.ml_string(950, " Graphs")
 
         FillDataGrid()
 
@@ -469,7 +469,7 @@ Partial Public Class GraphsC
         row("Notes") = mPattern.Notes
         row("Conditioner") = "Conditioner: " + cboConditioner.Text
         row("TransferType") = "TransferType: " + cboTransferType.Text
-        row("PatternName") = mPattern.cv
+        row("PatternName") = mPattern.Pattern
         row("OilPerBoard") = mPattern.FVPB & " uL"
         row("PatternDistance") = mPattern.Travel & " Feet"
         row("TotalVolOil") = (mPattern.TotalOil(Direction.Forward) + mPattern.TotalOil(Direction.Reverse)).ToString & " mL"
@@ -593,7 +593,7 @@ Partial Public Class GraphsC
         row("Notes") = txtNotes.Text
         row("Conditioner") = "Conditioner: " + cboConditioner.Text
         row("TransferType") = "TransferType: " + cboTransferType.Text
-        row("PatternName") = mPattern.cv
+        row("PatternName") = mPattern.Pattern
         row("OilPerBoard") = mPattern.FVPB & " uL"
         row("PatternDistance") = mPattern.Travel & " Feet"
         row("TotalVolOil") = (mPattern.TotalOil(Direction.Forward) + mPattern.TotalOil(Direction.Reverse)).ToString & " mL"

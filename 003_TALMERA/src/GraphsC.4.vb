@@ -207,7 +207,7 @@ Partial Public Class GraphsC
     lblVTO.Text = mPattern.TotalOil(TALMERA.Direction.Forward) + mPattern.TotalOil(TALMERA.Direction.Reverse) & " mL"
     lblFTO.Text = mPattern.TotalOil(TALMERA.Direction.Forward) & " mL"
     lblRTO.Text = mPattern.TotalOil(TALMERA.Direction.Reverse) & " mL"
-    lblPattern.Text = mPattern.cv
+    lblPattern.Text = mPattern.Pattern
     lblOXB.Text = mPattern.FVPB & " uL"
     lblDistance.Text = mPattern.Travel & " Feet"
   End Sub

@@ -46,8 +46,8 @@ Partial Public Class GraphsOld
         Dim DirType As New FarPoint.Win.ComplexBorderSide(Color.Black)
         Dim BasicLine As New FarPoint.Win.ComplexBorderSide(Color.Gray)
 
-        Me.lblPattern.Text = mPattern.CV
-        Me.Text = mPattern.CV & MLString.ml_string(950, " Graphs")
+        Me.lblPattern.Text = mPattern.Pattern
+        Me.Text = mPattern.Pattern & MLString.ml_string(950, " Graphs")
         FillDataGrid()
         rowIndex = 0
         ' Rows 0, 5, ..., 55 get a black top border, marking every fifth foot from 60 down to 5.
@@ -443,7 +443,7 @@ Partial Public Class GraphsOld
         R("Conditioner") = "Conditioner: " & Me.cboConditioner.Text
         R("TransferType") = "TransferType: " & Me.cboTransferType.Text
 
-        R("PatternName") = mPattern.CV
+        R("PatternName") = mPattern.Pattern
         R("OilPerBoard") = mPattern.FVPB & " uL"
         R("PatternDistance") = mPattern.Travel & " Feet"
         R("TotalVolOil") = (mPattern.TotalOil(Direction.Forward) + mPattern.TotalOil(Direction.Reverse)).ToString & " mL"

@@ -64,15 +64,15 @@ Partial Public Class GraphsOld
         r("Notes") = txtNotes.Text
         r("Conditioner") = "Conditioner: " & cboConditioner.Text
         r("TransferType") = "TransferType: " & cboTransferType.Text
-        r("PatternName") = mPattern.cv
+        r("PatternName") = mPattern.Pattern
         r("OilPerBoard") = mPattern.FVPB & " uL"
         r("PatternDistance") = mPattern.Travel & " Feet"
-        r("TotalVolOil") = (mPattern.TotalOil(Jalmeria.Direction.Forward) + mPattern.TotalOil(Jalmeria.Direction.Reverse)).ToString & " mL"
-        r("TotalBoardsCrossed") = (mPattern.TotalCrossed(Jalmeria.Direction.Forward) + mPattern.TotalCrossed(Jalmeria.Direction.Reverse)).ToString & " Boards"
-        r("ForwardOilTotal") = mPattern.TotalOil(Jalmeria.Direction.Forward).ToString & " mL"
-        r("ForwardBoardsCrossed") = mPattern.TotalCrossed(Jalmeria.Direction.Forward).ToString & " Boards"
-        r("ReverseOilTotal") = mPattern.TotalOil(Jalmeria.Direction.Reverse).ToString & " mL"
-        r("ReverseBoardsCrossed") = mPattern.TotalCrossed(Jalmeria.Direction.Reverse).ToString & " Boards"
+        r("TotalVolOil") = (mPattern.TotalOil(Direction.Forward) + mPattern.TotalOil(Direction.Reverse)).ToString & " mL"
+        r("TotalBoardsCrossed") = (mPattern.TotalCrossed(Direction.Forward) + mPattern.TotalCrossed(Direction.Reverse)).ToString & " Boards"
+        r("ForwardOilTotal") = mPattern.TotalOil(Direction.Forward).ToString & " mL"
+        r("ForwardBoardsCrossed") = mPattern.TotalCrossed(Direction.Forward).ToString & " Boards"
+        r("ReverseOilTotal") = mPattern.TotalOil(Direction.Reverse).ToString & " mL"
+        r("ReverseBoardsCrossed") = mPattern.TotalCrossed(Direction.Reverse).ToString & " Boards"
         ' The colour fields stay empty because the legend colours reach the preview through its
         ' constructor.
         r("ReverseColor") = ""
@@ -156,15 +156,15 @@ Partial Public Class GraphsOld
         r("Notes") = txtNotes.Text
         r("Conditioner") = "Conditioner: " & cboConditioner.Text
         r("TransferType") = "TransferType: " & cboTransferType.Text
-        r("PatternName") = mPattern.cv
+        r("PatternName") = mPattern.Pattern
         r("OilPerBoard") = mPattern.FVPB & " uL"
         r("PatternDistance") = mPattern.Travel & " Feet"
-        r("TotalVolOil") = (mPattern.TotalOil(Jalmeria.Direction.Forward) + mPattern.TotalOil(Jalmeria.Direction.Reverse)).ToString & " mL"
-        r("TotalBoardsCrossed") = (mPattern.TotalCrossed(Jalmeria.Direction.Forward) + mPattern.TotalCrossed(Jalmeria.Direction.Reverse)).ToString & " Boards"
-        r("ForwardOilTotal") = mPattern.TotalOil(Jalmeria.Direction.Forward).ToString & " mL"
-        r("ForwardBoardsCrossed") = mPattern.TotalCrossed(Jalmeria.Direction.Forward).ToString & " Boards"
-        r("ReverseOilTotal") = mPattern.TotalOil(Jalmeria.Direction.Reverse).ToString & " mL"
-        r("ReverseBoardsCrossed") = mPattern.TotalCrossed(Jalmeria.Direction.Reverse).ToString & " Boards"
+        r("TotalVolOil") = (mPattern.TotalOil(Direction.Forward) + mPattern.TotalOil(Direction.Reverse)).ToString & " mL"
+        r("TotalBoardsCrossed") = (mPattern.TotalCrossed(Direction.Forward) + mPattern.TotalCrossed(Direction.Reverse)).ToString & " Boards"
+        r("ForwardOilTotal") = mPattern.TotalOil(Direction.Forward).ToString & " mL"
+        r("ForwardBoardsCrossed") = mPattern.TotalCrossed(Direction.Forward).ToString & " Boards"
+        r("ReverseOilTotal") = mPattern.TotalOil(Direction.Reverse).ToString & " mL"
+        r("ReverseBoardsCrossed") = mPattern.TotalCrossed(Direction.Reverse).ToString & " Boards"
         r("ReverseColor") = ""
         r("ForwardColor") = ""
         r("CombinedColor") = ""
@@ -327,10 +327,10 @@ Partial Public Class GraphsOld
             .AnnoMethod = C1.Win.C1Chart.AnnotationMethodEnum.ValueLabels
 
         End With
-        lblVTO.Text = (mPattern.TotalOil(Jalmeria.Direction.Forward) + mPattern.TotalOil(Jalmeria.Direction.Reverse)).ToString & " mL"
-        lblFTO.Text = mPattern.TotalOil(Jalmeria.Direction.Forward).ToString & " mL"
-        lblRTO.Text = mPattern.TotalOil(Jalmeria.Direction.Reverse).ToString & " mL"
-        lblPattern.Text = mPattern.cv
+        lblVTO.Text = (mPattern.TotalOil(Direction.Forward) + mPattern.TotalOil(Direction.Reverse)).ToString & " mL"
+        lblFTO.Text = mPattern.TotalOil(Direction.Forward).ToString & " mL"
+        lblRTO.Text = mPattern.TotalOil(Direction.Reverse).ToString & " mL"
+        lblPattern.Text = mPattern.Pattern
         lblOXB.Text = mPattern.FVPB & " uL"
         lblDistance.Text = mPattern.Travel & " Feet"
 

@@ -1,6 +1,6 @@
 #Region " Imports "
 
-Imports CommonData ' To be able to see pattern ...
+Imports TALMERA.CommonData ' To be able to see pattern ...
 Imports TALMERA.Jalmeria
 Imports System.Threading
 
@@ -432,7 +432,7 @@ Public Class KustIONPatternSR
 					Else
 						' The date and time parts are joined with no separators, giving a name
 						' that is unique enough for each upload.
-						mPattern.Name = ml_string(967, "New Upload #") & Now.Year.ToString _
+						mPattern.Pattern = ml_string(967, "New Upload #") & Now.Year.ToString _
 							& "" & Now.DayOfYear.ToString _
 							& "" & Now.Hour.ToString _
 							& "" & Now.Minute.ToString _

@@ -73,7 +73,7 @@ Public Class KustIONPatternSRCP1L
         mModel = model
     End Sub
 
-    Public Property PLC() As PLCTC
+    Public Property PLC() As PLCTC Implements MachinePatternConnectionTC.PLC
         Get
             Return mPLC
         End Get
@@ -348,7 +348,7 @@ Public Class KustIONPatternSRCP1L
                         If mPattern.Reverses(mPattern.Reverses.Count - 1).EndFootage <> 0 Then
                             mPLC.Read(PLCTC.MemoryType.DM, CStr(mSRLeft), 2)
                         Else
-                            mPattern.cv = ml_string(967, "New Upload #") & Now.Year.ToString & Now.DayOfYear.ToString & Now.Hour.ToString & _
+                            mPattern.Pattern = ml_string(967, "New Upload #") & Now.Year.ToString & Now.DayOfYear.ToString & Now.Hour.ToString & _
                                                    Now.Minute.ToString & Now.Second.ToString & Now.Millisecond.ToString
                             mPattern.Loading = False
                             RaiseEvent GotPattern(mPattern)

@@ -52,7 +52,7 @@ Public Class KustPatternSRCP1L
         mAction = CurrentAction.None
         mModel = model
     End Sub
-    Public Property PLC As PLCTC
+    Public Property PLC As PLCTC Implements CommonData.MachinePatternConnectionTC.PLC
         Get
             Return mPLC
         End Get
@@ -286,7 +286,7 @@ Public Class KustPatternSRCP1L
                     mPLC.Read(PLCTC.MemoryType.DM, CStr(mSRLeft), 2)
                 Else
                     ' Built from the current time parts joined without padding or separators.
-                    mPattern.cv = MLString.ml_string(967, "New Upload #") & Now.Year.ToString & Now.DayOfYear.ToString & Now.Hour.ToString & Now.Minute.ToString & Now.Second.ToString & Now.Millisecond.ToString
+                    mPattern.Pattern = MLString.ml_string(967, "New Upload #") & Now.Year.ToString & Now.DayOfYear.ToString & Now.Hour.ToString & Now.Minute.ToString & Now.Second.ToString & Now.Millisecond.ToString
                     mPattern.Loading = False
                     RaiseEvent GotPattern(mPattern)
                 End If

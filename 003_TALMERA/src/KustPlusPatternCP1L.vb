@@ -50,7 +50,7 @@ Public Class KustPlusPatternCP1L
 
     End Sub
 
-    Public Property PLC() As PLCTC
+    Public Property PLC() As PLCTC Implements CommonData.MachinePatternConnectionTC.PLC
         Get
             Return mPLC
         End Get
@@ -319,7 +319,7 @@ Public Class KustPlusPatternCP1L
                         If mPattern.Reverses(mPattern.Reverses.Count - 1).EndFootage Then
                             mPLC.Read(PLCTC.MemoryType.DM, mSRLeft, 2)
                         Else
-                            mPattern.cv = MLString.ml_string(967, "New Upload #") & Now.Year.ToString & Now.DayOfYear.ToString & Now.Hour.ToString & Now.Minute.ToString & Now.Second.ToString & Now.Millisecond.ToString
+                            mPattern.Pattern = MLString.ml_string(967, "New Upload #") & Now.Year.ToString & Now.DayOfYear.ToString & Now.Hour.ToString & Now.Minute.ToString & Now.Second.ToString & Now.Millisecond.ToString
                             mPattern.Loading = False
                             RaiseEvent GotPattern(mPattern)
 

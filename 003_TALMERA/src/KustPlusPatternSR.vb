@@ -353,7 +353,7 @@ Public Class KustPlusPatternSR
                 If mPattern.Reverses(mPattern.Reverses.Count - 1).EndFootage <> 0 Then
                     Me.mPLC.Read(PLC.MemoryType.DM, mSRLeft, 2)
                 Else
-                    mPattern.cv = ml_string(967, "New Upload #") & Now.Year.ToString & Now.DayOfYear.ToString & Now.Hour.ToString & Now.Minute.ToString & Now.Second.ToString & Now.Millisecond.ToString
+                    mPattern.Pattern = ml_string(967, "New Upload #") & Now.Year.ToString & Now.DayOfYear.ToString & Now.Hour.ToString & Now.Minute.ToString & Now.Second.ToString & Now.Millisecond.ToString
                     mPattern.Loading = False
                     RaiseEvent GotPattern(mPattern)
 

@@ -409,7 +409,7 @@ Public Class KustWalkerPatternSR
                             If mPattern.Reverses(mPattern.Reverses.Count - 1).EndFootage <> 0 Then
                                 mPLC.Read(TALMERA.PLC.MemoryType.DM, mSRLeft, 2)
                             Else
-                                mPattern.cv = MLString.ml_string(967, "New Upload #") & Now.Year.ToString & Now.DayOfYear.ToString & Now.Hour.ToString & Now.Minute.ToString & Now.Second.ToString & Now.Millisecond.ToString
+                                mPattern.Pattern = MLString.ml_string(967, "New Upload #") & Now.Year.ToString & Now.DayOfYear.ToString & Now.Hour.ToString & Now.Minute.ToString & Now.Second.ToString & Now.Millisecond.ToString
                                 mPattern.Loading = False
                                 RaiseEvent GotPattern(mPattern)
                             End If

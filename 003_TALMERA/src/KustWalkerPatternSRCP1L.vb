@@ -41,7 +41,7 @@ Public Class KustWalkerPatternSRCP1L
     Public Event PatternSent() Implements CommonData.MachinePatternConnectionTC.PatternSent
     Public Event PatternTimedOut() Implements CommonData.MachinePatternConnectionTC.PatternTimedOut
 
-    Public Property PLC() As PLCTC
+    Public Property PLC() As PLCTC Implements CommonData.MachinePatternConnectionTC.PLC
         Get
             Return mPLC
         End Get
@@ -317,7 +317,7 @@ Public Class KustWalkerPatternSRCP1L
                             Else
                                 ' The time parts are joined without padding, so the digit count
                                 ' varies.
-                                mPattern.cv = MLString.ml_string(967, "New Upload #") + Now.Year.ToString + Now.DayOfYear.ToString + Now.Hour.ToString + Now.Minute.ToString + Now.Second.ToString + Now.Millisecond.ToString
+                                mPattern.Pattern = MLString.ml_string(967, "New Upload #") + Now.Year.ToString + Now.DayOfYear.ToString + Now.Hour.ToString + Now.Minute.ToString + Now.Second.ToString + Now.Millisecond.ToString
                                 mPattern.Loading = False
 
                                 RaiseEvent GotPattern(mPattern)

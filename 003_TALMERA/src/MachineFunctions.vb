@@ -4,6 +4,9 @@
 Public Enum MathType
     Old_Math
     New_Math
+    Metric
+    Inch
+    English
 End Enum
 ''' <summary>
 ''' None is -1, not 0, so an unassigned Machine variable holds 0, which is Kustodian; None has to be
@@ -20,9 +23,17 @@ Public Enum Machine
     KustodianWalker = 6
     WalkerTC = 7
     IONTC = 8
+    ' Families the pattern and settings code tests for; GetMachine never returns them.
+    Walker = 9
+    Walker_32 = 10
+    KP42HC = 11
+    KP48HC = 12
+    Kustodian9DM = 13
+    Phoenix = 14
+    Phoenix_SModelB = 15
 End Enum
 ''' <summary>
-''' Each family keeps its own block of values, e.g. Kustodian 0-12, KustodianPlus 15-32, Standard
+''' Each family keeps its own block of values, e.g. Kustodian 0-14, KustodianPlus 15-49, Standard
 ''' 300-364. Values are explicit and VB accepts duplicate enum values without error, so check that a
 ''' new value is unused.
 ''' </summary>
@@ -178,6 +189,155 @@ Public Enum MachineAndModel
     IONM32 = 255
     IONM33 = 256
     IONM33A = 257
+
+    ' Models the code names but the first enum lacked. Each value sits in the range GetMachine
+    ' maps to the family the calling code lists it under.
+    Kustodian9M = 13
+    Kustodian9N = 14
+    ' 50-79 fall to GetMachine's Else branch, which is Kustodian.
+    Kustodian9DM = 50
+    Walker = 51
+    Units18 = 52
+    Units48 = 53
+    mdTSCP9T05 = 54
+    mdTSPCA90 = 55
+    mdVCL03 = 56
+    mdVCL04 = 57
+    mdPANTHEON = 58
+    mdPANTHEON8 = 59
+
+    KustodianPlusA4 = 33
+    KustodianPlusA5 = 34
+    KustodianPlusA6 = 35
+    KustodianPlusA7 = 36
+    KustodianPlusA8 = 37
+    KPLUS9K9L9M9S = 38
+    KPLUS9T9U9W = 39
+    KustodianPlus_ION = 40
+
+    StandardS9 = 323
+    StandardS10 = 324
+    StandardPhoenixSModelC2006 = 326
+    StandardPhoenixSModelC2012 = 327
+    StandardPhoenixSModelC2013 = 328
+    Model6KW = 329
+    ModelBHowling = 330
+    DetPhoenix_S1_A = 331
+    DetPhoenix_S1_B = 332
+    DetPhoenix_S1_C = 333
+    DetPhoenix_S1_D = 334
+    DetPhoenix_S2_C = 335
+    DetPhoenix_S2_D = 336
+    PXEMC = 337
+    PXEMCB = 338
+    PXRMC = 339
+    PXRMCB = 340
+    PXSMC = 341
+    PXSMCB = 342
+    TX1MC = 343
+    TX1MCB = 344
+    TXRMC = 345
+    TXRMCB = 346
+    TXSMC = 347
+    TXSMCB = 348
+
+    HawkII = 86
+    HawkIILT = 87
+    HawkPR = 88
+    Challenger = 89
+    Diamond = 90
+    KustomerSelectiveBuffing = 91
+    PhoenixSModelBC_104 = 92
+    PhoenixSModelBC_140 = 93
+    Phoenix8E = 94
+    Phoenix8F = 95
+    PhoenixSModelBPRC205 = 96
+    PhoenixSModelBPRC904 = 97
+    PhoenixClassicModelB2008 = 98
+    PhoenixClassicModelB2009 = 99
+    PhoenixSModelB9F = 107
+    PhoenixSModelB9G = 108
+    StandardPhoenixSModelB2009 = 109
+    Model7ZKS = 110
+    ModelCWLKS = 111
+    PhoenixSB11 = 112
+    PhoenixSB12 = 113
+
+    PhoenixSModelC2012 = 126
+    PhoenixSModelC2013 = 127
+    PhoenixSModelC2014 = 128
+    PhoenixSModelC2015 = 129
+    PhoenixSModelC2016 = 130
+    PhoenixSModelC2017 = 131
+    PhoenixSModelC2018 = 132
+    PhoenixSModelC45 = 133
+    PhoenixSModelC9F = 134
+    PhoenixSModelC9G = 135
+    PhoenixSModelC9X = 136
+    PhoenixSModelC9Y = 137
+    PhoenixSModelC9Z = 138
+    PhoenixSModelC101 = 139
+    PhoenixSModelC102 = 142
+    PhoenixSModelC103 = 143
+    PhoenixSModelC104 = 144
+    PhoenixSModelCRB322C = 145
+    PhoenixSModelCRB342C = 146
+    PhoenixSModelCRB659 = 147
+    PhoenixSModelCRB844 = 148
+    PhoenixSModelCRB845 = 149
+    PhoenixSModelCRB846 = 150
+    PhoenixSModelCZTR604 = 151
+    PhoenixSModelCZTR818 = 152
+    PhoenixSModelCZTR1019 = 153
+    PhoenixSC1 = 154
+    PhoenixSC12 = 155
+    PhoenixCModel1 = 156
+    PhoenixCModel8 = 157
+
+    KustodianION9A = 169
+    KustodianION9C = 170
+    KustodianION9E = 171
+    KustodianION225 = 172
+    KustodianION225CVS = 173
+    Kustodian_ION_50_ION_100 = 174
+
+    Kustodian9Walker = 175
+    KustodianWalkerSRCP1L = 176
+    SparkCleanerSRCP1L = 177
+    LMD319GTS = 178
+    LMD319RTL = 179
+    ModBXWKU = 191
+    ModCXWKU = 192
+    ModCWLKU = 193
+    ModCZLKU = 194
+    ModDXWKU = 195
+    ModDWLKU = 196
+
+    WalkerM34 = 209
+    WalkerM37A = 210
+    EXLT = 211
+    EXP = 212
+    EXR = 213
+    EXRE = 214
+    EXRLX = 215
+    RXL = 216
+    TAYLORMAIDRX = 217
+    TAYLORMAIDEXHRX = 218
+    TAYLORMAIDEXHRE = 219
+    Walker_32NE = 220
+    Walker_32NL = 221
+    Walker_32NX = 222
+    AMF81_JOJ_32_LANE = 223
+    AMF82_JOJ_32_LANE = 224
+    AMF90_JOJ_32_LANE = 225
+
+    ' Listed with the IONTC models 253-257 (SetIntialPattern).
+    KustodianWalkerZTR00 = 258
+    KustodianWalkerZTR01 = 259
+    KustodianWalkerZTR02 = 260
+    KustodianWalkerZTR03 = 261
+    KustodianWalkerZTR04 = 262
+    KustodianWalkerZTR05 = 263
 
 End Enum
 Public Module MachineFunctions

@@ -642,7 +642,7 @@ Public Class NoviceDesigner
         Try
             mSender.PLC.Open()
         Catch ex As Exception
-            doBalloon(ml_string(1479, "Error connecting to communication port, be sure you are using the right COM number"), eErrorIconType.Information)
+            doBalloon(ml_string(1479, "Error connecting to communication port, be sure you are using the right COM number"), AlertType.Information)
         End Try
     End Sub
 
@@ -836,14 +836,14 @@ Public Class NoviceDesigner
         If Not IsNothing(mWait) Then
             mWait.Abort()
         End If
-        doBalloon(ml_string(976, "Download Complete"), eErrorIconType.Information)
+        doBalloon(ml_string(976, "Download Complete"), AlertType.Information)
     End Sub
 
     Private Sub mSender_PatternTimedOut() Handles mSender.PatternTimedOut
         If Not IsNothing(mWait) Then
             mWait.Abort()
         End If
-        doBalloon(ml_string(977, "Write Timeout - Please check connections"), eErrorIconType.Information)
+        doBalloon(ml_string(977, "Write Timeout - Please check connections"), AlertType.Information)
     End Sub
 
     Private Sub mSender_GotError(ByVal msg As String) Handles mSender.GotError

@@ -426,7 +426,7 @@ Public Class PXSCPatternSR
                     Else
                         ' The Cv text is built from the current time so each upload gets its own
                         ' name.
-                        mPattern.Cv = MLString.ml_string(967, "New Upload #") & Now.Year.ToString & Now.DayOfYear.ToString & Now.Hour.ToString & Now.Minute.ToString & Now.Second.ToString & Now.Millisecond.ToString
+                        mPattern.Pattern = MLString.ml_string(967, "New Upload #") & Now.Year.ToString & Now.DayOfYear.ToString & Now.Hour.ToString & Now.Minute.ToString & Now.Second.ToString & Now.Millisecond.ToString
                         mPattern.Loading = False 'loading equals false
                         RaiseEvent GotPattern(mPattern) 'it is done reading the pattern
                     End If

@@ -43,7 +43,7 @@ Public Class PatternGlobalSS
     ''' Base DM of the setting for the selected row, before the slot offset is added.
     ''' </summary>
     Private SelectedDM As Integer
-    Private mMachine As Jalmeria.Machine
+    Private mMachine As Machine
 
     Private DMIndex As Integer = 0
     Dim mDM As String = ""

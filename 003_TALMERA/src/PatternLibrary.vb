@@ -64,7 +64,7 @@ Public Class PatternLibrary
     Private Sub btnDownloadTxtFile_Click(sender As Object, e As EventArgs) Handles btnDownloadTxtFile.Click
         Dim P As JalmeriaWebService.Pattern = PatList.SelectedItem
         If P Is Nothing Then Exit Sub
-        Dim FlleNme As String = P.KOSIFileName
+        Dim FlleNme As String = P.BRADATIXFileName
         Dim PName As String = P.Name
         Dim UriS As String = "http://www.patternsource.example/v3/desen/" & FlleNme
 

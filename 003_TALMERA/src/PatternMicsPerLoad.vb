@@ -919,7 +919,7 @@ Public Class PatternMicsPerLoad
         ' replaced.
         Dim values As New PatternValsFromFileMicsPerLoad(path, mMachine, mModel)
         Dim message As String
-        Dim pattern As PelreLia.PatternUtils
+        Dim pattern As Global.PelreLia.PatternUtils
 
         ' While this is True, FieldChanged and ItemRemoved from the line collections are not
         ' passed on. Adding lines one at a time therefore raises no per-field events.
@@ -1137,7 +1137,7 @@ Public Class PatternMicsPerLoad
 
         ' The file is parsed again by the pattern utilities only to find which machine features
         ' the pattern uses.
-        pattern = New PelreLia.PatternUtils()
+        pattern = New Global.PelreLia.PatternUtils()
         pattern.LoadPattern(path)
 
         If (pattern.IsDualTank Or pattern.IsMultiMics Or _

@@ -197,7 +197,7 @@ Public Class SSKWalkerC
     ''' written after the PIN check. Entering with DMIndex 23 reports success, re-enables the
     ''' buttons and hides the bar.
     ''' </summary>
-    Private Sub mPLC_AfterWriteDone(ByVal type As KOSIComm.PLC.MemoryType, ByVal Initial As String) Handles mPLC.AfterWriteDone
+    Private Sub mPLC_AfterWriteDone(ByVal type As PLC.MemoryType, ByVal Initial As String) Handles mPLC.AfterWriteDone
         Dim Value(0) As Integer
         Dim TotalSize As Integer = 0
         Dim pp(1) As Object 'create an array of parameters to be passed to the delegates(ProgressBarType and value)
@@ -230,7 +230,7 @@ Public Class SSKWalkerC
     ''' recent "0094" reply, and every Read or Send starts by reading "0094", so an earlier
     ''' session's result is replaced before any parameter is touched.
     ''' </summary>
-    Private Sub mPLC_AfterReadDone(ByVal type As KOSIComm.PLC.MemoryType, ByVal Initial As String) Handles mPLC.AfterReadDone
+    Private Sub mPLC_AfterReadDone(ByVal type As PLC.MemoryType, ByVal Initial As String) Handles mPLC.AfterReadDone
         If mCheckMachine <> True Then
             common.doBalloon(MLString.ml_string(1674, "This is not the correct Lane Machine"))
             Exit Sub
@@ -288,7 +288,7 @@ Public Class SSKWalkerC
     ''' are judged by their text reply (stringValue); every other address stores values(0) into the
     ''' row at DMIndex.
     ''' </summary>
-    Private Sub mPLC_ReadDone(ByVal type As KOSIComm.PLC.MemoryType, ByVal Initial As String, ByVal message As String, ByVal values() As Integer, ByVal valuesBCD() As Integer, ByVal stringValue As String) Handles mPLC.ReadDone
+    Private Sub mPLC_ReadDone(ByVal type As PLC.MemoryType, ByVal Initial As String, ByVal message As String, ByVal values() As Integer, ByVal valuesBCD() As Integer, ByVal stringValue As String) Handles mPLC.ReadDone
         Select Case Initial
             Case "0094"
                 'we are triggering the reading of the testmode
@@ -377,11 +377,11 @@ Public Class SSKWalkerC
     ''' <summary>
     ''' Only a balloon is shown; no further read is issued from here.
     ''' </summary>
-    Private Sub mPLC_ReadError(ByVal type As KOSIComm.PLC.MemoryType, ByVal Initial As String) Handles mPLC.ReadError
+    Private Sub mPLC_ReadError(ByVal type As PLC.MemoryType, ByVal Initial As String) Handles mPLC.ReadError
         common.doBalloon(MLString.ml_string(1472, "Read Timed Out"), 3)
     End Sub
 
-    Private Sub mPLC_WriteError(ByVal type As KOSIComm.PLC.MemoryType, ByVal Initial As String) Handles mPLC.WriteError
+    Private Sub mPLC_WriteError(ByVal type As PLC.MemoryType, ByVal Initial As String) Handles mPLC.WriteError
         common.doBalloon(MLString.ml_string(1473, "Write Timed Out"), 3)
     End Sub
 

@@ -52,7 +52,7 @@ Public Class SaveAs
 
         ' The name is set on the pattern before validation, so it stays set even when the save is
         ' refused.
-        pPattern.cv = Name
+        pPattern.Pattern = Name
 
         ' An empty message from Validate means the design is valid.
         If mPattern.Validate() = "" Then

@@ -80,7 +80,7 @@ Public Class SaveWrtePLCData
             End If
             lblMachine.Text = MLString.ml_string(1653, "KOSI Settings is set for: ") & MachineTextFromKOSISettings() & MLString.ml_string(1654, " : IS THIS CORRECT?")
         Catch ex As Exception
-            common.doBalloon(MLString.ml_string(1659, "Com Port setting may be incorrect"), doBalloon.iconType.mbInfo)
+            common.doBalloon(MLString.ml_string(1659, "Com Port setting may be incorrect"), AlertType.Information)
         End Try
     End Sub
 
@@ -129,7 +129,7 @@ Public Class SaveWrtePLCData
             ReadingDM = True
             SerialPort1.Write(Command & vbCr)
         Catch ex As Exception
-            common.doBalloon(MLString.ml_string(1660, "Connection Error Check Com Port"), doBalloon.iconType.mbInfo)
+            common.doBalloon(MLString.ml_string(1660, "Connection Error Check Com Port"), AlertType.Information)
         End Try
     End Sub
     Private Sub WriteDM()
@@ -144,7 +144,7 @@ Public Class SaveWrtePLCData
         Try
             SerialPort1.Write(Command & vbCr)
         Catch ex As Exception
-            common.doBalloon(MLString.ml_string(1528, "No connection check Port"), doBalloon.iconType.mbCritical)
+            common.doBalloon(MLString.ml_string(1528, "No connection check Port"), AlertType.Critical)
         End Try
 
 
@@ -216,7 +216,7 @@ Public Class SaveWrtePLCData
                 'Writing up to 256 sets of 128 word blocks.
                 If DMLoopCounter >= 254 Then
                     WritingDM = False
-                    common.doBalloon(MLString.ml_string(1661, "PLC Data Memory Refresh Complete"), doBalloon.iconType.mbCritical)
+                    common.doBalloon(MLString.ml_string(1661, "PLC Data Memory Refresh Complete"), AlertType.Critical)
                     Exit Sub
                 End If
                 'Data
@@ -268,7 +268,7 @@ Public Class SaveWrtePLCData
 
         End If
         FileClose(100)
-        common.doBalloon(MLString.ml_string(1662, "PLC DATA has been Successfully Saved"), doBalloon.iconType.mbOK)
+        common.doBalloon(MLString.ml_string(1662, "PLC DATA has been Successfully Saved"), AlertType.OK)
         SetButtonStates(btnWriteData, True)
 
     End Sub

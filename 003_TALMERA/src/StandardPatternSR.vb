@@ -231,7 +231,7 @@ Public Class StandardPatternSR
                 ' The listed models store Travel in word 4 and DropBrushInReverse in word 5. All
                 ' others store OilOnlyDust in word 4 and Travel in word 5. The writes in
                 ' AfterReadDone use the same two layouts, so all of them must change together.
-                Case VamatAndJohnson.StandardE1105, VamatAndJohnson.StandardE1107, VamatAndJohnson.StandardE1109, VamatAndJohnson.StandardE1110, VamatAndJohnson.StandardSE903, VamatAndJohnson.StandardSE904, VamatAndJohnson.StandardSE905, VamatAndJohnson.StandardSE907
+                Case MachineAndModel.StandardE1105, MachineAndModel.StandardE1107, MachineAndModel.StandardE1109, MachineAndModel.StandardE1110, MachineAndModel.StandardSE903, MachineAndModel.StandardSE904, MachineAndModel.StandardSE905, MachineAndModel.StandardSE907
                     mPattern.Travel = values(4)
                     mPattern.DropBrushInReverse = values(5)
                 Case Else
@@ -333,7 +333,7 @@ Public Class StandardPatternSR
                         mPLC.Read(MemoryType.DM, mInitialSettingsToReadWrite.ToString, 8)
                     Else
                         Select Case mModel
-                            Case VamatAndJohnson.StandardE1105, VamatAndJohnson.StandardE1107, VamatAndJohnson.StandardE1109, VamatAndJohnson.StandardE1110, VamatAndJohnson.StandardSE903, VamatAndJohnson.StandardSE904, VamatAndJohnson.StandardSE905, VamatAndJohnson.StandardSE907
+                            Case MachineAndModel.StandardE1105, MachineAndModel.StandardE1107, MachineAndModel.StandardE1109, MachineAndModel.StandardE1110, MachineAndModel.StandardSE903, MachineAndModel.StandardSE904, MachineAndModel.StandardSE905, MachineAndModel.StandardSE907
                                 Dim mDMValues() As Integer = {mPattern.CleanOilBoth, mPattern.SimultaneousSeparate, mPattern.StartCleaning, mPattern.EndCleaning, mPattern.Travel, mPattern.DropBrushInReverse, mPattern.BuffMed, mPattern.BuffSlow}
                                 ' The word order must match the settings layout read back in
                                 ' ReadDone.
@@ -354,7 +354,7 @@ Public Class StandardPatternSR
                         mPLC.Read(MemoryType.DM, CStr(175 + ((mSlot - 1) * 8)), 8)
                     Else
                         Select Case mModel
-                            Case VamatAndJohnson.StandardE1105, VamatAndJohnson.StandardE1107, VamatAndJohnson.StandardE1109, VamatAndJohnson.StandardE1110, VamatAndJohnson.StandardSE903, VamatAndJohnson.StandardSE904, VamatAndJohnson.StandardSE905, VamatAndJohnson.StandardSE907
+                            Case MachineAndModel.StandardE1105, MachineAndModel.StandardE1107, MachineAndModel.StandardE1109, MachineAndModel.StandardE1110, MachineAndModel.StandardSE903, MachineAndModel.StandardSE904, MachineAndModel.StandardSE905, MachineAndModel.StandardSE907
                                 Dim mDMValues() As Integer = {mPattern.CleanOilBoth, mPattern.SimultaneousSeparate, mPattern.StartCleaning, mPattern.EndCleaning, mPattern.Travel, mPattern.DropBrushInReverse, mPattern.BuffMed, mPattern.BuffSlow}
                                 mPLC.Write(MemoryType.DM, mInitialSettingsToReadWrite.ToString, mDMValues)
                             Case Else
@@ -413,7 +413,7 @@ Public Class StandardPatternSR
                     Else
                         ' The time parts are joined without padding, so this name does not have a
                         ' fixed width.
-                        mPattern.cv = MLString.ml_string(967, "New Upload #") & Now.Year.ToString & Now.DayOfYear.ToString & Now.Hour.ToString & Now.Minute.ToString & Now.Second.ToString & Now.Millisecond.ToString
+                        mPattern.Pattern = MLString.ml_string(967, "New Upload #") & Now.Year.ToString & Now.DayOfYear.ToString & Now.Hour.ToString & Now.Minute.ToString & Now.Second.ToString & Now.Millisecond.ToString
                         mPattern.Loading = False
                         RaiseEvent GotPattern(mPattern)
                     End If

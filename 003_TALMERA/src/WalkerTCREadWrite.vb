@@ -69,7 +69,7 @@ Public Class WalkerTCREadWrite
         mModel = model
     End Sub
 
-    Public Property PLC() As PLCTC
+    Public Property PLC() As PLCTC Implements MachinePatternConnectionTC.PLC
         Get
             Return mPLCTC
         End Get
@@ -111,7 +111,7 @@ Public Class WalkerTCREadWrite
         Next
         mPLCTC.WriteStringInHex(PLCTC.MemoryType.DM, DM, S, strPN)
     End Sub
-    Private Sub mPLCTC_IxdarenReadDone(ByVal type As TALMERA.PLCTC.MemoryType, ByVal Initial As String, ByVal message As String, ByVal values() As Integer, ByVal stringValue() As String) Handles mPLCTC.IxdarenReadDone
+    Private Sub mPLCTC_ThoughtwareReadDone(ByVal type As TALMERA.PLCTC.MemoryType, ByVal Initial As String, ByVal message As String, ByVal values() As Integer, ByVal stringValue() As String) Handles mPLCTC.ThoughtwareReadDone
 
     End Sub
 
@@ -169,11 +169,11 @@ Public Class WalkerTCREadWrite
 
         ' The pattern's own cv is rewritten as well, so the local name matches what the controller
         ' will hold.
-        Dim PN As String = mPattern.cv
+        Dim PN As String = mPattern.Pattern
         PN = PN.Replace(".", " ")
-        mPattern.cv = PN
+        mPattern.Pattern = PN
         ' Writing the name starts the chain; mPLC_AfterWriteDone sends everything else.
-        WrtitePatternName(mInitalDMToReadWrite.ToString, mPattern.cv)
+        WrtitePatternName(mInitalDMToReadWrite.ToString, mPattern.Pattern)
 
     End Sub
     Public Sub ReadPattern(ByVal slot As Integer) Implements MachinePatternConnectionTC.ReadPattern
@@ -283,7 +283,7 @@ Public Class WalkerTCREadWrite
             While strPN.Length < 40
                 strPN = strPN.Insert(strPN.Length, " ")
             End While
-            mPattern.cv = strPN
+            mPattern.Pattern = strPN
             Exit Sub
         End If
 

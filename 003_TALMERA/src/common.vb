@@ -387,6 +387,18 @@ Module common
         MessageBoxEx.Show(msg, "", MessageBoxButtons.OK, MessageBoxIcon.Information,
                        MessageBoxDefaultButton.Button1, fMessageBox.enuLanguage.English, TimeOut, "")
     End Sub
+    ''' <summary>The icon a balloon shows; each value is the MessageBoxIcon it stands for.</summary>
+    Public Enum AlertType
+        OK = MessageBoxIcon.None
+        Information = MessageBoxIcon.Information
+        Warning = MessageBoxIcon.Warning
+        Critical = MessageBoxIcon.Error
+    End Enum
+    ''' <summary>Shows msg with the given icon for 5 seconds.</summary>
+    Public Sub doBalloon(ByVal msg As String, Optional ByVal icon As AlertType = AlertType.Information)
+        MessageBoxEx.Show(msg, "", MessageBoxButtons.OK, CType(icon, MessageBoxIcon),
+                       MessageBoxDefaultButton.Button1, fMessageBox.enuLanguage.English, 5, "")
+    End Sub
     Public Function DoQuestionBalloon(ByVal msg As String) As DialogResult
         Return MessageBoxEx.Show(msg, "", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question, _
                                  MessageBoxDefaultButton.Button1, fMessageBox.enuLanguage.English, -1, "")

@@ -116,7 +116,7 @@ Partial Public Class frmPatternBrowser
 
     Private Sub SendPattern(ByVal slot As Integer)
 
-        msg = MLString.ml_string(845, "Download ") + mPattern.cv +
+        msg = MLString.ml_string(845, "Download ") + mPattern.Pattern +
                                 MLString.ml_string(846, " to slot #") & slot.ToString & vbLf &
                                 MLString.ml_string(847, " in lane machine?")
 

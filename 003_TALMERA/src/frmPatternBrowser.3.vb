@@ -850,7 +850,7 @@ Partial Public Class frmPatternBrowser
         mPattern.OpenPattern(PatternPath)
 
         lblPatternDistance.Text = String.Concat(MLString.ml_string(913, "Pattern Distance: "), mPattern.Travel)
-        lblSelectedPattern.Text = mPattern.cv
+        lblSelectedPattern.Text = mPattern.Pattern
 
 
         lblForwardOil.Text = String.Concat(MLString.ml_string(914, "Forward Oil: "), FormatNumber(mPattern.TotalOil(Direction.Forward), 2).ToString, " mL")

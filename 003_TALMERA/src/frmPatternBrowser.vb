@@ -75,7 +75,7 @@ Partial Public Class frmPatternBrowser
     ''' new pattern detaches the handlers from the old one, and Nothing leaves none attached.
     ''' </summary>
     Private WithEvents mPattern As Jalmeria.Pattern
-    Private mMath As Pantheon.Machine.MathType
+    Private mMath As MathType
     Private mPatternPath As String = ""
 
     ''' <summary>

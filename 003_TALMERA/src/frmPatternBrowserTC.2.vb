@@ -14,6 +14,7 @@ Partial Public Class frmPatternBrowserTC
     ''' </summary>
     Private Function ForwardStartStopDMValueArray(ByVal ScreensUsed As Integer) As Integer
         Dim CountScreens As Integer = 0
+        Dim StartStop As Integer
         Array.Clear(FStartStop, 0, 29)
         Try
             FStartStop(0) = mPattern.Forwards(0).Start  'stack 0  start

@@ -485,7 +485,7 @@ Partial Public Class frmPatternBrowserTC
     ''' because DoWait reads it.
     ''' </summary>
     Private Sub SendPattern(ByVal slot As Integer)
-        msg = ml_string(845, "Download ") & mPattern.cv & ml_string(846, " to slot #") & slot.ToString & vbLf & ml_string(847, " in lane machine?")
+        msg = ml_string(845, "Download ") & mPattern.Pattern & ml_string(846, " to slot #") & slot.ToString & vbLf & ml_string(847, " in lane machine?")
         If DoQuestionBalloon(msg) = Windows.Forms.DialogResult.Yes Then
             mMessage = ml_string(848, "Sending Pattern...")
             mWait = New System.Threading.Thread(AddressOf DoWait)
@@ -681,7 +681,7 @@ Partial Public Class frmPatternBrowserTC
         mPattern = New Pattern(mMath)
         mPattern.OpenPattern(PatternPath)
         lblPatternDistance.Text = ml_string(913, "Pattern Distance: ") & CType(mPattern.Travel, String)
-        lblSelectedPattern.Text = mPattern.cv
+        lblSelectedPattern.Text = mPattern.Pattern
         lblForwardOil.Text = ml_string(914, "Forward Oil: ") & FormatNumber(mPattern.TotalOil(Direction.Forward), 2).ToString & " mL"
         lblReverseOil.Text = ml_string(915, "Reverse Oil: ") & FormatNumber(mPattern.TotalOil(Direction.Reverse), 2).ToString & " mL"
         ' Total oil is the sum of the forward and reverse totals, each shown to two decimals in

@@ -3,7 +3,6 @@ Imports TALMERA.Jalmeria
 Partial Public Class frmPatternBrowserTC
     Inherits System.Windows.Forms.Form
 
-    Private Property mPattern As Pattern
     ''' <summary>
     ''' Sums oil per board over forward and reverse passes and shows how board 20 compares with
     ''' boards further out on each side. Results are Single, so a board with no oil yields Infinity

@@ -36,19 +36,19 @@ Public Module Machines
     ''' back as IONTC.
     ''' </summary>
     Public Function GetMachine(laneMachine As Integer) As Machine
-        If laneMachine >= 15 And laneMachine <= 32 Then
+        If laneMachine >= 15 And laneMachine <= 49 Then
             Return Machine.KustodianPlus
         ElseIf laneMachine >= 0 And laneMachine <= 14 Then
             Return Machine.Kustodian
         ElseIf laneMachine >= 300 And laneMachine <= 364 Then
             Return Machine.Standard
-        ElseIf laneMachine >= 80 And laneMachine <= 106 Then
+        ElseIf laneMachine >= 80 And laneMachine <= 119 Then
             Return Machine.PhoenixSModelB
-        ElseIf laneMachine >= 120 And laneMachine <= 141 Then
+        ElseIf laneMachine >= 120 And laneMachine <= 159 Then
             Return Machine.PhoenixSModelC
-        ElseIf laneMachine >= 180 And laneMachine <= 190 Then
+        ElseIf laneMachine >= 175 And laneMachine <= 199 Then
             Return Machine.KustodianWalker
-        ElseIf laneMachine >= 160 And laneMachine <= 168 Then
+        ElseIf laneMachine >= 160 And laneMachine <= 174 Then
             Return Machine.KustodianION
         ElseIf laneMachine >= 200 And laneMachine <= 249 Then
             Return Machine.WalkerTC

@@ -321,6 +321,11 @@ Public Class Pattern
     Public Event PatternOpenLines(ByVal direction As Direction, ByVal index As Integer, ByVal startBoard As String, ByVal stopBoard As String, ByVal loads As String, ByVal speed As String)
     Public Event PatternOpened()
 
+    ''' <summary>The tab of GraphsC that a designer's graph menu opens.</summary>
+    Public Enum GraphType
+        LoadDistribution = 2
+    End Enum
+
     Public Property IsBase() As Boolean
         Get
             Return mIsBase

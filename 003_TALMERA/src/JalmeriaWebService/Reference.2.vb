@@ -20,7 +20,7 @@ Namespace JalmeriaWebService
     Public Delegate Sub PatternCategoriesCompletedEventHandler(ByVal sender As Object, ByVal e As PatternCategoriesCompletedEventArgs)
     
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.8.3752.0")>  _
-    Public Delegate Sub GetPatternKOSIFileCompletedEventHandler(ByVal sender As Object, ByVal e As GetPatternKOSIFileCompletedEventArgs)
+    Public Delegate Sub GetPatternBRADATIXFileCompletedEventHandler(ByVal sender As Object, ByVal e As GetPatternBRADATIXFileCompletedEventArgs)
     
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.8.3752.0")>  _
     Public Delegate Sub GetPatternDetailsCompletedEventHandler(ByVal sender As Object, ByVal e As GetPatternDetailsCompletedEventArgs)
