@@ -1,8 +1,8 @@
-Imports Omron131.Common
+Imports OmronDriver131.Common
 
 Public Class CP1LKeypad
 
-    Private WithEvents mOmron As Omron131.Omron.FINSHostLinkCom
+    Private WithEvents mOmron As OmronDriver131.Omron.FINSHostLinkCom
 
     Private Event WriteDone(ByVal Address As String)
     Private Event AfterReadDone(ByVal Address As String)
@@ -22,7 +22,7 @@ Public Class CP1LKeypad
 
     Private Sub InitializeOmron()
 
-        mOmron = New Omron131.Omron.FINSHostLinkCom
+        mOmron = New OmronDriver131.Omron.FINSHostLinkCom
         '
         mOmron.BaudRate = 115200    'BaudRate
         mOmron.DataBits = 7    'DataBits
@@ -56,40 +56,40 @@ Public Class CP1LKeypad
     End Sub
 
     Private Sub Reset()
-        mOmron.WriteData(New Omron131.Omron.OmronPlcAddress("201", 1), New String() {"0"})
+        mOmron.WriteData(New OmronDriver131.Omron.OmronPlcAddress("201", 1), New String() {"0"})
     End Sub
 
     Private Sub btnMenu_Click(sender As Object, e As EventArgs) Handles btnMenu.Click
         ' Read as hex, the key codes 1, 2, 4, 8, 10 and 20 each set one bit of word 201.
-        mOmron.WriteData(New Omron131.Omron.OmronPlcAddress("201", 1), New String() {"1"})
+        mOmron.WriteData(New OmronDriver131.Omron.OmronPlcAddress("201", 1), New String() {"1"})
         RaiseEvent WriteDone("0201")
     End Sub
 
     Private Sub btnNext_Click(sender As Object, e As EventArgs) Handles btnNext.Click
         ' Stops a pending re-read before the new key code is sent.
         Timer1.Enabled = False
-        mOmron.WriteData(New Omron131.Omron.OmronPlcAddress("201", 1), New String() {"2"})
+        mOmron.WriteData(New OmronDriver131.Omron.OmronPlcAddress("201", 1), New String() {"2"})
 
         RaiseEvent WriteDone("0201")
     End Sub
 
     Private Sub btnDown_Click(sender As Object, e As EventArgs) Handles btnDown.Click
-        mOmron.WriteData(New Omron131.Omron.OmronPlcAddress("201", 1), New String() {"4"})
+        mOmron.WriteData(New OmronDriver131.Omron.OmronPlcAddress("201", 1), New String() {"4"})
         RaiseEvent WriteDone("0201")
     End Sub
 
     Private Sub btnUp_Click(sender As Object, e As EventArgs) Handles btnUp.Click
-        mOmron.WriteData(New Omron131.Omron.OmronPlcAddress("201", 1), New String() {"8"})
+        mOmron.WriteData(New OmronDriver131.Omron.OmronPlcAddress("201", 1), New String() {"8"})
         RaiseEvent WriteDone("0201")
     End Sub
 
     Private Sub btnEnter_Click(sender As Object, e As EventArgs) Handles btnEnter.Click
-        mOmron.WriteData(New Omron131.Omron.OmronPlcAddress("201", 1), New String() {"10"})
+        mOmron.WriteData(New OmronDriver131.Omron.OmronPlcAddress("201", 1), New String() {"10"})
         RaiseEvent WriteDone("0201")
     End Sub
 
     Private Sub btnReset_Click(sender As Object, e As EventArgs) Handles btnReset.Click
-        mOmron.WriteData(New Omron131.Omron.OmronPlcAddress("201", 1), New String() {"20"})
+        mOmron.WriteData(New OmronDriver131.Omron.OmronPlcAddress("201", 1), New String() {"20"})
         RaiseEvent WriteDone("0201")
     End Sub
 

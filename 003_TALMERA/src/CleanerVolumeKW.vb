@@ -1,7 +1,7 @@
 Option Explicit On
 Option Strict On
 
-Imports OmronPLC.Connection
+Imports OmronDriver131.Omron
 Imports System.Threading
 
 Public Class CleanerVolumeKW

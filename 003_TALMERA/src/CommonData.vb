@@ -1,6 +1,6 @@
 Imports TALMERA.Jalmeria
 Imports TALMERA.PLC
-Imports Omron131.Omron
+Imports OmronDriver131.Omron
 Public Module CommonData
     ''' <summary>
     ''' Contract for a pattern link to a machine controller. Results arrive through the events; the

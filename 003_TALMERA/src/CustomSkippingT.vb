@@ -1,6 +1,6 @@
 Imports FarPoint.Win.Spread
-Imports Omron131.Common
-Imports Omron131.Omron
+Imports OmronDriver131.Common
+Imports OmronDriver131.Omron
 Imports System.IO
 Imports System.IO.Ports
 

@@ -1,4 +1,4 @@
-Imports Omron131
+Imports OmronDriver131
 
 Public Class DMCheckerT
     Private WithEvents mPLC As PLCTC

@@ -1,5 +1,5 @@
-Imports Omron131.Common
-Imports Omron131.Omron
+Imports OmronDriver131.Common
+Imports OmronDriver131.Omron
 
 Public Class GlobalLaneToLane
     Private WithEvents mOmron As FINSHostLinkCom
@@ -168,10 +168,10 @@ Public Class GlobalLaneToLane
     End Sub
 #End Region
 #Region " Omron "
-    Private Sub mOmron_ComError(ByVal sender As Object, ByVal e As Omron131.Common.PlcComErrorEventArgs) Handles mOmron.ComError
+    Private Sub mOmron_ComError(ByVal sender As Object, ByVal e As OmronDriver131.Common.PlcComErrorEventArgs) Handles mOmron.ComError
         common.doBalloon("Check Connections.", 3)
     End Sub
-    Private Sub mOmron_DataReceived(ByVal sender As Object, ByVal e As Omron131.Common.PlcComEventArgs) Handles mOmron.DataReceived
+    Private Sub mOmron_DataReceived(ByVal sender As Object, ByVal e As OmronDriver131.Common.PlcComEventArgs) Handles mOmron.DataReceived
         Select Case e.PlcAddress
             Case "D00304"
                 ' Tables.Add("System") in the grid builders fails if that table already exists, so

@@ -1,5 +1,5 @@
 Option Explicit On
-Imports KOSICOMM.Omron
+Imports OmronDriver131.Omron
 Imports Pantheon.IO
 Imports C1.Win.C1Chart
 Imports C1.Win.C1Chart3D

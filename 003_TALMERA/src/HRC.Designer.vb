@@ -30,7 +30,7 @@ Partial Class HRC
         Me.txtHR = New System.Windows.Forms.TextBox()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
-        Me.HostLinkCom1 = New Omron131.Omron.FINSHostLinkCom(Me.components)
+        Me.HostLinkCom1 = New OmronDriver131.Omron.FINSHostLinkCom(Me.components)
         Me.lblMachine = New System.Windows.Forms.Label()
         Me.SuspendLayout()
         '
@@ -168,6 +168,6 @@ Partial Class HRC
     Friend WithEvents txtHR As System.Windows.Forms.TextBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents HostLinkCom1 As Omron131.Omron.FINSHostLinkCom
+    Friend WithEvents HostLinkCom1 As OmronDriver131.Omron.FINSHostLinkCom
     Friend WithEvents lblMachine As System.Windows.Forms.Label
 End Class

@@ -1,5 +1,5 @@
-Imports Omron131.Omron
-Imports Omron131.Common
+Imports OmronDriver131.Omron
+Imports OmronDriver131.Common
 Public Class HRC
     Private Sub HRC_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         lblMachine.Text = DisplayMachineName()

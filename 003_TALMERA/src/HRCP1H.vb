@@ -1,5 +1,5 @@
-Imports Omron131.Common
-Imports Omron131.Omron
+Imports OmronDriver131.Common
+Imports OmronDriver131.Omron
 
 Public Class HRCP1H
     Private WithEvents mOmron As FINSHostLinkCom

@@ -2,8 +2,8 @@ Imports System.Threading
 Imports System.IO.Ports
 Imports PelreLia
 Imports System.Globalization
-Imports OmronDriver.Omron
-Imports OmronDriver.Common
+Imports OmronDriver131.Omron
+Imports OmronDriver131.Common
 
 
 Public Class Home

@@ -1,5 +1,5 @@
 Option Explicit On
-Imports Omron131
+Imports OmronDriver131
 
 Public Class KustWalkerPatternSRCP1L
     Implements CommonData.MachinePatternConnectionTC

@@ -3,7 +3,7 @@ Imports System.Threading
 Imports TALMERA.Jalmeria
 Imports System.IO
 Imports System.ComponentModel
-Imports OmronDriver
+Imports OmronDriver131
 
 ''' <summary>
 ''' Main MDI window. It keeps at most one child form open at a time, held in frmDialog, and every

@@ -1,4 +1,5 @@
 Imports System.Text
+Imports OpenNETCF.IO.Serial
 
 Public Class PLC
     Implements IDisposable
@@ -471,6 +472,7 @@ Public Class PLC
         ' IMPORTANT
         'Create the byte Stream we wish to send
         output = New ASCIIEncoding().GetBytes(s)    ' Convert to Bytes. This is done intentionally
+        mMessage = ""                               ' Drop the previous reply, as Read and Write do
 
         ' ReEnable TimeOut Timer
         mTimeOut.Enabled = True

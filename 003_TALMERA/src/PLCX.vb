@@ -1,4 +1,5 @@
-Imports OmronDriver
+Imports OmronDriver131
+Imports OpenNETCF.IO.Serial
 
 Public Class PLCX
     Implements IDisposable
@@ -386,6 +387,7 @@ Public Class PLCX
         End Select
 
         d = New System.Text.ASCIIEncoding().GetBytes(Ans)
+        mMessage = ""
         mTimeOut.Enabled = True
         mPort.Output = d
     End Sub

@@ -1,5 +1,5 @@
-Imports Omron131.Common
-Imports Omron131.Omron
+Imports OmronDriver131.Common
+Imports OmronDriver131.Omron
 
 Public Class PatternReadWrite
     Private Enum CurrentAction

@@ -1,4 +1,4 @@
-Imports Omron131
+Imports OmronDriver131
 
 Public Class ReadWriteAllPatterns
 
@@ -193,7 +193,7 @@ Public Class ReadWriteAllPatterns
         dt = Nothing
     End Sub
 
-    Private Sub mOmron_DataReceived(sender As Object, e As Omron131.Common.PlcComEventArgs) Handles mOmron.DataReceived
+    Private Sub mOmron_DataReceived(sender As Object, e As OmronDriver131.Common.PlcComEventArgs) Handles mOmron.DataReceived
         Dim DM As String = e.PlcAddress.Remove(0, 1)
 
         Select Case CDbl(DM)

@@ -1,4 +1,4 @@
-Imports Omron131
+Imports OmronDriver131
 Public Class StandardLaneToLane
 
 #Region "vars"
@@ -265,7 +265,7 @@ Public Class StandardLaneToLane
     ''' Only shows a balloon. Nothing here restarts a read or send chain, so after an error the user
     ''' repeats the menu action.
     ''' </summary>
-    Private Sub mOmron_ComError(sender As Object, e As Omron131.Common.PlcComErrorEventArgs) Handles mOmron.ComError
+    Private Sub mOmron_ComError(sender As Object, e As OmronDriver131.Common.PlcComErrorEventArgs) Handles mOmron.ComError
         doBalloon("Check Connections.", 3)
     End Sub
 
@@ -274,7 +274,7 @@ Public Class StandardLaneToLane
     ''' 4 in row order, and right-to-left blocks are reversed first. Every block case assumes both
     ''' tables already exist, which happens when the D00304 reply is handled.
     ''' </summary>
-    Private Sub mOmron_DataReceived(sender As Object, e As Omron131.Common.PlcComEventArgs) Handles mOmron.DataReceived
+    Private Sub mOmron_DataReceived(sender As Object, e As OmronDriver131.Common.PlcComEventArgs) Handles mOmron.DataReceived
 
         Select Case e.PlcAddress
 

@@ -17,7 +17,7 @@ Namespace FarPoint.Win.Spread
         Public ReadOnly Property Sheets As SheetViewCollection
         Public ReadOnly Property TabStrip As New SheetTabStrip
         Public Property AllowColumnMove As Boolean
-        Public Property SelectionBlockOptions As SelectionBlockOptions = SelectionBlockOptions.Cells
+        Public Property SelectionBlockOptions As SelectionBlockOptions
         Public Property TabStripInsertTab As Boolean = True
         Public Property TabStripRatio As Double = 0.5
         Public Property TextTipDelay As Integer = 500
@@ -43,6 +43,19 @@ Namespace FarPoint.Win.Spread
             AddHandler mH.ValueChanged, Sub()
                                             If ActiveSheet IsNot Nothing Then ActiveSheet.LeftColumn = ActiveSheet.FrozenColumnCount + mH.Value : Invalidate()
                                         End Sub
+        End Sub
+
+        Private mRepaintPosted As Boolean
+        ''' <summary>Invalidates the grid, also when a sheet is changed from another thread.</summary>
+        Friend Sub Repaint()
+            If Not IsHandleCreated Then Return
+            If Not InvokeRequired Then Invalidate() : Return
+            If mRepaintPosted Then Return
+            mRepaintPosted = True
+            BeginInvoke(New MethodInvoker(Sub()
+                                              mRepaintPosted = False
+                                              Invalidate()
+                                          End Sub))
         End Sub
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
@@ -118,7 +131,7 @@ Namespace FarPoint.Win.Spread
             Dim s = ActiveSheet
             If s Is Nothing Then Return
             Dim g = Measure()
-            s.TopRow = If(position = VerticalPosition.Top, row, Math.Max(0, row - Math.Max(1, g.Rows.Count) \ If(position = VerticalPosition.Center, 2, 1)))
+            s.TopRow = If(position = VerticalPosition.Top, row, Math.Max(0, row - g.Rows.Count \ 2))
             Invalidate()
         End Sub
 

@@ -251,11 +251,14 @@ Namespace FarPoint.Win.Spread
             End Set
         End Property
         Public Function [Get](index As Integer) As T
-            While Items.Count <= index
-                Items.Add(New T With {.Sheet = Sheet})
-            End While
+            Grow(index + 1)
             Return Items(index)
         End Function
+        Private Sub Grow(n As Integer)
+            While Items.Count < n
+                Items.Add(New T With {.Sheet = Sheet})
+            End While
+        End Sub
         Default Public ReadOnly Property Item(index As Integer) As T
             Get
                 Return [Get](index)
@@ -263,7 +266,7 @@ Namespace FarPoint.Win.Spread
         End Property
         ''' <summary>Inserts count rows or columns before index.</summary>
         Public Sub Add(index As Integer, count As Integer)
-            [Get](index - 1)
+            Grow(index)
             For i = 1 To count
                 Items.Insert(index, New T With {.Sheet = Sheet})
             Next
@@ -439,7 +442,7 @@ Namespace FarPoint.Win.Spread
         End Sub
 
         Friend Sub Touch()
-            If Owner IsNot Nothing Then Owner.Invalidate()
+            If Owner IsNot Nothing Then Owner.Repaint()
         End Sub
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
@@ -521,16 +524,18 @@ Namespace FarPoint.Win.Spread
             End Get
             Set(value As Object)
                 Dim wasBound = IsBound
+                Dim old = TryCast(mList, IBindingList)
+                If old IsNot Nothing Then RemoveHandler old.ListChanged, AddressOf ListChanged
                 mSource = value : GroupModel = Nothing : mList = Nothing
                 If TypeOf value Is DataSet Then value = If(CType(value, DataSet).Tables.Count > 0, CType(value, DataSet).Tables(0), Nothing)
                 If value Is Nothing Then
                     If wasBound Then Rows.mCount = 0
                     Touch() : Return
                 End If
-                mList = ListBindingHelper.GetList(value)
+                mList = If(TypeOf value Is DataTable, New DataView(CType(value, DataTable)), ListBindingHelper.GetList(value))
                 mProps = ListBindingHelper.GetListItemProperties(mList)
                 Dim bl = TryCast(mList, IBindingList)
-                If bl IsNot Nothing Then AddHandler bl.ListChanged, Sub() Touch()
+                If bl IsNot Nothing Then AddHandler bl.ListChanged, AddressOf ListChanged
                 Columns.Count = mProps.Count
                 For i = 0 To mProps.Count - 1
                     Columns(i).DataField = mProps(i).Name
@@ -543,6 +548,10 @@ Namespace FarPoint.Win.Spread
                 Touch()
             End Set
         End Property
+
+        Private Sub ListChanged(sender As Object, e As ListChangedEventArgs)
+            Touch()
+        End Sub
 
         Private Function BoundField(column As Integer) As PropertyDescriptor
             If mList Is Nothing Then Return Nothing
@@ -709,7 +718,7 @@ Namespace FarPoint.Win.Spread
                 s.Owner = mOwner
                 Add(s)
             Next
-            mOwner.Invalidate()
+            mOwner.Repaint()
         End Sub
     End Class
 End Namespace

@@ -78,7 +78,7 @@ Namespace FarPoint.Win.Spread
 
         ''' <summary>Writes the sheets as a SpreadsheetML 2003 workbook; with SaveCustomColumnHeaders the column labels come first.</summary>
         Public Sub SaveExcel(fileName As String, flags As ExcelSaveFlags)
-            Dim book As New XElement(SS + "Workbook", New XAttribute("xmlns", SS.NamespaceName), New XAttribute(XNamespace.Xmlns + "ss", SS.NamespaceName))
+            Dim book As New XElement(SS + "Workbook", New XAttribute(XNamespace.Xmlns + "ss", SS.NamespaceName))
             For Each s In Sheets
                 Dim table As New XElement(SS + "Table")
                 For c = 0 To s.ColumnCount - 1

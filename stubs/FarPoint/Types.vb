@@ -118,18 +118,14 @@ Namespace FarPoint.Win.Spread
         Bottom
     End Enum
     Public Enum SelectionBlockOptions
-        None = 0
-        Cells = 1
+        None
     End Enum
     Public Enum VerticalPosition
         Top
         Center
-        Bottom
     End Enum
     Public Enum TabStripButtonPolicy
         ShowAsNeeded
-        Always
-        Never
     End Enum
 
     ''' <summary>The look of a sheet: colours applied to the sheet's styles when the skin is set.</summary>
@@ -267,13 +263,11 @@ Namespace FarPoint.Win.Spread.Model
     End Enum
     Public Enum SelectionPolicy
         [Single]
-        Range
         MultiRange
     End Enum
     Public Enum SelectionUnit
         Cell
         Row
-        Column
     End Enum
 
     ''' <summary>A block of cells; Row or Column -1 means every row or column.</summary>

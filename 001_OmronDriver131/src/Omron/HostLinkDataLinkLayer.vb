@@ -234,7 +234,7 @@ Class HostLinkDataLinkLayer
                 ' The bytes "F" and "A" at offsets 3 and 4 mark an FA frame. Its payload is ASCII
                 ' hex pairs starting at offset 7, each pair decoding to one byte.
                 If ReceivedDataPacket(3) = &H46 And ReceivedDataPacket(4) = &H41 Then     'We have an FA format error message
-                    Dim bytearray(CInt((TerminatorPosition - 9) / 2)) As Byte
+                    Dim bytearray(CInt((TerminatorPosition - 9) / 2) - 1) As Byte
                     Dim i As Integer
                     While i < bytearray.Length
                         Try
@@ -364,6 +364,7 @@ Class HostLinkDataLinkLayer
             End SyncLock
 
         End If
+        Return 0
     End Function
 
     ''' <summary>
@@ -371,7 +372,7 @@ Class HostLinkDataLinkLayer
     ''' </summary>
     Public Function SendFinsFrame(ff As FINSFrame) As Integer
         Dim hlf As New HostLinkFrame(m_UnitNumber, "FA", ff.GetByteStream)
-        SendData(hlf.GetByteStream)
+        Return SendData(hlf.GetByteStream)
     End Function
     Private Sub SendQueProcessor()
         ThreadStarted = True
@@ -381,6 +382,7 @@ Class HostLinkDataLinkLayer
                 i = OpenCom()
             Catch ex As Exception
                 RaiseEvent ComError(Me, New PlcComErrorEventArgs(0, ex.Message, -1))
+                ThreadStarted = False
                 Exit Sub
             End Try
             If Not i = 0 Then

@@ -44,7 +44,7 @@ Public MustInherit Class OmronComComponent
 
     Private WithEvents Link As HostLinkDataLinkLayer
     Private Broken As Boolean
-    Private Disposed As Boolean
+    Private IsDisposed As Boolean
     Private InFlight As Request
     Private ReadOnly Waiting As New Queue(Of Request)
     Private ReadOnly Gate As New Object
@@ -191,7 +191,7 @@ Public MustInherit Class OmronComComponent
     Friend MustOverride Sub Decode(r As Request, raw() As Byte, values As List(Of String))
 
     Private Function Submit(address As OmronPlcAddress, values() As String, poll As Subscription) As Request
-        If Disposed Then Throw New ObjectDisposedException(Me.GetType.Name)
+        If IsDisposed Then Throw New ObjectDisposedException(Me.GetType.Name)
         Dim r As New Request With {.Address = address, .IsWrite = values IsNot Nothing, .Poll = poll, .Sync = Not AsyncMode AndAlso poll Is Nothing}
         Dim words() As Integer = Nothing
         If values IsNot Nothing Then words = values.Take(address.NumberOfElements).Select(Function(v) ToWord(v, address)).ToArray
@@ -229,7 +229,7 @@ Public MustInherit Class OmronComComponent
         Dim l As HostLinkDataLinkLayer
         Dim old As HostLinkDataLinkLayer = Nothing
         SyncLock Gate
-            If Disposed OrElse InFlight IsNot Nothing OrElse Waiting.Count = 0 Then Return
+            If IsDisposed OrElse InFlight IsNot Nothing OrElse Waiting.Count = 0 Then Return
             r = Waiting.Dequeue
             InFlight = r
             If Broken Then old = Link : Link = Nothing : Broken = False
@@ -364,11 +364,11 @@ Public MustInherit Class OmronComComponent
 
     ''' <summary>Closes the port and stops the sender thread; waiting synchronous calls fail.</summary>
     Protected Overrides Sub Dispose(disposing As Boolean)
-        If disposing AndAlso Not Disposed Then
+        If disposing AndAlso Not IsDisposed Then
             Dim old As HostLinkDataLinkLayer
             Dim left As New List(Of Request)
             SyncLock Gate
-                Disposed = True
+                IsDisposed = True
                 old = Link
                 Link = Nothing
                 If InFlight IsNot Nothing Then left.Add(InFlight)

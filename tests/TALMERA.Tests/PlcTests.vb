@@ -1,0 +1,69 @@
+Imports System.Threading
+Imports PlcSimulator
+Imports Xunit
+
+''' <summary>The program's PLC class against the PLC stand-in, hosted here on a free port.</summary>
+Public Class PlcTests
+    Implements IDisposable
+
+    Private ReadOnly mServer As New PlcServer(0)
+    Private ReadOnly mPlc As PLC
+
+    Public Sub New()
+        mServer.Start()
+        ' The Port stand-in reaches COMn at OPENNETCF_SERIAL_BASEPORT + n.
+        Environment.SetEnvironmentVariable("OPENNETCF_SERIAL_BASEPORT", (mServer.Ports(0) - 1).ToString())
+        mPlc = New PLC(1, 4000)
+        mPlc.Open()
+    End Sub
+
+    Private Function ReadDM100() As Integer()
+        Dim values As Integer() = Nothing
+        Dim done As New ManualResetEventSlim
+        AddHandler mPlc.ReadDone, Sub(type, initial, message, v, bcd, text)
+                                      values = v
+                                      done.Set()
+                                  End Sub
+        mPlc.Read(PLC.MemoryType.DM, "100", 5)
+        Assert.True(done.Wait(5000))
+        Return values
+    End Function
+
+    <Fact>
+    Public Sub ReadReturnsWhatWriteStored()
+        Dim written As New ManualResetEventSlim
+        AddHandler mPlc.AfterWriteDone, Sub(type, initial) written.Set()
+        mPlc.Write(PLC.MemoryType.DM, "100", {12, 3456, 0, 9999, 7})
+        Assert.True(written.Wait(5000))
+        Assert.Equal({12, 3456, 0, 9999, 7}, ReadDM100())
+    End Sub
+
+    <Fact>
+    Public Sub ReadWriteClockReadsTheStandInsClock()
+        ReadDM100()
+        mServer.Clock = New DateTime(2024, 3, 5, 9, 7, 4)
+        Dim message As String = Nothing
+        Dim done As New ManualResetEventSlim
+        AddHandler mPlc.ReadDone, Sub(type, initial, m, v, bcd, text)
+                                      message = m
+                                      done.Set()
+                                  End Sub
+        mPlc.ReadWriteClock(0, "")
+        Assert.True(done.Wait(5000))
+        ' Host Link and FINS headers, command 0701, end code 0000, then year to minute in BCD.
+        Assert.Equal("07010000" & "2403050907", message.Substring(27, 18))
+    End Sub
+
+    <Theory>
+    <InlineData("@00RD01000005", "@00RD13")>
+    <InlineData("@00FA0800002000000000000000701", "@00FA13")>
+    Public Sub FrameWithBadCheckSequenceGetsEndCode13(frame As String, expected As String)
+        Dim badFcs = (Convert.ToInt32(PlcServer.Fcs(frame), 16) Xor 1).ToString("X2")
+        Assert.StartsWith(expected, mServer.Answer(frame & badFcs & "*"))
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        mPlc.Dispose()
+        mServer.Stop()
+    End Sub
+End Class
