@@ -119,12 +119,20 @@ Public Class CenterInfo
             End Try
         Next
     End Sub
+    ''' <summary>
+    ''' Shows the chosen picture at once; OK or Apply keeps its path in My.Settings.CustomLogo.
+    ''' </summary>
     Private Sub cmdLoadLogo_Click(sender As Object, e As EventArgs) Handles cmdLoadLogo.Click
-
+        Dim dlg As New OpenFileDialog
+        dlg.Filter = "Images|*.bmp;*.gif;*.jpg;*.jpeg;*.png|All Files|*.*"
+        If dlg.ShowDialog() = DialogResult.OK Then
+            strCustomLogo = dlg.FileName
+            loadCustomLogo()
+        End If
     End Sub
 
     Private Sub cmdRemoveCustomLogo_Click(sender As Object, e As EventArgs) Handles cmdRemoveCustomLogo.Click
-
+        loadOriginalLogo()
     End Sub
 
     ''' <summary>
@@ -171,10 +179,10 @@ Public Class CenterInfo
     Private Sub CenterInfo_Load(sender As Object, e As EventArgs) Handles Me.Load
 
         Dim M As MachineAndModel = My.Settings.MT
-        Dim CurrentMachine As Machine = Jalmeria.Machines.GetMachine(My.Settings.MT)
+        machine = Jalmeria.Machines.GetMachine(My.Settings.MT)
         ' Only the listed 32-lane models turn the button on. Other Walker models keep the
         ' visibility set in the form resources.
-        Select Case CurrentMachine
+        Select Case machine
             Case Machine.Walker, Machine.Walker_32
                 If M = MachineAndModel.WalkerM32L _
                     OrElse M = MachineAndModel.Walker_32NE _

@@ -38,6 +38,10 @@ Public Class CompareTapes
 
     Private TapesToCompareCount As Integer = 0
     Private TapesToCompareDistance As New ArrayList
+    ''' <summary>
+    ''' A pattern's tape file (the designers' Tape Graphs), charted as the pattern when the form loads.
+    ''' </summary>
+    Public TapePath As String = ""
 
     Delegate Sub DataGridSetter(ByVal SpreadGrid As FarPoint.Win.Spread.FpSpread, ByVal dt As System.Data.DataTable)
 
@@ -280,7 +284,16 @@ CloseMDB:
         End Try
     End Function
 
+    ''' <summary>
+    ''' Row r of the pattern tape appended after the user's tapes tells its unit: a centre reading
+    ''' (column 29) above the 250 a units tape reaches, the test TestDistance uses, means nanoliters.
+    ''' The flags and the chart scale (0 to 4000 for nanoliters, 0 to 140 for units) follow it.
+    ''' </summary>
     Private Sub SetToNanoliters(ByVal r As Integer)
+        If TapesToCompareCount + r >= grd.Sheets(0).RowCount Then Exit Sub
+        mUnitVal = CDbl(grd.Sheets(0).Cells(TapesToCompareCount + r, 29).Value) <= 250
+        mCalTape = Not mUnitVal
+        ChangeScale(If(mUnitVal, 140, 4000))
     End Sub
 
     Private Sub ConvertUnits()
@@ -420,7 +433,14 @@ CloseMDB:
         grd.Sheets(0).Rows.Remove(0, grd.Sheets(0).RowCount)
     End Sub
 
+    ''' <summary>
+    ''' Sets the Y axis of both comparison charts to run from 0 to ScaleMax.
+    ''' </summary>
     Private Sub ChangeScale(ByVal ScaleMax As Integer)
+        For Each c As C1.Win.C1Chart.C1Chart In {CompareChart, CompareChartJalmeria}
+            c.ChartArea.AxisY.Min = 0
+            c.ChartArea.AxisY.Max = ScaleMax
+        Next
     End Sub
 
     Private Sub AnalyzeTapes()
@@ -906,6 +926,15 @@ CloseMDB:
             ClearChart(c)
         Next
 
+        If TapePath <> "" AndAlso OpenXMLFile(TapePath) Then
+            For i As Integer = 0 To grd.Sheets(0).Rows.Count - 1
+                If Not TapesToCompareDistance.Contains(grd.Sheets(0).GetText(i, 7)) Then TapesToCompareDistance.Add(grd.Sheets(0).GetText(i, 7))
+            Next
+            ChartJalmeria(grd, CompareChartJalmeria)
+            ' The user's own tapes, opened next, start a new table and distance list.
+            TapesToCompareDistance.Clear()
+            dtTapeTable = Nothing
+        End If
     End Sub
 
 

@@ -220,7 +220,10 @@ Partial Public Class Designer
 
     End Sub
     Private Sub mnuTapeGraphs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTapeGraphs.Click
-
+        ' Enabled only while tapePathandName names the open pattern's tape file.
+        Dim frm As New CompareTapes
+        frm.TapePath = tapePathandName
+        frm.ShowDialog()
     End Sub
     Private Sub mnuSavePattern_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSavePattern.Click
         SavePattern()
@@ -446,7 +449,7 @@ Partial Public Class Designer
         ' The date is stored as text in the short format of the current culture.
         AddDownloadedPattern(DownloadSlot, txtName.Text, System.DateTime.Today.ToShortDateString)
     End Sub
-    Private Sub txtNotes_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtNotes_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtNotes.KeyPress
         If Asc(e.KeyChar) = 13 Or Asc(e.KeyChar) = 10 Then
             e.Handled = True
         End If

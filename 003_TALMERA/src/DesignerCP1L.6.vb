@@ -398,7 +398,10 @@ Partial Public Class DesignerCP1L
         End With
     End Sub
     Private Sub mnuTapeGraphs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTapeGraphs.Click
-
+        ' Enabled only while tapePathandName names the open pattern's tape file.
+        Dim frm As New CompareTapes
+        frm.TapePath = tapePathandName
+        frm.ShowDialog()
     End Sub
     Private Sub mnuSavePattern_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSavePattern.Click
         SavePattern()

@@ -28,7 +28,7 @@ Partial Public Class DesignerCP1L
         AddDownloadedPattern(DownloadSlot, txtName.Text, Date.Today.ToShortDateString)
 
     End Sub
-    Private Sub txtNotes_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtNotes_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtNotes.KeyPress
         ' Enter arrives as CR and Ctrl+Enter as LF. Marking both as handled keeps line breaks out
         ' of the notes.
         If Asc(e.KeyChar) = Keys.Enter Or Asc(e.KeyChar) = Keys.LineFeed Then

@@ -88,14 +88,13 @@ Partial Public Class DesignerCP1L
     Private mWait As Threading.Thread
     Private mMessage As String
 
-    Private oExcel As SkySof.Excel
+    Private oExcel As New SkySof.Excel
     Dim WhatLoadScreen As Integer
 
 #End Region
 
     ''' <summary>
-    ''' This is a public delegate field, so any caller can replace or clear it. Invoking it while it
-    ''' is Nothing throws a NullReferenceException.
+    ''' This is a public delegate field, so any caller can replace or clear it.
     ''' </summary>
-    Public FillDataGrid As delFillIntialSettingsGrid
+    Public FillDataGrid As New delFillIntialSettingsGrid(AddressOf FillIntialSettingsGrid)
 End Class

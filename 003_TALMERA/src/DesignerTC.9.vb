@@ -361,7 +361,7 @@ Partial Public Class DesignerTC
 
 #End Region
 
-    Private Sub txtNotes_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtNotes_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtNotes.KeyPress
         If Asc(e.KeyChar) = 13 Or Asc(e.KeyChar) = 10 Then
             e.Handled = True
         End If
@@ -537,6 +537,10 @@ Partial Public Class DesignerTC
         x.ShowDialog()
     End Sub
     Private Sub mnuTapeGraphs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTapeGraphs.Click
+        ' Enabled only while tapePathandName names the open pattern's tape file.
+        Dim frm As New CompareTapes
+        frm.TapePath = tapePathandName
+        frm.ShowDialog()
     End Sub
     Private Sub mnuExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExcel.Click
         Dim strBrush As String = ""

@@ -45,6 +45,10 @@ Public Class EmailPattern
 
 
     Private mPatternPath As String
+    ''' <summary>
+    ''' A second file sent with the first (SendEmail's program file); Nothing for a pattern.
+    ''' </summary>
+    Protected mSecondFilePath As String
 
     Public Sub New(PatternPath As String)
 
@@ -105,6 +109,7 @@ Public Class EmailPattern
 
         'FilePath is the full path of the file that we are going to send
         oMail.AddAttachment(FilePath)
+        If mSecondFilePath IsNot Nothing Then oMail.AddAttachment(mSecondFilePath)
 
 
         ' The prefix is always added, so an empty subject still sends "DO NOT REPLY ".

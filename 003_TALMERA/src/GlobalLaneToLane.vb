@@ -332,8 +332,20 @@ Public Class GlobalLaneToLane
         MdiMain.OpenForm.Invoke(New Home)
     End Sub
 
+    ''' <summary>
+    ''' Selects step 7, this form's only step, as StandardLaneToLane does: only once a read or an
+    ''' open has enabled the chosen direction's grid.
+    ''' </summary>
     Private Sub lblStep7_Click(sender As Object, e As EventArgs) Handles lblStep7.Click
-
+        common.PlayBeep()
+        If (btnLeftToRight.BackColor = Color.Yellow AndAlso grdLeftToRight.Enabled) OrElse (btnRightToLeft.BackColor = Color.Yellow AndAlso grdRightToLeft.Enabled) Then
+            lblStep7.BackColor = Color.Yellow
+            lblStep7Value.BackColor = Color.Yellow
+            btnMinus1_111.Enabled = True
+            btnMinus10_111.Enabled = True
+            btnPlus1_111.Enabled = True
+            btnPlus10_111.Enabled = True
+        End If
     End Sub
     ''' <summary>
     ''' Any failure here, such as a non-numeric value, an empty value cell or a lane label without

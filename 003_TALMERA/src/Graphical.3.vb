@@ -6,6 +6,19 @@ Partial Public Class Graphical
 
 #Region " Windows Form Designer generated code "
 
+    ''' <summary>
+    ''' PatternName is a file of the PreLoaded folder, without ".bru", opened when the form loads.
+    ''' The drawing, calculation and undo arrays get their fixed sizes here.
+    ''' </summary>
+    Public Sub New(ByVal PatternName As String)
+        InitializeComponent()
+        mPreloadPattern = PatternName
+        mStack = New Stack
+        ReDim Patterns(1499), points(3), AreaPoints(3), BuffPoints(3), mClickCount(7)
+        ReDim SpeedPerLoad(30), LeftLoadScreenBoard(30), RightLoadScreenBoard(30), LeftLoad(30), RightLoad(30), NumLoads(30), Speed(30), Distance(30)
+        ReDim LeftLoadsPerBoard(30), RightLoadsPerBoard(30), LoadsPerBoard(30)
+    End Sub
+
 #End Region
 
     Private Sub cboPreLoadedFolder_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboPreLoadedFolder.SelectedIndexChanged

@@ -219,7 +219,7 @@ Partial Public Class GraphsC
       DoPaint()
     End If
   End Sub
-  Private Sub FpLane_TextTipFetch(ByVal sender As Object, ByVal e As FarPoint.Win.Spread.TextTipFetchEventArgs)
+  Private Sub FpLane_TextTipFetch(ByVal sender As Object, ByVal e As FarPoint.Win.Spread.TextTipFetchEventArgs) Handles FpLane.TextTipFetch
     If e.Row = 60 Then
       e.TipText = ml_string(951, "Foul Line")
     ElseIf FpLane.ActiveSheet.Cells(e.Row, e.Column).BackColor.Equals(lblForward.BackColor) Then

@@ -171,7 +171,7 @@ Partial Public Class GraphsCMicsPerLoad
 
     End Sub
 
-    Private Sub FpLane_TextTipFetch(sender As Object, e As TextTipFetchEventArgs)
+    Private Sub FpLane_TextTipFetch(sender As Object, e As TextTipFetchEventArgs) Handles FpLane.TextTipFetch
 
         ' Row 60 is the foul line. Other rows show 60 − row feet and column + 1 as the board, so
         ' row 45, column 9 reads board 10 at 15 feet.

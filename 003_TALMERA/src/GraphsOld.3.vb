@@ -551,7 +551,7 @@ Partial Public Class GraphsOld
         End If
     End Function
 
-    Private Sub BtnRight90_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub BtnRight90_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BtnRight90.Click
         Lane3D.ChartArea.View.RotationX = 90
         Lane3D.ChartArea.View.RotationY = 0
         Lane3D.ChartArea.View.RotationZ = -90

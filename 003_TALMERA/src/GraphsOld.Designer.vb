@@ -841,6 +841,7 @@ Partial Class GraphsOld
         InitializeComponentPart3()
         InitializeComponentPart4()
         InitializeComponentPart5()
+        InitializeComponentPart6()
     End Sub
 
 End Class

@@ -51,6 +51,7 @@ Public Class KustPatternSRCP1L
         mPLC = New PLCTC(commPort)
         mAction = CurrentAction.None
         mModel = model
+        mOldMath = (Jalmeria.Machines.GetMathType(model) = MathType.Old_Math)
     End Sub
     Public Property PLC As PLCTC Implements CommonData.MachinePatternConnectionTC.PLC
         Get

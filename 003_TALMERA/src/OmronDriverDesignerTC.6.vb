@@ -427,7 +427,7 @@ Partial Public Class OmronDriverDesignerTC
         MessageBoxEx.Show(msg, "", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, fMessageBox.enuLanguage.English, 5, "")
     End Sub
 
-    Private Sub txtNotes_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtNotes_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtNotes.KeyPress
 
 
         If Asc(e.KeyChar) = 13 Or Asc(e.KeyChar) = 10 Then

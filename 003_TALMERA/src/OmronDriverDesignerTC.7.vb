@@ -1,10 +1,11 @@
 Partial Public Class OmronDriverDesignerTC
     Inherits System.Windows.Forms.Form
 
-    'place in each designer
-
     Private Sub mnuTapeGraphs_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuTapeGraphs.Click
-
+        ' Enabled only while tapePathandName names the open pattern's tape file.
+        Dim frm As New CompareTapes
+        frm.TapePath = tapePathandName
+        frm.ShowDialog()
     End Sub
 
     Private Sub mnuExcel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuExcel.Click

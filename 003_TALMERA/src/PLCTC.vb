@@ -124,8 +124,13 @@ Public Class PLCTC
         Return True
     End Function
 
+    ''' <summary>
+    ''' Sends a lone "@" and forgets any pending request, so IsBusy becomes False.
+    ''' </summary>
     Public Sub Clear()
-
+        mAction = CurrentAction.None
+        mMessage = ""
+        SerialPort.Write("@")
     End Sub
     Public Function LoadMemories(ByVal filePath As String) As Boolean
         Dim x As Integer
@@ -153,7 +158,12 @@ Public Class PLCTC
 
     End Function
 
+    ''' <summary>
+    ''' Writes each value as its four hex digits (BCDtoHex), as PLC.WriteBCD does, in the frame of
+    ''' WriteStringInHex: 1000 goes out as "03E8".
+    ''' </summary>
     Public Sub WriteBCD(ByVal type As MemoryType, ByVal Initial As String, ByVal BCDValues As Integer())
+        WriteStringInHex(type, Initial, BCDValues.Length, Array.ConvertAll(BCDValues, New Converter(Of Integer, String)(AddressOf BCDtoHex)))
     End Sub
 
     Public Sub Write(ByVal type As MemoryType, ByVal Initial As String, ByVal Length As Integer, ByVal Values As Integer())
@@ -454,6 +464,23 @@ Public Class PLCTC
             For t = 0 To returnSplit.Length - 1
                 thoughtware += returnSplit(t)
             Next
+            common.mThoughtwareMatched = ThoughtwareMatches(thoughtware)
+
+            Thread.Sleep(200)  ' Needed to allow thoughtware to be completed
+            Application.DoEvents()
+            mReadingThoughtware = False
+            Return common.mThoughtwareMatched
+        Catch ex As Exception
+            mReadingThoughtware = False
+            common.doBalloon("No connection check port.", 5)
+        End Try
+        Return common.mThoughtwareMatched
+    End Function
+
+    ''' <summary>
+    ''' True when the version read from the machine belongs to the model in MT.
+    ''' </summary>
+    Friend Function ThoughtwareMatches(ByVal thoughtware As String) As Boolean
             ' And binds tighter than Or in VB, so each line is one model-and-version pair.
             ' Versions must match exactly, including the trailing space in six-character strings
             ' such as "M 2.8 ".
@@ -514,22 +541,15 @@ mModel = MachineAndModel.WalkerM33A And thoughtware = "M 3.3A" _
 Or
 mModel = MachineAndModel.IONM33A And thoughtware = "M 3.3A" Then
 
-                common.mThoughtwareMatched = True
-            Else
-                common.mThoughtwareMatched = False
+                Return True
             End If
-
-            Thread.Sleep(200)  ' Needed to allow thoughtware to be completed
-            Application.DoEvents()
-            mReadingThoughtware = False
-            Return common.mThoughtwareMatched
-        Catch ex As Exception
-            mReadingThoughtware = False
-            common.doBalloon("No connection check port.", 5)
-        End Try
-        Return common.mThoughtwareMatched
+            Return False
     End Function
-    Private Sub ReadThoughtware2(ByVal type As MemoryType, ByVal Initial As String, ByVal length As Integer)
+    ''' <summary>
+    ''' Asynchronous version check: the reply ends the action and raises ThoughtwareReadDone, with
+    ''' common.mThoughtwareMatched set by ThoughtwareMatches; no reply gives ReadError.
+    ''' </summary>
+    Public Sub ReadThoughtware2(ByVal type As MemoryType, ByVal Initial As String, ByVal length As Integer)
         Dim hexInit As String = Hex(Initial)
         Dim hexLen As String = Hex(length)
         Dim vBCC As String = ""
@@ -955,6 +975,11 @@ mModel = MachineAndModel.IONM33A And thoughtware = "M 3.3A" Then
             Case CurrentAction.Writing
                 'Main Reason We get data is to acknowledge the write
                 ProcessWriting(CurrentMessage)
+            Case CurrentAction.ReadingThoughtware
+                mTimeOut.Enabled = False
+                mAction = CurrentAction.None
+                common.mThoughtwareMatched = ThoughtwareMatches(String.Join("", HextoChar(CurrentMessage)))
+                RaiseEvent ThoughtwareReadDone(mCType, mInitial, CurrentMessage, HexToValues(CurrentMessage), HextoChar(CurrentMessage))
         End Select
         Try
             ' Anything after the first terminator is thrown away, so one DataReceived handles at
@@ -971,9 +996,8 @@ mModel = MachineAndModel.IONM33A And thoughtware = "M 3.3A" Then
     'we need to signal the error and recover from the state the we are in.
     Private Sub mTimeOut_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles mTimeOut.Tick
         mTimeOut.Enabled = False
-        ' Only Reading and Writing are reset here; ReadingThoughtware is left as it is.
         Select Case mAction
-            Case CurrentAction.Reading
+            Case CurrentAction.Reading, CurrentAction.ReadingThoughtware
                 mAction = CurrentAction.None
                 mMessage = ""
                 RaiseEvent ReadError(mCType, mInitial)

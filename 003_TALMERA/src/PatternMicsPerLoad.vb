@@ -131,6 +131,10 @@ Public Class PatternMicsPerLoad
         ' Each line collection gets this pattern as its owner, and its events are handled below.
         mForward = New PatternLoadScreensMicsPerLoad(Direction.Forward, Me, common.Lang)
         mReverse = New PatternLoadScreensMicsPerLoad(Direction.Reverse, Me, common.Lang)
+        ' As Jalmeria.Pattern: machine, model and math type come from the MT setting.
+        mMachine = Machines.GetMachine(CInt(My.Settings.MT))
+        mModel = CType(My.Settings.MT, MachineAndModel)
+        mMathType = Machines.GetMathType(CInt(My.Settings.MT))
     End Sub
 
 #End Region

@@ -44,7 +44,7 @@ Public Class SevenDayPlanner
     ''' A failed Open only shows a balloon. mPLC is left created but not open, and later reads and
     ''' writes go to it unchanged.
     ''' </summary>
-    Friend Sub LoadPLC()
+    Friend Overridable Sub LoadPLC()
 
         mPLC = Nothing
         mPLC = New PLCTC(PortNumber)
@@ -148,15 +148,15 @@ Public Class SevenDayPlanner
         ' post into ds. ds is set back to Nothing after each finished read.
         Data()
 
-        mPLC.Read(PLCTC.MemoryType.DM, "0304", 1)
+        ReadDM("0304", 1)
 
 
     End Sub
-    Private Sub mPLC_AfterReadDone(ByVal type As PLCTC.MemoryType, ByVal Initial As String) Handles mPLC.AfterReadDone
+    Protected Sub mPLC_AfterReadDone(ByVal type As PLCTC.MemoryType, ByVal Initial As String) Handles mPLC.AfterReadDone
 
         ' Initial is compared as a converted string, so the case labels below must stay in step
-        ' with the addresses passed to mPLC.Read.
-        Initial = HexToInteger(Initial).ToString
+        ' with the addresses passed to ReadDM.
+        Initial = DMAddress(Initial)
 
         ' LaneCountMatches is set in mPLC_ReadDone for address 304. This check relies on that
         ' handler having run for the current read. On a mismatch the chain stops here, so no day
@@ -175,9 +175,9 @@ Public Class SevenDayPlanner
             Case 0
                 Select Case Initial
                     Case "304"
-                        mPLC.Read(PLCTC.MemoryType.DM, "1251", 6)
+                        ReadDM("1251", 6)
                     Case "1251"
-                        mPLC.Read(PLCTC.MemoryType.DM, "1061", 12)
+                        ReadDM("1061", 12)
                     Case Else
                         doBalloon(ml_string(841, "Read Successful"), 4)
                         SetButtonStates(cmdSend, True)
@@ -188,9 +188,9 @@ Public Class SevenDayPlanner
             Case 1
                 Select Case Initial
                     Case "304"
-                        mPLC.Read(PLCTC.MemoryType.DM, "1257", 6)
+                        ReadDM("1257", 6)
                     Case "1257"
-                        mPLC.Read(PLCTC.MemoryType.DM, "1073", 12)
+                        ReadDM("1073", 12)
                     Case Else
                         doBalloon(ml_string(841, "Read Successful"), 4)
                         SetButtonStates(cmdSend, True)
@@ -199,9 +199,9 @@ Public Class SevenDayPlanner
             Case 2
                 Select Case Initial
                     Case "304"
-                        mPLC.Read(PLCTC.MemoryType.DM, "1263", 6)
+                        ReadDM("1263", 6)
                     Case "1263"
-                        mPLC.Read(PLCTC.MemoryType.DM, "1085", 12)
+                        ReadDM("1085", 12)
                     Case Else
                         doBalloon(ml_string(841, "Read Successful"), 4)
                         SetButtonStates(cmdSend, True)
@@ -210,9 +210,9 @@ Public Class SevenDayPlanner
             Case 3
                 Select Case Initial
                     Case "304"
-                        mPLC.Read(PLCTC.MemoryType.DM, "1269", 6)
+                        ReadDM("1269", 6)
                     Case "1269"
-                        mPLC.Read(PLCTC.MemoryType.DM, "1097", 12)
+                        ReadDM("1097", 12)
                     Case Else
                         doBalloon(ml_string(841, "Read Successful"), 4)
                         SetButtonStates(cmdSend, True)
@@ -221,9 +221,9 @@ Public Class SevenDayPlanner
             Case 4
                 Select Case Initial
                     Case "304"
-                        mPLC.Read(PLCTC.MemoryType.DM, "1275", 6)
+                        ReadDM("1275", 6)
                     Case "1275"
-                        mPLC.Read(PLCTC.MemoryType.DM, "1109", 12)
+                        ReadDM("1109", 12)
                     Case Else
                         doBalloon(ml_string(841, "Read Successful"), 4)
                         SetButtonStates(cmdSend, True)
@@ -232,9 +232,9 @@ Public Class SevenDayPlanner
             Case 5
                 Select Case Initial
                     Case "304"
-                        mPLC.Read(PLCTC.MemoryType.DM, "1281", 6)
+                        ReadDM("1281", 6)
                     Case "1281"
-                        mPLC.Read(PLCTC.MemoryType.DM, "1121", 12)
+                        ReadDM("1121", 12)
                     Case Else
                         doBalloon(ml_string(841, "Read Successful"), 4)
                         SetButtonStates(cmdSend, True)
@@ -243,9 +243,9 @@ Public Class SevenDayPlanner
             Case 6
                 Select Case Initial
                     Case "304"
-                        mPLC.Read(PLCTC.MemoryType.DM, "1287", 6)
+                        ReadDM("1287", 6)
                     Case "1287"
-                        mPLC.Read(PLCTC.MemoryType.DM, "1133", 12)
+                        ReadDM("1133", 12)
                     Case Else
                         doBalloon(ml_string(841, "Read Successful"), 4)
                         SetButtonStates(cmdSend, True)
@@ -258,9 +258,9 @@ Public Class SevenDayPlanner
     ''' Posts the data of each finished read. The programs must arrive before the lane block,
     ''' because ReadAndPostPrograms creates the six rows that ReadAndPostStartEndLanes fills in.
     ''' </summary>
-    Private Sub mPLC_ReadDone(ByVal type As PLCTC.MemoryType, ByVal Initial As String, ByVal message As String, ByVal values() As Integer, ByVal stringValue() As String) Handles mPLC.ReadDone
+    Protected Sub mPLC_ReadDone(ByVal type As PLCTC.MemoryType, ByVal Initial As String, ByVal message As String, ByVal values() As Integer, ByVal stringValue() As String) Handles mPLC.ReadDone
 
-        Initial = HexToInteger(Initial).ToString
+        Initial = DMAddress(Initial)
         Select Case mDay
 
             Case 0
@@ -467,7 +467,6 @@ Public Class SevenDayPlanner
 
     End Sub
     Private Delegate Sub delSetGridDatasource()
-    Private Delegate Sub delegateWriteDMBlock(ByVal type As PLCTC.MemoryType, ByVal Initial As String, ByVal Length As Integer, ByVal Values() As Integer)
     ''' <summary>
     ''' Builds six rows in a fixed order: AM1 to AM3 take values(0) to values(2), and PM1 to PM3
     ''' take values(3) to values(5). The start 1 and end 4 are placeholders that the lane block read
@@ -503,7 +502,7 @@ Public Class SevenDayPlanner
         End Try
 
     End Sub
-    Private Sub ClosePLC()
+    Protected Overridable Sub ClosePLC()
         Try
             mPLC.Close()
             mPLC.Dispose()
@@ -512,6 +511,20 @@ Public Class SevenDayPlanner
 
         End Try
 
+    End Sub
+    ''' <summary>
+    ''' Every DM block goes through ReadDM and WriteDM, and every reported start address through
+    ''' DMAddress, so SevenDayCP1L and frm7DayPlanner can run this planner over their PLC classes.
+    ''' PLCTC reports a TC machine's address in hex: "0130" is DM 304.
+    ''' </summary>
+    Protected Overridable Function DMAddress(ByVal Initial As String) As String
+        Return HexToInteger(Initial).ToString
+    End Function
+    Protected Overridable Sub ReadDM(ByVal Initial As String, ByVal Length As Integer)
+        mPLC.Read(PLCTC.MemoryType.DM, Initial, Length)
+    End Sub
+    Protected Overridable Sub WriteDM(ByVal Initial As String, ByVal Length As Integer, ByVal Values() As Integer)
+        mPLC.Write(PLCTC.MemoryType.DM, Initial, Length, Values)
     End Sub
     Private Sub frmAutoPS_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
 
@@ -741,19 +754,19 @@ Public Class SevenDayPlanner
         Select Case cboWeekdays.SelectedIndex
 
             Case 0
-                mPLC.Write(PLCTC.MemoryType.DM, "1251", 6, arrPrograms)
+                WriteDM("1251", 6, arrPrograms)
             Case 1
-                mPLC.Write(PLCTC.MemoryType.DM, "1257", 6, arrPrograms)
+                WriteDM("1257", 6, arrPrograms)
             Case 2
-                mPLC.Write(PLCTC.MemoryType.DM, "1263", 6, arrPrograms)
+                WriteDM("1263", 6, arrPrograms)
             Case 3
-                mPLC.Write(PLCTC.MemoryType.DM, "1269", 6, arrPrograms)
+                WriteDM("1269", 6, arrPrograms)
             Case 4
-                mPLC.Write(PLCTC.MemoryType.DM, "1275", 6, arrPrograms)
+                WriteDM("1275", 6, arrPrograms)
             Case 5
-                mPLC.Write(PLCTC.MemoryType.DM, "1281", 6, arrPrograms)
+                WriteDM("1281", 6, arrPrograms)
             Case 6
-                mPLC.Write(PLCTC.MemoryType.DM, "1287", 6, arrPrograms)
+                WriteDM("1287", 6, arrPrograms)
         End Select
 
     End Sub
@@ -801,11 +814,10 @@ Public Class SevenDayPlanner
     ''' Second half of a send. Completing the program block triggers the lane block write, and
     ''' completing the lane block reports success.
     ''' </summary>
-    Private Sub mPLC_AfterWriteDone(ByVal type As PLCTC.MemoryType, ByVal Initial As String) Handles mPLC.AfterWriteDone
+    Protected Sub mPLC_AfterWriteDone(ByVal type As PLCTC.MemoryType, ByVal Initial As String) Handles mPLC.AfterWriteDone
 
 
-        Dim WriteDM As delegateWriteDMBlock = AddressOf mPLC.Write
-        Initial = HexToInteger(Initial).ToString
+        Initial = DMAddress(Initial)
 
         Console.WriteLine(Initial)
 
@@ -815,7 +827,7 @@ Public Class SevenDayPlanner
 
                     Case "1251"
 
-                        WriteDM(PLCTC.MemoryType.DM, "1061", 12, arrStartEndLanes)
+                        WriteDM("1061", 12, arrStartEndLanes)
                     Case "1061"
                         doBalloon(ml_string(1474, "Download Complete!"), 3)
 
@@ -823,7 +835,7 @@ Public Class SevenDayPlanner
             Case 1
                 Select Case Initial
                     Case "1257"
-                        mPLC.Write(PLCTC.MemoryType.DM, "1073", 12, arrStartEndLanes)
+                        WriteDM("1073", 12, arrStartEndLanes)
 
                     Case "1073"
                         doBalloon(ml_string(1474, "Download Complete!"), 3)
@@ -831,7 +843,7 @@ Public Class SevenDayPlanner
             Case 2
                 Select Case Initial
                     Case "1263"
-                        mPLC.Write(PLCTC.MemoryType.DM, "1085", 12, arrStartEndLanes)
+                        WriteDM("1085", 12, arrStartEndLanes)
 
                     Case "1085"
                         doBalloon(ml_string(1474, "Download Complete!"), 3)
@@ -839,7 +851,7 @@ Public Class SevenDayPlanner
             Case 3
                 Select Case Initial
                     Case "1269"
-                        mPLC.Write(PLCTC.MemoryType.DM, "1097", 12, arrStartEndLanes)
+                        WriteDM("1097", 12, arrStartEndLanes)
 
                     Case "1097"
                         doBalloon(ml_string(1474, "Download Complete!"), 3)
@@ -847,7 +859,7 @@ Public Class SevenDayPlanner
             Case 4
                 Select Case Initial
                     Case "1275"
-                        mPLC.Write(PLCTC.MemoryType.DM, "1109", 12, arrStartEndLanes)
+                        WriteDM("1109", 12, arrStartEndLanes)
 
                     Case "1109"
                         doBalloon(ml_string(1474, "Download Complete!"), 3)
@@ -856,7 +868,7 @@ Public Class SevenDayPlanner
             Case 5
                 Select Case Initial
                     Case "1281"
-                        mPLC.Write(PLCTC.MemoryType.DM, "1121", 12, arrStartEndLanes)
+                        WriteDM("1121", 12, arrStartEndLanes)
                     Case "1121"
                         doBalloon(ml_string(1474, "Download Complete!"), 3)
                 End Select
@@ -864,7 +876,7 @@ Public Class SevenDayPlanner
                 Select Case Initial
 
                     Case "1287"
-                        mPLC.Write(PLCTC.MemoryType.DM, "1133", 12, arrStartEndLanes)
+                        WriteDM("1133", 12, arrStartEndLanes)
                     Case "1133"
                         doBalloon(ml_string(1474, "Download Complete!"), 3)
                 End Select

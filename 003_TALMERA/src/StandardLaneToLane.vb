@@ -61,6 +61,8 @@ Public Class StandardLaneToLane
             System.IO.Directory.CreateDirectory(AppPath() & "LaneToLaneRL")
         End If
 
+        mMachine = Jalmeria.Machines.GetMachine(My.Settings.MT)
+        mModel = CType(My.Settings.MT, MachineAndModel)
         'LOAD HELPER TEXT
         HelpText()
 

@@ -180,7 +180,7 @@ Public Class StandardSkippingCP1L
         Call LoadPLC()
     End Sub
 
-    Friend Sub LoadPLC()
+    Friend Overridable Sub LoadPLC()
         ' Clearing the WithEvents field first detaches the handlers from any previous PLCTC before
         ' the new one is wired.
         mPLC = Nothing
@@ -193,7 +193,7 @@ Public Class StandardSkippingCP1L
             common.doBalloon(Global.TALMERA.MLString.ml_string(1490, "Connection Failed, Check Settings and Try Again"), 5)
         End Try
     End Sub
-    Private Sub ClosePLC()
+    Protected Overridable Sub ClosePLC()
 
         ' Errors are swallowed, so closing the form still works when mPLC is Nothing or was never
         ' opened.
@@ -207,6 +207,16 @@ Public Class StandardSkippingCP1L
 
         End Try
         Thread.Sleep(250)
+    End Sub
+    ''' <summary>
+    ''' Every DM block goes through these two, so StandardSkipping can send the same blocks through
+    ''' its PLC class.
+    ''' </summary>
+    Protected Overridable Sub ReadDM(ByVal Initial As String, ByVal Length As Integer)
+        mPLC.Read(PLCTC.MemoryType.DM, Initial, Length)
+    End Sub
+    Protected Overridable Sub WriteDM(ByVal Initial As String, ByVal Length As Integer, ByVal Values() As Integer)
+        mPLC.Write(PLCTC.MemoryType.DM, Initial, Length, Values)
     End Sub
 
     ''' <summary>
@@ -254,7 +264,7 @@ Public Class StandardSkippingCP1L
     ''' "0350" fills DMValue_LR(40) onward. Initial must match the string passed to Read exactly;
     ''' any other value is ignored.
     ''' </summary>
-    Private Sub mPLC_ReadDone(ByVal type As PLCTC.MemoryType, ByVal Initial As String, ByVal message As String, ByVal values() As Integer, ByVal stringValue() As String) Handles mPLC.ReadDone
+    Protected Sub mPLC_ReadDone(ByVal type As PLCTC.MemoryType, ByVal Initial As String, ByVal message As String, ByVal values() As Integer, ByVal stringValue() As String) Handles mPLC.ReadDone
         If ReadingLRDM Then
             Select Case Initial
                 Case "0310"
@@ -311,17 +321,17 @@ Public Class StandardSkippingCP1L
     ''' 0330, 0350 and 0370, then 10 from 0390, 90 in all, which matches the 0 to 89 buffers. The
     ''' grid is filled only once the last block reports done.
     ''' </summary>
-    Private Sub mPLC_AfterReadDone(ByVal type As PLCTC.MemoryType, ByVal Initial As String) Handles mPLC.AfterReadDone
+    Protected Sub mPLC_AfterReadDone(ByVal type As PLCTC.MemoryType, ByVal Initial As String) Handles mPLC.AfterReadDone
         If ReadingLRDM Then
             Select Case Initial
                 Case "0310" 'we've read the first 20 dm's
-                    mPLC.Read(PLCTC.MemoryType.DM, "0330", 20)
+                    ReadDM("0330", 20)
                 Case "0330"
-                    mPLC.Read(PLCTC.MemoryType.DM, "0350", 20)
+                    ReadDM("0350", 20)
                 Case "0350"
-                    mPLC.Read(PLCTC.MemoryType.DM, "0370", 20)
+                    ReadDM("0370", 20)
                 Case "0370"
-                    mPLC.Read(PLCTC.MemoryType.DM, "0390", 10)
+                    ReadDM("0390", 10)
                 Case "0390"
                     'Read the local array into the form
                     For i As Integer = 0 To Lanes - 1
@@ -346,13 +356,13 @@ Public Class StandardSkippingCP1L
         If ReadingRLDM Then
             Select Case Initial
                 Case "0399" 'we've read the first 20 dm's
-                    mPLC.Read(PLCTC.MemoryType.DM, "0419", 20)
+                    ReadDM("0419", 20)
                 Case "0419"
-                    mPLC.Read(PLCTC.MemoryType.DM, "0439", 20)
+                    ReadDM("0439", 20)
                 Case "0439"
-                    mPLC.Read(PLCTC.MemoryType.DM, "0459", 20)
+                    ReadDM("0459", 20)
                 Case "0459"
-                    mPLC.Read(PLCTC.MemoryType.DM, "0479", 10)
+                    ReadDM("0479", 10)
                 Case "0479"
                     'Read the local array into the form
                     Array.Reverse(RightLeftArray)
@@ -387,7 +397,7 @@ Public Class StandardSkippingCP1L
         For i As Integer = 0 To toSend.Length - 1
             toSend(i) = DMValue_LR(i)
         Next
-        mPLC.Write(PLCTC.MemoryType.DM, "0310", 20, toSend)
+        WriteDM("0310", 20, toSend)
 
     End Sub
     Private Sub btnSendRightToLeft_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSendRightToLeft.Click
@@ -404,7 +414,7 @@ Public Class StandardSkippingCP1L
         For i As Integer = 0 To toSend.Length - 1
             toSend(i) = RightLeftArray(i)
         Next
-        mPLC.Write(PLCTC.MemoryType.DM, "0399", 20, toSend)
+        WriteDM("0399", 20, toSend)
 
     End Sub
     Private Sub btnReadLeftToRight_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReadLeftToRight.Click
@@ -413,13 +423,13 @@ Public Class StandardSkippingCP1L
         ' The flag must be set before Read, because ReadDone and AfterReadDone ignore blocks while
         ' it is false. rowIndex and BarIndex restart so the grid fill begins at row 0.
         ReadingLRDM = True
-        mPLC.Read(PLCTC.MemoryType.DM, "0310", 20)
+        ReadDM("0310", 20)
     End Sub
     Private Sub btnReadRightToLeft_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReadRightToLeft.Click
         rowIndex = 0
         BarIndex = 0
         ReadingRLDM = True
-        mPLC.Read(PLCTC.MemoryType.DM, "0399", 20)
+        ReadDM("0399", 20)
     End Sub
 
     ''' <summary>
@@ -427,7 +437,7 @@ Public Class StandardSkippingCP1L
     ''' each completed block here sends the next one from the buffer prepared by
     ''' PreparearrforWriteDM. That buffer must stay unchanged until the last block completes.
     ''' </summary>
-    Private Sub mPLC_AfterWriteDone(ByVal type As PLCTC.MemoryType, ByVal Initial As String) Handles mPLC.AfterWriteDone
+    Protected Sub mPLC_AfterWriteDone(ByVal type As PLCTC.MemoryType, ByVal Initial As String) Handles mPLC.AfterWriteDone
         If WritingLRDM Then
             Select Case Initial
                 Case "0310"
@@ -435,25 +445,25 @@ Public Class StandardSkippingCP1L
                     For i As Integer = 0 To toSend.Length - 1
                         toSend(i) = DMValue_LR(i + 20)
                     Next
-                    mPLC.Write(PLCTC.MemoryType.DM, "0330", 20, toSend)
+                    WriteDM("0330", 20, toSend)
                 Case "0330"
                     Dim toSend(19) As Integer
                     For i As Integer = 0 To toSend.Length - 1
                         toSend(i) = DMValue_LR(i + 40)
                     Next
-                    mPLC.Write(PLCTC.MemoryType.DM, "0350", 20, toSend)
+                    WriteDM("0350", 20, toSend)
                 Case "0350"
                     Dim toSend(19) As Integer
                     For i As Integer = 0 To toSend.Length - 1
                         toSend(i) = DMValue_LR(i + 60)
                     Next
-                    mPLC.Write(PLCTC.MemoryType.DM, "0370", 20, toSend)
+                    WriteDM("0370", 20, toSend)
                 Case "0370"
                     Dim toSend(9) As Integer
                     For i As Integer = 0 To toSend.Length - 1
                         toSend(i) = DMValue_LR(i + 80)
                     Next
-                    mPLC.Write(PLCTC.MemoryType.DM, "0390", 20, toSend)
+                    WriteDM("0390", 20, toSend)
                 Case "0390"
                     If WritingLRDM Then
                         WritingLRDM = False
@@ -470,25 +480,25 @@ Public Class StandardSkippingCP1L
                     For i As Integer = 0 To toSend.Length - 1
                         toSend(i) = RightLeftArray(i + 20)
                     Next
-                    mPLC.Write(PLCTC.MemoryType.DM, "0419", 20, toSend)
+                    WriteDM("0419", 20, toSend)
                 Case "0419"
                     Dim toSend(19) As Integer
                     For i As Integer = 0 To toSend.Length - 1
                         toSend(i) = RightLeftArray(i + 40)
                     Next
-                    mPLC.Write(PLCTC.MemoryType.DM, "0439", 20, toSend)
+                    WriteDM("0439", 20, toSend)
                 Case "0439"
                     Dim toSend(19) As Integer
                     For i As Integer = 0 To toSend.Length - 1
                         toSend(i) = RightLeftArray(i + 60)
                     Next
-                    mPLC.Write(PLCTC.MemoryType.DM, "0459", 20, toSend)
+                    WriteDM("0459", 20, toSend)
                 Case "0459"
                     Dim toSend(9) As Integer
                     For i As Integer = 0 To toSend.Length - 1
                         toSend(i) = RightLeftArray(i + 80)
                     Next
-                    mPLC.Write(PLCTC.MemoryType.DM, "0479", 20, toSend)
+                    WriteDM("0479", 20, toSend)
                 Case "0479"
                     If WritingRLDM Then
                         WritingRLDM = False

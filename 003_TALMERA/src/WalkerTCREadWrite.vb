@@ -111,8 +111,19 @@ Public Class WalkerTCREadWrite
         Next
         mPLCTC.WriteStringInHex(PLCTC.MemoryType.DM, DM, S, strPN)
     End Sub
+    ''' <summary>
+    ''' The first link of both chains, as the other TC classes' machine check: a machine whose
+    ''' thoughtware does not belong to the model in MT gets GotError; otherwise the name is written
+    ''' or read.
+    ''' </summary>
     Private Sub mPLCTC_ThoughtwareReadDone(ByVal type As TALMERA.PLCTC.MemoryType, ByVal Initial As String, ByVal message As String, ByVal values() As Integer, ByVal stringValue() As String) Handles mPLCTC.ThoughtwareReadDone
-
+        If Not common.mThoughtwareMatched Then
+            RaiseEvent GotError(MLString.ml_string(1487, "Thoughtware in Lane Machine and KOSI must Match"))
+        ElseIf mAction = CurrentAction.Writing Then
+            WrtitePatternName(mInitalDMToReadWrite.ToString, mPattern.Pattern)
+        Else
+            mPLCTC.Read(PLCTC.MemoryType.DM, mInitalDMToReadWrite.ToString, 20)
+        End If
     End Sub
 
     Public Sub SendPattern(ByVal slot As Integer, ByVal pattern As Jalmeria.Pattern) Implements MachinePatternConnectionTC.SendPattern
@@ -172,8 +183,9 @@ Public Class WalkerTCREadWrite
         Dim PN As String = mPattern.Pattern
         PN = PN.Replace(".", " ")
         mPattern.Pattern = PN
-        ' Writing the name starts the chain; mPLC_AfterWriteDone sends everything else.
-        WrtitePatternName(mInitalDMToReadWrite.ToString, mPattern.Pattern)
+        ' The thoughtware check starts the chain: its handler writes the name, and
+        ' mPLC_AfterWriteDone sends everything else.
+        mPLCTC.ReadThoughtware2(PLCTC.MemoryType.DM, "16100", 3)
 
     End Sub
     Public Sub ReadPattern(ByVal slot As Integer) Implements MachinePatternConnectionTC.ReadPattern
@@ -214,9 +226,9 @@ Public Class WalkerTCREadWrite
         mInitalDMToReadWrite = 15000 + ((mSlot - 1) * 20)
         mInitialSettingsToReadWrite = 1940 + ((mSlot - 1) * 20)
 
-        ' Reading the 20-word name area starts the chain; mPLC_AfterReadDone issues every later
-        ' read.
-        mPLCTC.Read(PLCTC.MemoryType.DM, mInitalDMToReadWrite.ToString, 20)
+        ' The thoughtware check starts the chain: its handler reads the 20-word name area, and
+        ' mPLC_AfterReadDone issues every later read.
+        mPLCTC.ReadThoughtware2(PLCTC.MemoryType.DM, "16100", 3)
 
     End Sub
     ''' <summary>

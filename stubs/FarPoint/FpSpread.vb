@@ -13,6 +13,7 @@ Namespace FarPoint.Win.Spread
         Public Event EnterCell(sender As Object, e As EnterCellEventArgs)
         Public Event SelectionChanged(sender As Object, e As SelectionChangedEventArgs)
         Public Event Grouped(sender As Object, e As EventArgs)
+        Public Event TextTipFetch(sender As Object, e As TextTipFetchEventArgs)
 
         Public ReadOnly Property Sheets As SheetViewCollection
         Public ReadOnly Property TabStrip As New SheetTabStrip
@@ -415,6 +416,21 @@ Namespace FarPoint.Win.Spread
             MyBase.OnMouseDoubleClick(e)
             Dim g = Measure(), row, col As Integer
             If g.Sheet IsNot Nothing AndAlso CellAt(g, e.Location, row, col) Then BeginEdit(row, col, Nothing)
+        End Sub
+
+        Private mTip As ToolTip, mTipRow As Integer = -1, mTipCol As Integer = -1
+        ''' <summary>Asks TextTipFetch for the tip of the cell the mouse enters; shows it when a handler sets ShowTip.</summary>
+        Protected Overrides Sub OnMouseMove(e As MouseEventArgs)
+            MyBase.OnMouseMove(e)
+            Dim g = Measure(), row, col As Integer
+            If g.Sheet Is Nothing OrElse Not CellAt(g, e.Location, row, col) Then row = -1 : col = -1
+            If row = mTipRow AndAlso col = mTipCol Then Return
+            mTipRow = row : mTipCol = col
+            Dim a As New TextTipFetchEventArgs(row, col)
+            If row >= 0 Then RaiseEvent TextTipFetch(Me, a)
+            If mTip Is Nothing Then mTip = New ToolTip
+            mTip.InitialDelay = TextTipDelay
+            mTip.SetToolTip(Me, If(a.ShowTip, a.TipText, Nothing))
         End Sub
 
         Protected Overrides Sub OnMouseWheel(e As MouseEventArgs)

@@ -395,6 +395,100 @@ Public Class LMReadings
     End Function
 
     ''' <summary>
+    ''' Reads the z:row elements of a file written by WriteXML, replacing the readings held. Returns
+    ''' False, keeping them, when the file cannot be read, has no rows or its rows are not in the
+    ''' layout TapeSampleSize selects (RE-1… or R1…).
+    ''' </summary>
+    Public Function ReadXML(ByVal path As String) As Boolean
+
+        Dim doc As New XmlDocument
+        Dim reads As New ArrayList
+        Dim reading As LMReading
+        Dim j As Integer
+
+        Try
+            ' The prefixes are read as plain names, so a file whose head does not declare them
+            ' still loads.
+            Using reader As New XmlTextReader(path)
+                reader.Namespaces = False
+                doc.Load(reader)
+            End Using
+            Dim rows As XmlNodeList = doc.GetElementsByTagName("z:row")
+            If rows.Count = 0 OrElse Not CType(rows(0), XmlElement).HasAttribute(If(mSize > 0, "RE-1", "R1")) Then Return False
+
+            For Each row As XmlElement In rows
+                reading = New LMReading
+                With reading
+                    .Id = CLng(row.GetAttribute("ID"))
+                    .CenterName = row.GetAttribute("CenterName")
+                    .LaneNumber = CInt(row.GetAttribute("LaneNumber"))
+                    .TapeDate = Date.Parse(row.GetAttribute("TapeDate"), CultureInfo.InvariantCulture)
+                    .TapeTime = row.GetAttribute("TapeTime")
+                    .LastName = row.GetAttribute("LastName")
+                    .FirstName = row.GetAttribute("FirstName")
+                    .Distance = CInt(row.GetAttribute("Distance"))
+                    .LaneUsage = CInt(row.GetAttribute("LaneUsage"))
+                    .Memo = row.GetAttribute("Memo")
+
+                    If mSize > 0 Then
+                        For j = 1 To mSize
+                            .NewReads(j) = CSng(row.GetAttribute("RE-" & j))
+                        Next j
+                    Else
+                        ' The same board mapping as WriteXML: R1–R19 are boards 1–19, C20 is 20 and
+                        ' L19–L1 are boards 21–39.
+                        For j = 1 To 19
+                            .Reads(j) = CSng(row.GetAttribute("R" & j))
+                            .Reads(20 + j) = CSng(row.GetAttribute("L" & 20 - j))
+                        Next j
+                        .Reads(20) = CSng(row.GetAttribute("C20"))
+                    End If
+
+                    .PatternId = CLng(row.GetAttribute("PatternID"))
+                    .PatternName = row.GetAttribute("PatternName")
+                    .EmptyTape = row.GetAttribute("EmptyTape")
+                    .CCV = row.GetAttribute("CCV")
+                    .ZeroReading = row.GetAttribute("ZeroReading")
+                    .TapeAdded = CInt(row.GetAttribute("TapesAdded"))
+                    .AvgUnits = CSng(row.GetAttribute("AvgUnits"))
+                    .Certification = row.GetAttribute("Certification")
+                    .Sanction = row.GetAttribute("Sanction")
+                    .ByPass = CInt(row.GetAttribute("ByPass"))
+                    .Detail = row.GetAttribute("Detail")
+
+                    .EmptyTapeSlot1 = row.GetAttribute("EmptyTapeSlot1")
+                    .EmptyTapeSlot2 = row.GetAttribute("EmptyTapeSlot2")
+                    .EmptyTapeSlot3 = row.GetAttribute("EmptyTapeSlot3")
+                    .EmptyTapeSlot4 = row.GetAttribute("EmptyTapeSlot4")
+                    .EmptyTapeSlot5 = row.GetAttribute("EmptyTapeSlot5")
+                    .LastCalibrationDate = row.GetAttribute("LastCalibrationDate")
+                    .LastWarmupDate = row.GetAttribute("LastWarmupDate")
+                    .UserModified = row.GetAttribute("UserModified")
+                    .User2Board = row.GetAttribute("User2Board")
+                    .UserZeroReading = row.GetAttribute("UserZeroReading")
+
+                    .ReadMode = row.GetAttribute("ReadMode")
+                    .Version = row.GetAttribute("Version")
+                    .Board2 = row.GetAttribute("Board2")
+                    .PatternDistance = CInt(row.GetAttribute("PatternDistance"))
+                End With
+                reads.Add(reading)
+            Next
+
+            List.Clear()
+            For Each reading In reads
+                List.Add(reading)
+            Next
+            Return True
+        Catch ex As Exception
+            ' A missing file, bad XML or a value that does not convert all mean the file is not in
+            ' this format.
+            Return False
+        End Try
+
+    End Function
+
+    ''' <summary>
     ''' Built fresh on each call and independent of the ds used by SaveFile. TapeDate is a DateTime
     ''' column here but a string there. Exceptions are not caught.
     ''' </summary>
