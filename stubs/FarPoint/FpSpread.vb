@@ -34,7 +34,7 @@ Namespace FarPoint.Win.Spread
 
         Public Sub New()
             Sheets = New SheetViewCollection(Me)
-            SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw Or ControlStyles.Selectable Or ControlStyles.UserPaint, True)
+            SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw Or ControlStyles.Selectable Or ControlStyles.UserPaint Or ControlStyles.SupportsTransparentBackColor, True)
             BackColor = SystemColors.ControlDark
             mV.Visible = False : mH.Visible = False
             Controls.Add(mV) : Controls.Add(mH)

@@ -15,6 +15,9 @@ Public Class TapesTests
         Next
         written.Add(reading)
         Dim file As String = Path.Combine(Path.GetTempPath(), "TapesTests.xml")
+        ' WriteXML reads schema.xml beside the assembly, which xunit runs from a shadow copy.
+        Dim AssemblyDir As String = Path.GetDirectoryName(GetType(LMReadings).Assembly.Location)
+        IO.File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "schema.xml"), Path.Combine(AssemblyDir, "schema.xml"), True)
         Assert.True(written.WriteXML(file))
 
         Dim read As New LMReadings
@@ -26,17 +29,23 @@ Public Class TapesTests
 
     <Fact>
     Public Sub DownloadedPatternSurvivesSaveAndReload()
-        File.Delete(common.AppPath() & "Patterns.xml")
-        common.dsP.Clear()
-        common.OpenPatternsDataset()
-        common.AddDownloadedPattern("3", "House Shot", New Date(2024, 3, 5))
+        ' AppPath is the test host's folder here; the history file is removed again at the end.
+        Dim file As String = common.AppPath() & "Patterns.xml"
+        IO.File.Delete(file)
+        Try
+            common.dsP.Clear()
+            common.OpenPatternsDataset()
+            common.AddDownloadedPattern("3", "House Shot", New Date(2024, 3, 5))
 
-        ' As at a restart: the program reloads the file and PatternHistory reads it untyped.
-        common.dsP.Clear()
-        common.OpenPatternsDataset()
-        Assert.Equal("House Shot", CType(common.dsP.dtPatterns.Rows(0), dsPatterns.dtPatternsRow).Name)
-        Dim shown As New DataSet
-        shown.ReadXml(common.AppPath() & "Patterns.xml")
-        Assert.Equal("3", shown.Tables(0).Rows(0)("Programs"))
+            ' As at a restart: the program reloads the file and PatternHistory reads it untyped.
+            common.dsP.Clear()
+            common.OpenPatternsDataset()
+            Assert.Equal("House Shot", CType(common.dsP.dtPatterns.Rows(0), dsPatterns.dtPatternsRow).Name)
+            Dim shown As New DataSet
+            shown.ReadXml(file)
+            Assert.Equal("3", shown.Tables(0).Rows(0)("Programs"))
+        Finally
+            IO.File.Delete(file)
+        End Try
     End Sub
 End Class
