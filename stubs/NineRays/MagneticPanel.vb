@@ -15,6 +15,7 @@ Namespace NineRays.Windows.Forms.Magnetic
         Private mCaptionForeColor As Color = SystemColors.ActiveCaptionText
         Private mExpandSize As Size
         Private mCollapsed As Boolean
+        Private mOpenHeight As Integer
 
         Public Event Collapsed As EventHandler
         Public Event Expanded As EventHandler
@@ -60,15 +61,25 @@ Namespace NineRays.Windows.Forms.Magnetic
             End Set
         End Property
 
-        ''' <summary>Size of the open panel; its width is kept while collapsed.</summary>
+        ''' <summary>
+        ''' Size of the open panel; its width is kept while collapsed. A height no taller than the caption
+        ''' leaves the panel its own open height.
+        ''' </summary>
         Public Property ExpandSize As Size
             Get
                 Return mExpandSize
             End Get
             Set(value As Size)
+                If Not mCollapsed Then mOpenHeight = Height
                 mExpandSize = value
-                Size = New Size(value.Width, If(mCollapsed, CaptionHeight, value.Height))
+                Size = New Size(value.Width, If(mCollapsed, CaptionHeight, OpenHeight))
             End Set
+        End Property
+
+        Private ReadOnly Property OpenHeight As Integer
+            Get
+                Return If(mExpandSize.Height > CaptionHeight, mExpandSize.Height, mOpenHeight)
+            End Get
         End Property
 
         ''' <summary>Folds or opens the panel without raising an event.</summary>
@@ -77,9 +88,9 @@ Namespace NineRays.Windows.Forms.Magnetic
                 Return mCollapsed
             End Get
             Set(value As Boolean)
-                If mExpandSize.IsEmpty AndAlso Not mCollapsed Then mExpandSize = Size
+                If Not mCollapsed Then mOpenHeight = Height
                 mCollapsed = value
-                Size = New Size(mExpandSize.Width, If(value, CaptionHeight, mExpandSize.Height))
+                Size = New Size(If(mExpandSize.IsEmpty, Width, mExpandSize.Width), If(value, CaptionHeight, OpenHeight))
                 Invalidate()
             End Set
         End Property
