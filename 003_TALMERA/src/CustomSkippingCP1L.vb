@@ -736,7 +736,7 @@ Public Class CustomSkippingCP1L
                     For i = 0 To 9
                         ValArr(i) = DMValue_LR(i + 80)
                     Next i
-                    mPLC.Write(PLCTC.MemoryType.DM, "0390", 20, ValArr)
+                    mPLC.Write(PLCTC.MemoryType.DM, "0390", 10, ValArr)
                 Case "0390"
                     If WritingLRDM Then
                         ' Clearing the flag ends the chain. Saving is enabled only after the final
@@ -774,7 +774,7 @@ Public Class CustomSkippingCP1L
                     For i = 0 To 9
                         ValArr(i) = RightLeftArray(i + 80)
                     Next i
-                    mPLC.Write(PLCTC.MemoryType.DM, "0479", 20, ValArr)
+                    mPLC.Write(PLCTC.MemoryType.DM, "0479", 10, ValArr)
                 Case "0479"
                     If WritingRLDM Then
                         ' The right-to-left chain ends here, and only then does its save button

@@ -355,8 +355,7 @@ Partial Class Graphical
         Me.lblMyProblem.Size = New System.Drawing.Size(190, 16)
         Me.lblMyProblem.Text = "My problem is:"
         Me.drpAdjustments.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.drpAdjustments.DropDownWidth = 300
-        Me.drpAdjustments.Items.AddRange(New Object() {"Not enough hook on the back end", "Too much hook on the back end", "Too much oil at the end of the pattern", "Not enough hold", "Not enough oil in the front", "Not enough area", "Not enough blend or playing angles", "Too much conditioner on the back end"})
+        Me.drpAdjustments.Items.AddRange(New Object() {"Not enough hook", "Too much hook", "Too much oil at the end", "Not enough hold", "Not enough oil in front", "Not enough area", "Not enough blend", "Too much on the back end"})
         Me.drpAdjustments.Location = New System.Drawing.Point(4, 24)
         Me.drpAdjustments.Name = "drpAdjustments"
         Me.drpAdjustments.Size = New System.Drawing.Size(192, 21)

@@ -823,7 +823,7 @@ Public Class LaneToLaneGlobalAdjustCP1L
                     For I = 0 To 9
                         values(I) = CInt(DMValue_LR(I + 80))
                     Next
-                    mPLC.Write(PLCTC.MemoryType.DM, "0390", 20, values)
+                    mPLC.Write(PLCTC.MemoryType.DM, "0390", 10, values)
                 Case "0390"
                     If WritingLRDM Then
                         WritingLRDM = False
@@ -857,7 +857,7 @@ Public Class LaneToLaneGlobalAdjustCP1L
                     For I = 0 To 9
                         values(I) = CInt(RightLeftArray(I + 80))
                     Next
-                    mPLC.Write(PLCTC.MemoryType.DM, "0479", 20, values)
+                    mPLC.Write(PLCTC.MemoryType.DM, "0479", 10, values)
                 Case "0479"
                     If WritingRLDM Then
                         WritingRLDM = False

@@ -463,7 +463,7 @@ Public Class StandardSkippingCP1L
                     For i As Integer = 0 To toSend.Length - 1
                         toSend(i) = DMValue_LR(i + 80)
                     Next
-                    WriteDM("0390", 20, toSend)
+                    WriteDM("0390", 10, toSend)
                 Case "0390"
                     If WritingLRDM Then
                         WritingLRDM = False
@@ -498,7 +498,7 @@ Public Class StandardSkippingCP1L
                     For i As Integer = 0 To toSend.Length - 1
                         toSend(i) = RightLeftArray(i + 80)
                     Next
-                    WriteDM("0479", 20, toSend)
+                    WriteDM("0479", 10, toSend)
                 Case "0479"
                     If WritingRLDM Then
                         WritingRLDM = False

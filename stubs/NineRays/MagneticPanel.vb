@@ -27,7 +27,7 @@ Namespace NineRays.Windows.Forms.Magnetic
 
         Private ReadOnly Property CaptionHeight As Integer
             Get
-                Return Font.Height + 6
+                Return Font.Height + 8
             End Get
         End Property
 
