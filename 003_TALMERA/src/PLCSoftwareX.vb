@@ -64,7 +64,7 @@ Public Class PLCSoftwareX
     ''' <summary>
     ''' Reads the whole program: ReadingProgram reports each frame received, ReadingProgramDone the
     ''' program. The C-mode reply comes in frames ended by CR alone until the last ("*" CR); a CR
-    ''' sent back asks for the next one. FINS reads 128 words a request until the reply's count has
+    ''' sent back asks for the next one. FINS reads 128 bytes a request until the reply's count has
     ''' its last-data bit (bit 15).
     ''' </summary>
     Public Sub ReadProgram()
@@ -149,7 +149,7 @@ Public Class PLCSoftwareX
         mPort.Output = Encoding.ASCII.GetBytes(text & Fcs(text) & If(last, "*", "") & vbCr)
     End Sub
 
-    ''' <summary>FINS 0306 through FA: program FFFF, from word mIndex, 128 words.</summary>
+    ''' <summary>FINS 0306 through FA: program FFFF, from byte mIndex, 128 bytes.</summary>
     Private Sub SendFinsRead()
         Send("@00FA0800002000000000000000306FFFF" & mIndex.ToString("X8") & "0080", True)
     End Sub

@@ -1,5 +1,5 @@
 ' Stand-in for the Omron PLC of the lane machines: its memory areas and clock, answering Host Link C-mode
-' commands and FINS commands wrapped in Host Link "FA" frames, over loopback TCP.
+' commands (with their program area: RP, WP, SC) and FINS commands wrapped in Host Link "FA" frames, over loopback TCP.
 Imports System.Collections.Generic
 Imports System.Globalization
 Imports System.IO
@@ -16,6 +16,8 @@ Namespace PlcSimulator
             {"DM", New UShort(32767) {}}, {"CIO", New UShort(6143) {}}, {"WR", New UShort(511) {}},
             {"HR", New UShort(511) {}}, {"AR", New UShort(959) {}}}
         Private mClockOffset As TimeSpan
+        ''' <summary>Operating mode as SC sets it: 0 PROGRAM, 2 MONITOR, 3 RUN.</summary>
+        Private mMode As Integer = 3
         Private ReadOnly mLock As New Object
         Private ReadOnly mListeners As New List(Of TcpListener)
         Private ReadOnly mClients As New List(Of TcpClient)
@@ -42,6 +44,9 @@ Namespace PlcSimulator
                 Return mAreas(area)
             End Get
         End Property
+
+        ''' <summary>The user program area (UM), as bytes; RP reads it whole, WP replaces it, FINS 0306 reads it.</summary>
+        Public ReadOnly Property Program As New List(Of Byte)
 
         ''' <summary>The PLC's clock: starts at this machine's time and runs on from wherever it is set.</summary>
         Public Property Clock As DateTime
@@ -75,12 +80,23 @@ Namespace PlcSimulator
         End Sub
 
         ''' <summary>Loads starting memory. Each line: area (DM, CIO or IR, WR, HR, AR), decimal start address,
-        ''' then words as four hex digits, as on the wire ("DM 100 0042 1234"); "#" starts a comment.</summary>
+        ''' then words as four hex digits, as on the wire ("DM 100 0042 1234"); "#" starts a comment. Area UM is the program.</summary>
         Public Sub LoadMemory(path As String)
             For Each line In File.ReadAllLines(path)
                 Dim f = line.Split("#"c)(0).Split({" "c, ControlChars.Tab}, StringSplitOptions.RemoveEmptyEntries)
                 If f.Length < 3 Then Continue For
                 Dim area = f(0).ToUpperInvariant()
+                If area = "UM" Then
+                    For i = 2 To f.Length - 1
+                        Dim w = Convert.ToUInt16(f(i), 16), at = (CInt(f(1)) + i - 2) * 2
+                        Do While Program.Count < at + 2
+                            Program.Add(0)
+                        Loop
+                        Program(at) = CByte(w >> 8)
+                        Program(at + 1) = CByte(w And &HFFUS)
+                    Next
+                    Continue For
+                End If
                 Dim words = mAreas(If(area = "IR", "CIO", area))
                 For i = 2 To f.Length - 1
                     words(CInt(f(1)) + i - 2) = Convert.ToUInt16(f(i), 16)
@@ -103,9 +119,13 @@ Namespace PlcSimulator
             End Try
         End Sub
 
-        ''' <summary>Collects frames from "@" to "*" CR and answers each; an "@" drops a partial frame, so a lone "@" resynchronises.</summary>
+        ''' <summary>Collects frames from "@" to "*" CR and answers each; an "@" drops a partial frame, so a lone "@" resynchronises.
+        ''' A frame ended by CR alone (delimiter) is joined to the next ones and answered with a CR; a lone CR asks for
+        ''' the next frame of a reply sent in several.</summary>
         Private Sub Serve(client As TcpClient)
             Dim frame As New StringBuilder
+            Dim command As String = Nothing
+            Dim pending As New Queue(Of String)
             Dim buffer(4095) As Byte
             Try
                 Dim stream = client.GetStream()
@@ -118,8 +138,29 @@ Namespace PlcSimulator
                         If c <> ControlChars.Cr Then
                             frame.Append(c)
                         Else
-                            Dim reply = If(frame.Length > 0 AndAlso frame(0) = "@"c AndAlso frame(frame.Length - 1) = "*"c, Answer(frame.ToString()), Nothing)
+                            Dim text = frame.ToString(), reply As String = Nothing
                             frame.Clear()
+                            If text = "" AndAlso pending.Count > 0 Then
+                                reply = pending.Dequeue()
+                            ElseIf text.StartsWith("@") OrElse (command IsNot Nothing AndAlso text <> "") Then
+                                pending.Clear()
+                                If text.StartsWith("@") Then command = ""
+                                Dim last = text.EndsWith("*"), n = text.Length - If(text.EndsWith("*"), 3, 2)
+                                Dim good = n >= 0 AndAlso CheckFcs(text.Substring(0, n + 2))
+                                command &= text.Substring(0, Math.Max(n, 0))
+                                If last OrElse Not good Then
+                                    Dim frames = Respond(command, good)
+                                    command = Nothing
+                                    If frames IsNot Nothing Then
+                                        For Each f In frames.Skip(1)
+                                            pending.Enqueue(f)
+                                        Next
+                                        reply = frames(0)
+                                    End If
+                                Else
+                                    reply = ControlChars.Cr
+                                End If
+                            End If
                             If reply IsNot Nothing Then
                                 Dim bytes = Encoding.ASCII.GetBytes(reply)
                                 stream.Write(bytes, 0, bytes.Length)
@@ -137,15 +178,28 @@ Namespace PlcSimulator
             End Try
         End Sub
 
-        ''' <summary>The reply to one frame ("@" through "*"), with FCS, "*" and CR; Nothing for an abort (XZ) or a frame
-        ''' too short to answer. End codes: 13 bad FCS, 14 format error, 15 data out of range, IC unknown command.</summary>
+        ''' <summary>The reply to one frame ("@" through "*"): its frames, each with FCS and CR, the last with "*".</summary>
         Public Function Answer(frame As String) As String
-            If frame.Length < 8 Then Return Nothing
+            If frame.Length < 3 Then Return Nothing
+            Dim frames = Respond(frame.Substring(0, frame.Length - 3), CheckFcs(frame.Substring(0, frame.Length - 1)))
+            Return If(frames Is Nothing, Nothing, String.Concat(frames))
+        End Function
+
+        Private Shared Function CheckFcs(text As String) As Boolean
+            Return String.Equals(text.Substring(text.Length - 2), Fcs(text.Substring(0, text.Length - 2)), StringComparison.OrdinalIgnoreCase)
+        End Function
+
+        ''' <summary>The reply to a command ("@" through its data, without FCS): Nothing for an abort (XZ) or a command too
+        ''' short to answer. A C-mode reply longer than a frame is sent in frames of 30 words, then 31, as Host Link splits
+        ''' them. End codes: 01/02 not executable in RUN/MONITOR mode, 13 bad FCS, 14 format error, 15 data out of range,
+        ''' IC unknown command.</summary>
+        Private Function Respond(frame As String, fcsGood As Boolean) As String()
+            If frame.Length < 5 Then Return Nothing
             Dim header = frame.Substring(3, 2)
-            Dim body = frame.Substring(5, frame.Length - 8)
+            Dim body = frame.Substring(5)
             Dim reply As String
             SyncLock mLock
-                If Not String.Equals(frame.Substring(frame.Length - 3, 2), Fcs(frame.Substring(0, frame.Length - 3)), StringComparison.OrdinalIgnoreCase) Then
+                If Not fcsGood Then
                     reply = header & "13"
                 Else
                     Select Case header
@@ -155,6 +209,13 @@ Namespace PlcSimulator
                             reply = header & WriteWords(AreaOf(header(1)), body)
                         Case "FA"
                             reply = header & Fins(body)
+                        Case "RP"
+                            reply = header & If(body <> "", "14", "00" & String.Concat(Program.Select(Function(x) x.ToString("X2"))))
+                        Case "WP"
+                            reply = header & WriteProgram(body)
+                        Case "SC"
+                            reply = header & If(body.Length <> 2, "14", If(body = "00" OrElse body = "02" OrElse body = "03", "00", "15"))
+                            If reply = "SC00" Then mMode = CInt(body)
                         Case "XZ"
                             Return Nothing
                         Case Else
@@ -163,9 +224,25 @@ Namespace PlcSimulator
                 End If
             End SyncLock
             reply = "@" & frame.Substring(1, 2) & reply
-            reply &= Fcs(reply) & "*" & ControlChars.Cr
-            Log?.WriteLine(frame & "  ->  " & reply.TrimEnd(ControlChars.Cr))
-            Return reply
+            Dim frames As New List(Of String) From {reply.Substring(0, If(header = "FA", reply.Length, Math.Min(reply.Length, 127)))}
+            For i = frames(0).Length To reply.Length - 1 Step 124
+                frames.Add(reply.Substring(i, Math.Min(124, reply.Length - i)))
+            Next
+            Log?.WriteLine(frame & "  ->  " & reply)
+            Return frames.Select(Function(f, i) f & Fcs(f) & If(i = frames.Count - 1, "*", "") & ControlChars.Cr).ToArray()
+        End Function
+
+        ''' <summary>C-mode program write, in PROGRAM mode only: the whole program as 4 hex digits a word.</summary>
+        Private Function WriteProgram(body As String) As String
+            If mMode <> 0 Then Return If(mMode = 3, "01", "02")
+            If body.Length Mod 4 <> 0 Then Return "14"
+            Dim bytes(body.Length \ 2 - 1) As Byte
+            For i = 0 To bytes.Length - 1
+                If Not Byte.TryParse(body.Substring(i * 2, 2), NumberStyles.AllowHexSpecifier, CultureInfo.InvariantCulture, bytes(i)) Then Return "15"
+            Next
+            Program.Clear()
+            Program.AddRange(bytes)
+            Return "00"
         End Function
 
         ''' <summary>The frame check sequence: every character XORed, as two hex digits.</summary>
@@ -298,7 +375,7 @@ Namespace PlcSimulator
             End Select
         End Function
 
-        ''' <summary>Memory area read 0101 and write 0102, clock read 0701 and write 0702; the FINS end code (0 normal
+        ''' <summary>Memory area read 0101 and write 0102, program area read 0306, clock read 0701 and write 0702; the FINS end code (0 normal
         ''' end, 0401 undefined command, 1001/1002 too long/short, 1003 data and count differ, 1101 no such area,
         ''' 1103 address out of range, 110C parameter error).</summary>
         Private Function FinsCommand(command As Integer, p As Byte(), data As List(Of Byte)) As Integer
@@ -331,6 +408,22 @@ Namespace PlcSimulator
                             words(start + i) = CUShort(p(6 + i * 2) * 256 + p(7 + i * 2))
                         End If
                     Next
+                Case &H306
+                    ' Program no. FFFF, beginning word (a byte address), no. of bytes (a multiple of 4, at most 512); the
+                    ' reply repeats them, with bit 15 of the count set when the data reach the program's end.
+                    If p.Length < 8 Then Return &H1002
+                    If p.Length > 8 Then Return &H1001
+                    Dim start = 0L, count = p(6) * 256 + p(7)
+                    For i = 2 To 5
+                        start = start * 256 + p(i)
+                    Next
+                    If p(0) <> &HFF OrElse p(1) <> &HFF OrElse count Mod 4 <> 0 OrElse count > 512 Then Return &H110C
+                    If start Mod 4 <> 0 OrElse start > Program.Count Then Return &H1103
+                    count = CInt(Math.Min(count, Program.Count - start))
+                    Dim sized = count Or If(start + count = Program.Count, &H8000, 0)
+                    data.AddRange(p.Take(6))
+                    data.AddRange({CByte(sized >> 8), CByte(sized And &HFF)})
+                    data.AddRange(Program.Skip(CInt(start)).Take(count))
                 Case &H701
                     If p.Length > 0 Then Return &H1001
                     Dim t = Clock

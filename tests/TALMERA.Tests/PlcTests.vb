@@ -62,6 +62,44 @@ Public Class PlcTests
         Assert.StartsWith(expected, mServer.Answer(frame & badFcs & "*"))
     End Sub
 
+    ''' <summary>Reads the program with PLCSoftwareX and checks its frames joined are the stand-in's program.</summary>
+    Private Sub ReadProgram(software As PLCSoftwareX)
+        Dim held = String.Concat(mServer.Program.Select(Function(b) b.ToString("X2")))
+        Dim program As ArrayList = Nothing
+        Dim done As New ManualResetEventSlim
+        AddHandler software.ReadingProgramDone, Sub(p)
+                                                    program = p
+                                                    done.Set()
+                                                End Sub
+        Assert.True(software.Open())
+        software.ReadProgram()
+        Assert.True(done.Wait(5000))
+        Assert.Equal(held, String.Concat(program.ToArray()))
+    End Sub
+
+    <Fact>
+    Public Sub PlcSoftwareXWritesBackTheProgramItReadInFrames()
+        mServer.Program.AddRange(Enumerable.Range(0, 200).Select(Function(i) CByte(i)))
+        Dim expected = mServer.Program.ToArray()
+        Using software As New PLCSoftwareX(1, False)
+            Dim written As New ManualResetEventSlim
+            AddHandler software.WritingProgramDone, Sub() written.Set()
+            ReadProgram(software)
+            mServer.Program.Clear()
+            software.WriteProgram()
+            Assert.True(written.Wait(5000))
+        End Using
+        Assert.Equal(expected, mServer.Program.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub PlcSoftwareXReadsTheProgramWithFinsForCP1H()
+        mServer.Program.AddRange(Enumerable.Range(0, 300).Select(Function(i) CByte(i Mod 256)))
+        Using software As New PLCSoftwareX(1, True)
+            ReadProgram(software)
+        End Using
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         mPlc.Dispose()
         mServer.Stop()
