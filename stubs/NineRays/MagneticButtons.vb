@@ -191,12 +191,17 @@ Namespace NineRays.Windows.Forms.Magnetic
                 g.FillPath(fill, path)
                 g.DrawPath(edge, path)
             End Using
+            ' An image with text sits above the text; both are centred together.
+            Dim textTop As Single = 0, textHeight As Single = Height
             If mImage IsNot Nothing Then
-                g.DrawImage(mImage, (Width - mImage.Width) \ 2, (Height - mImage.Height) \ 2, mImage.Width, mImage.Height)
+                textHeight = If(String.IsNullOrEmpty(Text), 0, g.MeasureString(Text, Font).Height)
+                Dim y As Integer = CInt((Height - mImage.Height - textHeight) / 2)
+                g.DrawImage(mImage, (Width - mImage.Width) \ 2, y, mImage.Width, mImage.Height)
+                textTop = y + mImage.Height
             End If
             If String.IsNullOrEmpty(Text) Then Return
             Dim shift As Integer = If(mDown, 1, 0)
-            Dim box As New RectangleF(shift, shift, Width, Height)
+            Dim box As New RectangleF(shift, textTop + shift, Width, textHeight)
             Using sf As New StringFormat() With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center}
                 If mText3D IsNot Nothing AndAlso Enabled Then
                     If mText3D.Highlight Then DrawText(g, mText3D.HighlightColor, box, -1, sf)

@@ -62,8 +62,8 @@ Namespace NineRays.Windows.Forms.Magnetic
         End Property
 
         ''' <summary>
-        ''' Size of the open panel; its width is kept while collapsed. A height no taller than the caption
-        ''' leaves the panel its own open height.
+        ''' Size of the open panel; its width is kept while collapsed. A width of 0, or a height no taller than the caption,
+        ''' leaves the panel its own.
         ''' </summary>
         Public Property ExpandSize As Size
             Get
@@ -72,7 +72,7 @@ Namespace NineRays.Windows.Forms.Magnetic
             Set(value As Size)
                 If Not mCollapsed Then mOpenHeight = Height
                 mExpandSize = value
-                Size = New Size(value.Width, If(mCollapsed, CaptionHeight, OpenHeight))
+                Size = New Size(If(value.Width > 0, value.Width, Width), If(mCollapsed, CaptionHeight, OpenHeight))
             End Set
         End Property
 
@@ -90,7 +90,7 @@ Namespace NineRays.Windows.Forms.Magnetic
             Set(value As Boolean)
                 If Not mCollapsed Then mOpenHeight = Height
                 mCollapsed = value
-                Size = New Size(If(mExpandSize.IsEmpty, Width, mExpandSize.Width), If(value, CaptionHeight, OpenHeight))
+                Size = New Size(If(mExpandSize.Width > 0, mExpandSize.Width, Width), If(value, CaptionHeight, OpenHeight))
                 Invalidate()
             End Set
         End Property
@@ -101,7 +101,7 @@ Namespace NineRays.Windows.Forms.Magnetic
             RaiseEvent Expanded(Me, EventArgs.Empty)
         End Sub
 
-        Public Sub Collapse()
+        Private Sub Collapse()
             If mCollapsed Then Return
             IsCollapsed = True
             RaiseEvent Collapsed(Me, EventArgs.Empty)

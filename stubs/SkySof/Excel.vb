@@ -145,6 +145,9 @@ Namespace SkySof
                 Next
                 mTable.Add(rowElement)
             Next
+            ' Declared last, the default namespace is the one written, so elements come unprefixed as Excel writes them.
+            mBook.Root.Attribute("xmlns")?.Remove()
+            mBook.Root.Add(New XAttribute("xmlns", Ss.NamespaceName))
             If Not mBook.Nodes().OfType(Of XProcessingInstruction)().Any(Function(pi) pi.Target = "mso-application") Then
                 mBook.AddFirst(New XProcessingInstruction("mso-application", "progid=""Excel.Sheet"""))
             End If
