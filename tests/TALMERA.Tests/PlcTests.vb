@@ -6,13 +6,11 @@ Imports Xunit
 Public Class PlcTests
     Implements IDisposable
 
-    Private ReadOnly mServer As New PlcServer(0)
+    Private ReadOnly mStandIn As New PlcStandIn
+    Private ReadOnly mServer As PlcServer = mStandIn.Server
     Private ReadOnly mPlc As PLC
 
     Public Sub New()
-        mServer.Start()
-        ' The Port stand-in reaches COMn at OPENNETCF_SERIAL_BASEPORT + n.
-        Environment.SetEnvironmentVariable("OPENNETCF_SERIAL_BASEPORT", (mServer.Ports(0) - 1).ToString())
         mPlc = New PLC(1, 4000)
         mPlc.Open()
     End Sub
@@ -102,6 +100,6 @@ Public Class PlcTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         mPlc.Dispose()
-        mServer.Stop()
+        mStandIn.Dispose()
     End Sub
 End Class
