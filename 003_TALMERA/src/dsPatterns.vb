@@ -1,6 +1,3 @@
-' The tests reach common, the Friend module that keeps this data set.
-<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("TALMERA.Tests")>
-
 ''' <summary>
 ''' Typed DataSet of the pattern download history: one dtPatterns row per pattern sent to a
 ''' machine (slot, name, date). common keeps it in AppPath\Patterns.xml and PatternHistory shows it.
