@@ -102,7 +102,7 @@ Partial Class CenterInfo
         '
         resources.ApplyResources(Me.btnWriteCenterName, "btnWriteCenterName")
         Me.btnWriteCenterName.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnWriteCenterName.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnWriteCenterName.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnWriteCenterName.Name = "btnWriteCenterName"
         '
         'PicCenterLogo
@@ -152,14 +152,14 @@ Partial Class CenterInfo
         '
         resources.ApplyResources(Me.cmdOK, "cmdOK")
         Me.cmdOK.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.cmdOK.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.cmdOK.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.cmdOK.Name = "cmdOK"
         '
         'cmdCancel
         '
         resources.ApplyResources(Me.cmdCancel, "cmdCancel")
         Me.cmdCancel.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.cmdCancel.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.cmdCancel.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.cmdCancel.Name = "cmdCancel"
         '
         'lblCenterName
@@ -172,7 +172,7 @@ Partial Class CenterInfo
         '
         resources.ApplyResources(Me.cmdApply, "cmdApply")
         Me.cmdApply.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.cmdApply.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.cmdApply.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.cmdApply.Name = "cmdApply"
         '
         'drpLanes
@@ -185,14 +185,14 @@ Partial Class CenterInfo
         '
         resources.ApplyResources(Me.cmdRemoveCustomLogo, "cmdRemoveCustomLogo")
         Me.cmdRemoveCustomLogo.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.cmdRemoveCustomLogo.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.cmdRemoveCustomLogo.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.cmdRemoveCustomLogo.Name = "cmdRemoveCustomLogo"
         '
         'cmdLoadLogo
         '
         resources.ApplyResources(Me.cmdLoadLogo, "cmdLoadLogo")
         Me.cmdLoadLogo.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.cmdLoadLogo.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.cmdLoadLogo.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.cmdLoadLogo.Name = "cmdLoadLogo"
         '
         'Panel2

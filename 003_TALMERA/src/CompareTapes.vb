@@ -74,7 +74,7 @@ Public Class CompareTapes
                 ' apppath & tape name
                 Dim tapepath As String = common.AppPath + "Tapes\" + doc.FileName + ".xml"
                 'chop off path remaining tape name
-                Dim i As Integer = tapepath.LastIndexOf("\") + 1
+                Dim i As Integer = tapepath.LastIndexOfAny({"\"c, "/"c}) + 1
                 Dim l As Integer = tapepath.LastIndexOf(".") + 1
                 'Chop off extension
                 Dim ext As String = tapepath.Substring(l)
@@ -85,7 +85,7 @@ Public Class CompareTapes
                 lblYourTape.Text = TapeName
                 SetDatagrid(grd, dtTapeTable)
 
-                Dim k1 As Integer = doc.FileName.LastIndexOf("\")
+                Dim k1 As Integer = doc.FileName.LastIndexOfAny({"\"c, "/"c})
                 Dim k As String = doc.FileName.Substring(0, k1)
                 My.Settings.InitialDirectory = k
                 My.Settings.Save()
@@ -123,7 +123,7 @@ Public Class CompareTapes
                     tapepath = FilePath
 
                     'chop off path remaining tape name
-                    i = tapepath.LastIndexOf("\") + 1
+                    i = tapepath.LastIndexOfAny({"\"c, "/"c}) + 1
                     l = tapepath.LastIndexOf(".") + 1
                     'Chop off extension
                     ext = tapepath.Substring(l)
@@ -161,7 +161,7 @@ Public Class CompareTapes
         End With
 
         'save the initial directory
-        Dim k1 As Integer = FilePath.LastIndexOf("\")
+        Dim k1 As Integer = FilePath.LastIndexOfAny({"\"c, "/"c})
         ' The folder is saved before the file is checked, so it is remembered even for a file that
         ' is rejected.
         Dim k As String = FilePath.Substring(0, k1)
@@ -949,7 +949,7 @@ CloseMDB:
 
         For Each fname In System.IO.Directory.GetFiles(common.AppPath + Folder)
 
-            p = fname.LastIndexOf("\") + 1
+            p = fname.LastIndexOfAny({"\"c, "/"c}) + 1
             ' The five characters before the dot must read "Units". For example, "House Units.xml"
             ' passes and "House.xml" does not.
             Dim s As Integer = fname.LastIndexOf(".") + 1
@@ -982,7 +982,7 @@ CloseMDB:
 
         For Each fname In System.IO.Directory.GetFiles(common.AppPath + Folder)
 
-            p = fname.LastIndexOf("\") + 1
+            p = fname.LastIndexOfAny({"\"c, "/"c}) + 1
             Dim s As Integer = fname.LastIndexOf(".") + 1
             'Chop off extension
             If fname.Substring(s) = Extension And _

@@ -237,8 +237,8 @@ Partial Public Class Designer
 
     End Function
     ''' <summary>
-    ''' End footage goes out in metric as stored. Otherwise it is multiplied by 10, so a stored 38
-    ''' is sent as 380.
+    ''' End footage goes out as stored on old-math machines, whose senders read it back unscaled.
+    ''' Otherwise it is multiplied by 10, so a stored 38 is sent as 380.
     ''' </summary>
     Private Function ForwardEndFootageDMValueArray(ByVal ScreensUsed As Integer) As Integer
 
@@ -253,7 +253,7 @@ Partial Public Class Designer
         Try
             'Now we put in the numbers for the actual screens we have
             While screens <> ScreensUsed
-                If mMath = MathType.Metric Then
+                If mMath = MathType.Old_Math Then
                     FEndFootage(screens) = mPattern.Forwards(screens).EndFootage
                 Else
                     FEndFootage(screens) = mPattern.Forwards(screens).EndFootage * 10
@@ -263,7 +263,7 @@ Partial Public Class Designer
             End While
             'we need to finish filling the array with the travel for screens not available
             For screens = screens To 14 '15 elements in arrays
-                If mMath = MathType.Metric Then
+                If mMath = MathType.Old_Math Then
                     FEndFootage(screens) = mPattern.Travel
                 Else
                     FEndFootage(screens) = mPattern.Travel * 10
@@ -289,7 +289,7 @@ Partial Public Class Designer
         Try
             'Now we put in the numbers for the actual screens we have
             While screens <> ScreensUsed
-                If mMath = MathType.Metric Then
+                If mMath = MathType.Old_Math Then
                     REndFootage(screens) = mPattern.Reverses(screens).EndFootage
                 Else
                     REndFootage(screens) = mPattern.Reverses(screens).EndFootage * 10
@@ -526,7 +526,7 @@ Partial Public Class Designer
         For Each sPath In Directory.GetFiles(Common.AppPath & Folder)
             strArray(index) = sPath
             ' The shown name keeps its extension, for example "House.txt".
-            NameStart = sPath.LastIndexOf("\") + 1 'Start of file name
+            NameStart = sPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1 'Start of file name
             ' A file with no dot gives NameEnd 0, so the whole path is compared and never matches.
             NameEnd = sPath.LastIndexOf(".") + 1 'Start of file extension; ie., txt, bru.
             If sPath.Substring(NameEnd) = "txt" Then 'This gets rid of the Popper Patterns
@@ -540,7 +540,7 @@ Partial Public Class Designer
 
         For Each sPath In Directory.GetFiles(Common.AppPath & Folder)
             strArray(index) = sPath
-            NameStart = sPath.LastIndexOf("\") + 1 'Start of file name
+            NameStart = sPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1 'Start of file name
             NameEnd = sPath.LastIndexOf(".") + 1 'Start of file extension; ie., txt, bru.
             If sPath.Substring(NameEnd) = "bru" Then 'This gets rid of the Popper Patterns
                 ChoppedName = sPath.Substring(NameStart)
@@ -552,7 +552,7 @@ Partial Public Class Designer
 
         For Each sPath In Directory.GetFiles(Common.AppPath & Folder)
             strArray(index) = sPath
-            NameStart = sPath.LastIndexOf("\") + 1 'Start of file name
+            NameStart = sPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1 'Start of file name
             NameEnd = sPath.LastIndexOf(".") + 1 'Start of file extension; ie., txt, bru.
             If sPath.Substring(NameEnd) = "rol" Then 'This gets rid of the Popper Patterns
                 ChoppedName = sPath.Substring(NameStart)

@@ -105,6 +105,7 @@ Public Class DMCheckerC
 
         ' Invoke runs the update on the form's thread. Only the first word is shown, matching the
         ' one-word reads.
+        val = values(0)
         Invoke(Sub()
                    txtReadValue.Text = CStr(values(0))
                End Sub)

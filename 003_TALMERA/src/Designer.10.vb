@@ -40,8 +40,8 @@ Partial Public Class Designer
         ' before mPattern or the saved directory is touched.
         Dim temp As Pattern = New Pattern(mMath)
         temp.OpenPatternFromFile(openFileDialog.FileName, False)
-        ' Everything before the last backslash is kept as the next start directory.
-        lastDelimiter = openFileDialog.FileName.LastIndexOf("\")
+        ' Everything before the last path separator is kept as the next start directory.
+        lastDelimiter = openFileDialog.FileName.LastIndexOf(IO.Path.DirectorySeparatorChar)
         Dim newDirectory As String = openFileDialog.FileName.Substring(0, lastDelimiter)
         My.MySettings.Default.InitialDirectory = newDirectory
         My.MySettings.Default.LastPatternOpened = openFileDialog.FileName

@@ -221,7 +221,7 @@ Partial Public Class Designer
                         Dim info As New IO.FileInfo(fDialog.FileName)
                         ' AppPath is joined directly to folder names, so it ends with a path
                         ' separator. The test ignores case.
-                        If info.DirectoryName.ToUpper = (common.AppPath).ToUpper + "PRELOADED" Then
+                        If info.DirectoryName.ToUpper = IO.Path.GetFullPath(common.AppPath & "PreLoaded").ToUpper Then
 
                             common.doBalloon(MLString.ml_string(1480, "Patterns can't be saved in the Preloaded Patterns folder"), 3)
                             Return False
@@ -257,7 +257,7 @@ Partial Public Class Designer
                     ' A pattern opened from PreLoaded is written under the same file name in
                     ' Patterns, e.g. AppPath\PreLoaded\X.txt becomes AppPath\Patterns\X.txt. The
                     ' PreLoaded file itself is not written here.
-                    If info.DirectoryName.ToUpper = (common.AppPath).ToUpper + "PRELOADED" Then
+                    If info.DirectoryName.ToUpper = IO.Path.GetFullPath(common.AppPath & "PreLoaded").ToUpper Then
                         Dim spath As String
                         spath = mPattern.Path
 
@@ -335,7 +335,7 @@ Partial Public Class Designer
                 Try
                     info = New IO.FileInfo(fDialog.FileName)
 
-                    If info.DirectoryName.ToUpper = (common.AppPath).ToUpper + "PRELOADED" Then
+                    If info.DirectoryName.ToUpper = IO.Path.GetFullPath(common.AppPath & "PreLoaded").ToUpper Then
                         common.doBalloon(MLString.ml_string(1486, "Patterns can't be saved in the preloaded patterns folder"), 3)
                         Exit Sub
                     End If

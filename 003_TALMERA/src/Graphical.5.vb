@@ -333,7 +333,7 @@ Partial Public Class Graphical
             mWait.Abort()
         End If
 
-        doBalloon(MLString.ml_string(977, "Write Timeout - Please check connections"), 3)
+        doBalloon(MLString.ml_string(1475, "Pattern Timed out"), 3)
     End Sub
 
     Private Sub mSender_GotError(ByVal msg As String) Handles mSender.GotError

@@ -396,17 +396,17 @@ Partial Public Class GraphsC
         ' control is captured. Without them, the image can show the previous state.
         Application.DoEvents()
         Thread.Sleep(250)
-        Hardcopy.CreateBitmap(FpLane).Save(AppPath & "lane.jpg")
+        Hardcopy.CreateBitmap(FpLane).Save(IO.Path.GetFullPath(AppPath & "lane.jpg"))
         Thread.Sleep(100)
 
 
-        Hardcopy.CreateBitmap(fpData).Save(AppPath & "forward.bmp")
+        Hardcopy.CreateBitmap(fpData).Save(IO.Path.GetFullPath(AppPath & "forward.bmp"))
         Thread.Sleep(100)
         ' The grid is captured once per sheet, with sheet 0 for forward and sheet 1 for reverse,
         ' so the sheet is switched between the two saves.
         fpData.ActiveSheetIndex = 1
         Application.DoEvents()
-        Hardcopy.CreateBitmap(fpData).Save(AppPath & "reverse.bmp")
+        Hardcopy.CreateBitmap(fpData).Save(IO.Path.GetFullPath(AppPath & "reverse.bmp"))
         Application.DoEvents()
         C1DockingTab.SelectedIndex = 1
         ' The chart is brought to the front on tab 1 and the message loop is pumped 50 times so
@@ -418,13 +418,13 @@ Partial Public Class GraphsC
         Next i
         Chart.SendToBack()
 
-        Hardcopy.CreateBitmap(Chart).Save(AppPath & "comp.jpg")
+        Hardcopy.CreateBitmap(Chart).Save(IO.Path.GetFullPath(AppPath & "comp.jpg"))
         Thread.Sleep(100)
-        Hardcopy.CreateBitmap(grdArrowZone).Save(AppPath & "arrowzone.jpg")
+        Hardcopy.CreateBitmap(grdArrowZone).Save(IO.Path.GetFullPath(AppPath & "arrowzone.jpg"))
         Thread.Sleep(100)
         Application.DoEvents()
 
-        Hardcopy.CreateBitmap(grdTrackZone).Save(AppPath & "trackzone.jpg")
+        Hardcopy.CreateBitmap(grdTrackZone).Save(IO.Path.GetFullPath(AppPath & "trackzone.jpg"))
 
         fTmp = New IO.FileStream(AppPath & "lane.jpg", IO.FileMode.Open, IO.FileAccess.Read)
         ReDim fileByteArray(fTmp.Length - 3)
@@ -548,18 +548,18 @@ Partial Public Class GraphsC
         rpt = New StandardReport
         Application.DoEvents()
         Thread.Sleep(250)
-        Hardcopy.CreateBitmap(fpData).Save(AppPath & "forward.jpg")
+        Hardcopy.CreateBitmap(fpData).Save(IO.Path.GetFullPath(AppPath & "forward.jpg"))
         Thread.Sleep(250)
         fpData.ActiveSheetIndex = 1
         Application.DoEvents()
-        Hardcopy.CreateBitmap(fpData).Save(AppPath & "reverse.jpg")
+        Hardcopy.CreateBitmap(fpData).Save(IO.Path.GetFullPath(AppPath & "reverse.jpg"))
         Thread.Sleep(250)
         Application.DoEvents()
         ' Tab 2 holds the 3D chart and must be shown before Lane3D is captured.
         C1DockingTab.SelectedIndex = 2
         Application.DoEvents()
         Thread.Sleep(250)
-        Hardcopy.CreateBitmap(Lane3D).Save(AppPath & "lane.jpg")
+        Hardcopy.CreateBitmap(Lane3D).Save(IO.Path.GetFullPath(AppPath & "lane.jpg"))
         Thread.Sleep(250)
 
         fTmp = New IO.FileStream(AppPath & "lane.jpg", IO.FileMode.Open, IO.FileAccess.Read)

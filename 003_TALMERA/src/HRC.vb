@@ -140,6 +140,7 @@ Public Class HRC
         dlgHR.ShowDialog()
         ' SetVal tells whether the dialog set a value; ShowDialog blocks until it closes.
         If dlgHR.SetVal Then
+            HostLinkCom1.WriteData(e.PlcAddress, Tempval.ToString)
             doBalloon(e.PlcAddress & " Val set to " & Tempval.ToString, 3)
         Else
             doBalloon("No value set", 3)

@@ -11,7 +11,7 @@ Public Class MovePattern
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
-        mSource = Source
+        mSource = Source.Replace(IO.Path.DirectorySeparatorChar, "\"c) ' Folders are split at "\" below.
         ' Positions of every backslash; for C:\App\Patterns\x.pat that is 2, 6 and 15.
         Dim list As New ArrayList
         Dim index As Integer = 0

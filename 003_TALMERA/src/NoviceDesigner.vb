@@ -595,9 +595,9 @@ Public Class NoviceDesigner
     End Sub
 
     Private Sub Designer_Closing(ByVal sender As Object, ByVal e As CancelEventArgs) Handles Me.Closing
-        ' The port is closed only when the close was not cancelled. The 250 ms pause follows in
-        ' either case.
-        If Not e.Cancel Then
+        ' The port is closed only when the close was not cancelled and Open has not already cleared
+        ' it. The 250 ms pause follows in either case.
+        If Not e.Cancel AndAlso mSender.PLC IsNot Nothing Then
             mSender.PLC.Close()
         End If
         Thread.Sleep(250)
@@ -814,7 +814,7 @@ Public Class NoviceDesigner
     Private Sub SendPattern(ByVal slot As Integer)
         mPattern = New Jalmeria.Pattern(mMath)
         mPattern.OpenPattern(AppPath() & "PreLoaded\" & mPatternName & ".bru")
-        msg = ml_string(975, "Download Pattern to slot #") & slot.ToString & Chr(10) & ml_string(847, " in lane machine?")
+        msg = ml_string(845, "Download ") & mPatternName & ml_string(846, " to slot #") & slot.ToString & Chr(10) & ml_string(847, " in lane machine?")
         ' The pattern file is opened before the question is asked. The arrays are filled and the
         ' wait screen started only when the answer is Yes.
         If DoQuestionBalloon(msg) = DialogResult.Yes Then
@@ -836,14 +836,14 @@ Public Class NoviceDesigner
         If Not IsNothing(mWait) Then
             mWait.Abort()
         End If
-        doBalloon(ml_string(976, "Download Complete"), AlertType.Information)
+        doBalloon(ml_string(1474, "Download Complete!"), AlertType.Information)
     End Sub
 
     Private Sub mSender_PatternTimedOut() Handles mSender.PatternTimedOut
         If Not IsNothing(mWait) Then
             mWait.Abort()
         End If
-        doBalloon(ml_string(977, "Write Timeout - Please check connections"), AlertType.Information)
+        doBalloon(ml_string(1475, "Pattern Timed out"), AlertType.Information)
     End Sub
 
     Private Sub mSender_GotError(ByVal msg As String) Handles mSender.GotError

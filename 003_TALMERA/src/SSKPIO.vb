@@ -84,7 +84,8 @@ Public Class SSKPIO
     End Sub
 
     Private Sub SSKPIO_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        mMachine = My.Settings.MT
+        ' ION I16 to I22 all use the ION layout and checks, kept under KustodianPlus_ION.
+        mMachine = If(Jalmeria.Machines.GetMachine(My.Settings.MT) = Machine.KustodianION, MachineAndModel.KustodianPlus_ION, CType(My.Settings.MT, MachineAndModel))
         ' This local shadows the class-level ds, and the grid binds to this one.
         Dim ds As DataSet
         Dim index As Integer = 0

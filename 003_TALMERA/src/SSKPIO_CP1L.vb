@@ -85,7 +85,8 @@ Public Class SSKPIO_CP1L
     ''' </summary>
     Private Sub SSKPIO_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
 
-        mMachine = CType(My.Settings.MT, MachineAndModel)
+        ' The CP1L models use the layouts of their groups: I23/I24 the ION one, A2/A3 the 9T9U9W one.
+        mMachine = If(Jalmeria.Machines.GetMachine(My.Settings.MT) = Machine.KustodianION, MachineAndModel.KustodianION225, MachineAndModel.KPLUS9T9U9W)
         Dim II As Integer
         For II = 0 To 19
             GridValue(II) = ""

@@ -43,7 +43,7 @@ Partial Class SSKUSTCP1L
         '
         resources.ApplyResources(Me.btnDisplayDefaultSettings, "btnDisplayDefaultSettings")
         Me.btnDisplayDefaultSettings.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnDisplayDefaultSettings.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnDisplayDefaultSettings.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnDisplayDefaultSettings.Name = "btnDisplayDefaultSettings"
         '
         'lblSelect
@@ -56,7 +56,7 @@ Partial Class SSKUSTCP1L
         '
         resources.ApplyResources(Me.btnPrint, "btnPrint")
         Me.btnPrint.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnPrint.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnPrint.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnPrint.Name = "btnPrint"
         '
         'lblGrid
@@ -90,14 +90,14 @@ Partial Class SSKUSTCP1L
         '
         resources.ApplyResources(Me.btnRead, "btnRead")
         Me.btnRead.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnRead.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnRead.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnRead.Name = "btnRead"
         '
         'btnSend
         '
         resources.ApplyResources(Me.btnSend, "btnSend")
         Me.btnSend.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnSend.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnSend.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnSend.Name = "btnSend"
         '
         'lblFormTitle

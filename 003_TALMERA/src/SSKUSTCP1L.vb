@@ -56,7 +56,7 @@ Public Class SSKUSTCP1L
     End Sub
 
     ''' <summary>
-    ''' Only the 9D and 9E models get a layout here: 18 settings whose names and DM addresses come
+    ''' The 9D, 9E, 9K and 9L models get a layout here: 18 settings whose names and DM addresses come
     ''' from dsSSKUST9E.xml.
     ''' </summary>
     Private Sub SSKUST_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -66,7 +66,7 @@ Public Class SSKUSTCP1L
         Dim ds As New DataSet
 
         Select Case mMachine
-            Case MachineAndModel.Kustodian9D, MachineAndModel.Kustodian9E
+            Case MachineAndModel.Kustodian9D, MachineAndModel.Kustodian9E, MachineAndModel.Kustodian9K, MachineAndModel.Kustodian9L
                 ' ReDim to 17 gives 18 entries, indexes 0 to 17, which are the rows
                 ' cboValue_SelectedIndexChanged handles.
                 ReDim GridValue(17)
@@ -187,7 +187,7 @@ Public Class SSKUSTCP1L
 
                     Case Else
                         Select Case mMachine
-                            Case MachineAndModel.Kustodian9D, MachineAndModel.Kustodian9E
+                            Case MachineAndModel.Kustodian9D, MachineAndModel.Kustodian9E, MachineAndModel.Kustodian9K, MachineAndModel.Kustodian9L
                                 Dim al(0) As Integer
                                 ' Only the first value is written here; mPLC_AfterWriteDone writes
                                 ' the rest, starting at DMIndex 1.
@@ -349,7 +349,7 @@ Public Class SSKUSTCP1L
         Dim fname As String = ""
 
         Select Case mMachine
-            Case MachineAndModel.Kustodian9D, MachineAndModel.Kustodian9E
+            Case MachineAndModel.Kustodian9D, MachineAndModel.Kustodian9E, MachineAndModel.Kustodian9K, MachineAndModel.Kustodian9L
 
                 fname = "DefaultKustodianSettings9E.txt"
         End Select
@@ -373,7 +373,7 @@ Public Class SSKUSTCP1L
     ''' </summary>
     Private Sub cboValue_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboValue.SelectedIndexChanged
         Select Case mMachine
-            Case MachineAndModel.Kustodian9D, MachineAndModel.Kustodian9E
+            Case MachineAndModel.Kustodian9D, MachineAndModel.Kustodian9E, MachineAndModel.Kustodian9K, MachineAndModel.Kustodian9L
                 Select Case r
                     ' Rows outside 0 to 17 are ignored.
                     Case 0, 1, 2, 3, 4, 5, 7, 8, 9, 10, 11, 12, 13, 14, 15, 16, 17
@@ -396,7 +396,7 @@ Public Class SSKUSTCP1L
         ' empty string.
         If Not grd.Sheets(0).GetText(r, 3) = "" Then
             Select Case mMachine
-                Case MachineAndModel.Kustodian9D, MachineAndModel.Kustodian9E
+                Case MachineAndModel.Kustodian9D, MachineAndModel.Kustodian9E, MachineAndModel.Kustodian9K, MachineAndModel.Kustodian9L
                     LoadCombosAndReturnValues9E(r)
                     Exit Sub
             End Select

@@ -296,8 +296,8 @@ Public Class SSPXSMB
         Next
         Dim value(0) As Integer
         value(0) = grd.Item(3, 0).Value
-        mPLC.Write(PLC.MemoryType.DM, "0072", value)
         DMIndex = 1
+        mPLC.Write(PLC.MemoryType.DM, "0072", value)
     End Sub
     Private Sub SetGridValuesAfterRead()
         For i = 0 To GridValue.GetLength(0) - 1

@@ -280,8 +280,8 @@ Public Class SSST
         Dim myArgs(0) As Integer
         ' CInt throws if row 0's value is empty or not numeric, so Send needs a value in that row.
         myArgs(0) = CInt(grd.Item(3, 0).Value)
-        mPLC.Write(PLC.MemoryType.DM, "0072", myArgs)
         DMIndex = 1
+        mPLC.Write(PLC.MemoryType.DM, "0072", myArgs)
 
     End Sub
 

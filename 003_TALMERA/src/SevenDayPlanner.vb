@@ -449,9 +449,9 @@ Public Class SevenDayPlanner
         Next
 
         ' These run through Invoke on the form's thread, since this code is reached from an mPLC
-        ' event.
-        Me.Invoke(mSaveGrid)
+        ' event. The grid shows the read before it is saved.
         Me.Invoke(mSetGridDatasource)
+        Me.Invoke(mSaveGrid)
 
     End Sub
     Private Delegate Sub delSaveGrid()

@@ -212,7 +212,7 @@ Public Class SpeedKW
 
             Case ("0692")
 
-                common.doBalloon(MLString.ml_string(976, "Download Complete"), 3)
+                common.doBalloon(MLString.ml_string(1474, "Download Complete!"), 3)
         End Select
     End Sub
 

@@ -189,7 +189,7 @@ Public Class SpeedKWCP1L
                 mPLC.Write(MemoryType.DM, "0692", 1, mdata)
                 Exit Sub
             Case "0692"
-                doBalloon(ml_string(976, "Download Complete"), 3)
+                doBalloon(ml_string(1474, "Download Complete!"), 3)
         End Select
     End Sub
     Private Sub mPLC_ReadError(ByVal type As PLCTC.MemoryType, ByVal Initial As String) Handles mPLC.ReadError

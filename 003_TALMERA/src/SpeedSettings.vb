@@ -236,9 +236,9 @@ Public Class SpeedSettings
         Values(0) = CInt(grd.Item(3, 0).Value)
 
         ' Row 0's value always goes to address 0681, whatever address its column 1 holds.
-        mPLC.Write(PLC.MemoryType.DM, "0681", Values)
-        ' Row 0 has been sent, so the AfterWriteDone chain continues from row 1.
+        ' Row 0 is sent here, so the AfterWriteDone chain continues from row 1; set first, as the reply can come at once.
         DMIndex = 1
+        mPLC.Write(PLC.MemoryType.DM, "0681", Values)
 
     End Sub
 

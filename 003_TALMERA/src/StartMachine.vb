@@ -45,6 +45,7 @@ Public Class StartMachine
         End With
         PortNumber = CInt(My.Settings.Comm)
         LoadPLC()
+        Read()
     End Sub
     Private Sub StartMachine_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         Try

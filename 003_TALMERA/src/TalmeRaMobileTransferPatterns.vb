@@ -157,7 +157,7 @@ Public Class TalmeRaMobileTransferPatterns
             ' Assigned before the extension check; a non-txt file is overwritten by the next file,
             ' because index only advances for txt files, so Patterns(i) always matches L2 item i.
             Patterns(index) = f
-            Dim pos1 As Integer = f.LastIndexOf("\") + 1
+            Dim pos1 As Integer = f.LastIndexOfAny({"\"c, "/"c}) + 1
             ' For "C:\App\Patterns\oil.txt" this gives "oil.txt" and "txt"; with no dot,
             ' LastIndexOf returns -1, so the whole path is compared and the file is skipped.
             Dim pos2 As Integer = f.LastIndexOf(".") + 1
@@ -170,7 +170,7 @@ Public Class TalmeRaMobileTransferPatterns
         Next
     End Sub
 
-    Private Sub mnuHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblHelp.Click
         msg = ml_string(1378, "This form is used to Transfer Patterns Between Pocket KOSI and Desktop KOSI.") & vbCr & ml_string(1379, "Click on [Connect to Pocket KOSI] to bring up a list of Patterns from both KOSI's.") & vbCr & ml_string(1380, "Click on a Pattern to Transfer") & vbCr & ml_string(1381, "Click on [>>] or [<<] to Transfer the Pattern.")
         MessageBoxEx.Show(msg, "", Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Information, Windows.Forms.MessageBoxDefaultButton.Button1, fMessageBox.enuLanguage.English, 5, "")
     End Sub

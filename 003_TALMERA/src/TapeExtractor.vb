@@ -205,7 +205,7 @@ Public Class TapeExtractor
                 ' Example: picking C:\T\lane1.xml gives a Path ending in lane1.xml.xml, so after
                 ' the last backslash and dropping four characters the label shows lane1.xml.
                 Path = common.AppPath() & "Tapes\" & ofd.FileName & ".xml"
-                LastBS = Path.LastIndexOf("\") + 1
+                LastBS = Path.LastIndexOfAny({"\"c, "/"c}) + 1
                 LastDot = Path.LastIndexOf(".") + 1
                 Extension = Path.Substring(LastDot)
                 FileName = Path.Substring(LastBS)
@@ -213,7 +213,7 @@ Public Class TapeExtractor
                 lblFileName.Text = FileName
                 SetDatagrid(grd, dtTapeTable)
                 ' The chosen folder is stored so the next dialog opens there.
-                SlashIndex = ofd.FileName.LastIndexOf("\")
+                SlashIndex = ofd.FileName.LastIndexOfAny({"\"c, "/"c})
                 FilePath = ofd.FileName.Substring(0, SlashIndex)
                 My.Settings.InitialDirectory = FilePath
                 My.Settings.Save()
@@ -248,7 +248,7 @@ Public Class TapeExtractor
             If .ShowDialog <> System.Windows.Forms.DialogResult.Cancel Then
                 'Save the file path where we are opening the file FROM
                 DBPath = .FileName
-                index1 = DBPath.LastIndexOf("\")
+                index1 = DBPath.LastIndexOfAny({"\"c, "/"c})
                 Filepath = DBPath.Substring(0, index1)
 
                 My.Settings.InitialDirectory = Filepath

@@ -194,9 +194,9 @@ Public Class TurnSettings
     ' to 7 follow, one per AfterWriteDone.
     mDataAddress = "0757"
     mWriteValues(0) = grd.Item(3, 0).Value
-    Me.mPLC.Write(PLC.MemoryType.DM, mDataAddress, mWriteValues)
-    ' Row 0 is already sent, so the chain continues at row 1 and ends once DMIndex passes 7.
+    ' Row 0 is sent here, so the chain continues at row 1 and ends once DMIndex passes 7.
     DMIndex = 1
+    Me.mPLC.Write(PLC.MemoryType.DM, mDataAddress, mWriteValues)
 
   End Sub
 

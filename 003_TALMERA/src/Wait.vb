@@ -55,4 +55,18 @@ Public Class Wait
         Cursor.Position = New Point(Cursor.Position.X - 50, Cursor.Position.Y - 50)
         Cursor.Clip = New Rectangle(Me.Location, Me.Size)
     End Sub
+
+    ''' <summary>
+    ''' Every caller shows this on a thread of its own and ends it by aborting that thread. The form
+    ''' runs as that thread's own window, so other threads' forms stay usable, and an abort takes the
+    ''' window down with the thread.
+    ''' </summary>
+    Public Shadows Function ShowDialog() As DialogResult
+        Try
+            Application.Run(Me)
+        Catch ex As Threading.ThreadAbortException
+            Dispose()
+        End Try
+        Return DialogResult
+    End Function
 End Class

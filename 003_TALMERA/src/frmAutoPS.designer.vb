@@ -71,14 +71,14 @@ Partial Class frmAutoPS
         '
         resources.ApplyResources(Me.cmdSend, "cmdSend")
         Me.cmdSend.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.cmdSend.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.cmdSend.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.cmdSend.Name = "cmdSend"
         '
         'cmdRead
         '
         resources.ApplyResources(Me.cmdRead, "cmdRead")
         Me.cmdRead.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.cmdRead.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.cmdRead.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.cmdRead.Name = "cmdRead"
         '
         'Label1

@@ -464,9 +464,9 @@ Public Class frmAutoPS
 
         Next i
 
-        ' Invoke runs both on the UI thread, whichever thread raised the PLC event.
-        Me.Invoke(mSaveGrid)
+        ' Invoke runs both on the UI thread, whichever thread raised the PLC event; the grid shows the read before it is saved.
         Me.Invoke(mSetGridDatasource)
+        Me.Invoke(mSaveGrid)
 
     End Sub
     Private Sub SetGridDatasource()

@@ -73,7 +73,7 @@ Partial Class frmHelp
         '
         resources.ApplyResources(Me.btnPlay, "btnPlay")
         Me.btnPlay.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnPlay.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnPlay.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnPlay.Name = "btnPlay"
         '
         'PBar

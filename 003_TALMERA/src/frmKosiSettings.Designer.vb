@@ -158,7 +158,7 @@ Partial Class frmKosiSettings
         '
         resources.ApplyResources(Me.btnGetPatterns, "btnGetPatterns")
         Me.btnGetPatterns.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnGetPatterns.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0,Byte),Integer), CType(CType(29,Byte),Integer), CType(CType(31,Byte),Integer), CType(CType(112,Byte),Integer))
+        Me.btnGetPatterns.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(29,Byte),Integer), CType(CType(31,Byte),Integer), CType(CType(112,Byte),Integer))
         Me.btnGetPatterns.Name = "btnGetPatterns"
         '
         'Label8
@@ -185,7 +185,7 @@ Partial Class frmKosiSettings
         Me.btnCableQuestions.BackColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(128,Byte),Integer), CType(CType(0,Byte),Integer))
         Me.btnCableQuestions.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
         resources.ApplyResources(Me.btnCableQuestions, "btnCableQuestions")
-        Me.btnCableQuestions.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0,Byte),Integer), CType(CType(29,Byte),Integer), CType(CType(31,Byte),Integer), CType(CType(112,Byte),Integer))
+        Me.btnCableQuestions.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(29,Byte),Integer), CType(CType(31,Byte),Integer), CType(CType(112,Byte),Integer))
         Me.btnCableQuestions.Name = "btnCableQuestions"
         Me.btnCableQuestions.UseVisualStyleBackColor = false
         '
@@ -193,7 +193,7 @@ Partial Class frmKosiSettings
         '
         resources.ApplyResources(Me.cmdDeviceManager, "cmdDeviceManager")
         Me.cmdDeviceManager.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.cmdDeviceManager.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0,Byte),Integer), CType(CType(29,Byte),Integer), CType(CType(31,Byte),Integer), CType(CType(112,Byte),Integer))
+        Me.cmdDeviceManager.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(29,Byte),Integer), CType(CType(31,Byte),Integer), CType(CType(112,Byte),Integer))
         Me.cmdDeviceManager.Name = "cmdDeviceManager"
         '
         'Label18
@@ -245,7 +245,7 @@ Partial Class frmKosiSettings
         '
         resources.ApplyResources(Me.cmdOK, "cmdOK")
         Me.cmdOK.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.cmdOK.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0,Byte),Integer), CType(CType(29,Byte),Integer), CType(CType(31,Byte),Integer), CType(CType(112,Byte),Integer))
+        Me.cmdOK.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(29,Byte),Integer), CType(CType(31,Byte),Integer), CType(CType(112,Byte),Integer))
         Me.cmdOK.Name = "cmdOK"
         '
         'PicCenterLogo
@@ -258,7 +258,7 @@ Partial Class frmKosiSettings
         '
         resources.ApplyResources(Me.cmdCancel, "cmdCancel")
         Me.cmdCancel.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.cmdCancel.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0,Byte),Integer), CType(CType(29,Byte),Integer), CType(CType(31,Byte),Integer), CType(CType(112,Byte),Integer))
+        Me.cmdCancel.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(29,Byte),Integer), CType(CType(31,Byte),Integer), CType(CType(112,Byte),Integer))
         Me.cmdCancel.Name = "cmdCancel"
         '
         'lblModel
@@ -272,7 +272,7 @@ Partial Class frmKosiSettings
         '
         resources.ApplyResources(Me.cmdApply, "cmdApply")
         Me.cmdApply.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.cmdApply.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0,Byte),Integer), CType(CType(29,Byte),Integer), CType(CType(31,Byte),Integer), CType(CType(112,Byte),Integer))
+        Me.cmdApply.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(29,Byte),Integer), CType(CType(31,Byte),Integer), CType(CType(112,Byte),Integer))
         Me.cmdApply.Name = "cmdApply"
         '
         'lblApplicationVersion
@@ -301,14 +301,14 @@ Partial Class frmKosiSettings
         '
         resources.ApplyResources(Me.btnDownloadFiullVersion, "btnDownloadFiullVersion")
         Me.btnDownloadFiullVersion.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnDownloadFiullVersion.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0,Byte),Integer), CType(CType(29,Byte),Integer), CType(CType(31,Byte),Integer), CType(CType(112,Byte),Integer))
+        Me.btnDownloadFiullVersion.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(29,Byte),Integer), CType(CType(31,Byte),Integer), CType(CType(112,Byte),Integer))
         Me.btnDownloadFiullVersion.Name = "btnDownloadFiullVersion"
         '
         'btnUpdates
         '
         resources.ApplyResources(Me.btnUpdates, "btnUpdates")
         Me.btnUpdates.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnUpdates.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0,Byte),Integer), CType(CType(29,Byte),Integer), CType(CType(31,Byte),Integer), CType(CType(112,Byte),Integer))
+        Me.btnUpdates.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255,Byte),Integer), CType(CType(29,Byte),Integer), CType(CType(31,Byte),Integer), CType(CType(112,Byte),Integer))
         Me.btnUpdates.Name = "btnUpdates"
         '
         'chkWebContent

@@ -434,7 +434,7 @@ Public Class frmKosiSettings
 
         ' Item order defines the TW index kept in settings, so inserting or reordering items makes
         ' saved indexes point at a different firmware. The same name can carry different codes per
-        ' machine, for example S3002 is 325 on Phoenix S and 141 on Walker.
+        ' machine, for example S3002 is 325 on Standard and 141 on Phoenix S Model C.
         Me.drpThoughtware.Items.Clear()
         ' Start from the saved brush setting. The brush-equipped models below override it to
         ' checked.
@@ -491,7 +491,7 @@ Public Class frmKosiSettings
 
                 chkBrush.Checked = True
 
-            Case 3 'Phoenix S 
+            Case 3 'STANDARD
                 drpThoughtware.Items.Add(New common.MyObject("S3002", 325))
                 drpThoughtware.Items.Add(New common.MyObject("S3003", 300))
                 drpThoughtware.Items.Add(New common.MyObject("S3004", 301))
@@ -534,7 +534,7 @@ Public Class frmKosiSettings
                 drpThoughtware.Items.Add(New common.MyObject("VB808", 364))
 
                 drpThoughtware.Items.Add(New common.MyObject("VB818", 309))
-            Case 4 'STANDARD
+            Case 4 'PHOENIX S MODEL B
                 drpThoughtware.Items.Add(New common.MyObject("ST991", 100))
                 drpThoughtware.Items.Add(New common.MyObject("ST992", 101))
                 drpThoughtware.Items.Add(New common.MyObject("ST993", 102))
@@ -548,7 +548,7 @@ Public Class frmKosiSettings
                 drpThoughtware.Items.Add(New common.MyObject("ST2007", 83))
                 drpThoughtware.Items.Add(New common.MyObject("ST2008", 84))
                 drpThoughtware.Items.Add(New common.MyObject("ST2009", 85))
-            Case 5 'Kustodian Walker
+            Case 5 'PHOENIX S MODEL C
                 drpThoughtware.Items.Add(New common.MyObject("S3001", 140))
                 drpThoughtware.Items.Add(New common.MyObject("S3002", 141))
                 drpThoughtware.Items.Add(New common.MyObject("S3003", 120))
@@ -557,7 +557,7 @@ Public Class frmKosiSettings
                 drpThoughtware.Items.Add(New common.MyObject("S3006", 123))
                 drpThoughtware.Items.Add(New common.MyObject("S3007", 124))
                 drpThoughtware.Items.Add(New common.MyObject("S3008", 125))
-            Case 6 'KUSTODIAN ION TOUCH
+            Case 6 'KUSTODIAN WALKER
                 drpThoughtware.Items.Add(New common.MyObject("ZTR39", 183))
                 drpThoughtware.Items.Add(New common.MyObject("ZTR40", 180))
                 drpThoughtware.Items.Add(New common.MyObject("ZTR41", 181))
@@ -571,7 +571,7 @@ Public Class frmKosiSettings
                 drpThoughtware.Items.Add(New common.MyObject("ZTR49", 190))
                 chkBrush.Checked = True
 
-            Case 7 'IONTC
+            Case 7 'WalkerTC
                 drpThoughtware.Items.Add(New common.MyObject("M28", 200))
                 drpThoughtware.Items.Add(New common.MyObject("M29", 201))
                 drpThoughtware.Items.Add(New common.MyObject("M30", 202))
@@ -581,7 +581,7 @@ Public Class frmKosiSettings
                 drpThoughtware.Items.Add(New common.MyObject("M33A", 208))
                 chkBrush.Checked = True
 
-            Case 8 'WalkerTC
+            Case 8 'IONTC
                 drpThoughtware.Items.Add(New common.MyObject("M28", 250))
                 drpThoughtware.Items.Add(New common.MyObject("M29", 251))
                 drpThoughtware.Items.Add(New common.MyObject("M30", 252))

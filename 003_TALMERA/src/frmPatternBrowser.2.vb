@@ -199,7 +199,7 @@ Partial Public Class frmPatternBrowser
             ' A skipped file's path is therefore overwritten by the next one. Index also carries
             ' on across both folders.
             Patterns(index) = patternL
-            Dim startpos As Integer = patternL.LastIndexOf("\") + 1
+            Dim startpos As Integer = patternL.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1
 
             ' For "...\Patterns\House.txt" this gives s = "txt" and tt = "House.txt". The match is
             ' case-sensitive, and a name with no dot yields the whole path.

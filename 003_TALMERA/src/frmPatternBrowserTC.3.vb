@@ -380,7 +380,7 @@ Partial Public Class frmPatternBrowserTC
         ' index restarts at 0 and both folders append to the same array, so Patterns positions
         ' line up with the list box items.
         index = 0
-        For i As Integer = 0 To 11499
+        For i As Integer = 0 To 1499
             Patterns(i) = ""
         Next
         ListPatterns("Patterns")
@@ -545,7 +545,7 @@ Partial Public Class frmPatternBrowserTC
             ' This keeps Patterns(L.SelectedIndex) pointing at the file shown in the list.
             Patterns(index) = fPath
 
-            Dim startPos As Integer = fPath.LastIndexOf(ml_string(1499, "\")) + 1
+            Dim startPos As Integer = fPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1
             'get start pos so we chop off the app path and just show the file name in the listbox
             Dim extensionPos As Integer = fPath.LastIndexOf(".") + 1
             'get the extension pos so we can check the file type

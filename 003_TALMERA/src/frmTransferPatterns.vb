@@ -147,7 +147,7 @@ Public Class frmTransferPatterns
             ' because index only advances on txt, so Patterns(i) stays the full path of row i in
             ' L2.
             Patterns(index) = File
-            i = File.LastIndexOf("\") + 1
+            i = File.LastIndexOf(Path.DirectorySeparatorChar) + 1
             ' Example: "...\Patterns\oil.txt" gives fn "oil.txt" and ext "txt". A name without a
             ' dot yields the whole path as ext, so it is skipped. The test is case-sensitive.
             i2 = File.LastIndexOf(".") + 1
@@ -160,7 +160,7 @@ Public Class frmTransferPatterns
         Next
     End Sub
 
-    Private Sub mnuHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblHelp.Click
 
         msg = MLString.ml_string(1378, "This form is used to Transfer Patterns Between Pocket KOSI and Desktop KOSI.") & Chr(13) &
         MLString.ml_string(1379, "Click on [Connect to Pocket KOSI] to bring up a list of Patterns from both KOSI's.") & Chr(13) &

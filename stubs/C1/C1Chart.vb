@@ -41,7 +41,7 @@ Namespace C1.Win.C1Chart
         Public Property PropBag As String
 
         Public Sub New()
-            SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw Or ControlStyles.UserPaint, True)
+            SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw Or ControlStyles.UserPaint Or ControlStyles.SupportsTransparentBackColor, True)
             MyBase.BackColor = Color.White
             ChartGroups = New ChartGroups(Me)
             ChartArea = New Area(Me)

@@ -274,7 +274,9 @@ Namespace FarPoint.Win.Spread
             If Shifted IsNot Nothing Then Shifted(index, count)
             Sheet.Touch()
         End Sub
+        ''' <summary>Removes count rows or columns from index; rows of a bound sheet leave its data source too.</summary>
         Public Sub Remove(index As Integer, count As Integer)
+            If Sheet.Rows Is Me AndAlso Sheet.IsBound Then Sheet.RemoveDataRows(index, count)
             If index < Items.Count Then Items.RemoveRange(index, Math.Min(count, Items.Count - index))
             mCount = Math.Max(0, mCount - count)
             If Shifted IsNot Nothing Then Shifted(index, -count)
@@ -548,6 +550,12 @@ Namespace FarPoint.Win.Spread
                 Touch()
             End Set
         End Property
+
+        Friend Sub RemoveDataRows(index As Integer, count As Integer)
+            For i = Math.Min(index + count, mList.Count) - 1 To index Step -1
+                mList.RemoveAt(i)
+            Next
+        End Sub
 
         Private Sub ListChanged(sender As Object, e As ListChangedEventArgs)
             Touch()

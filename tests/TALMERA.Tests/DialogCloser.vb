@@ -11,7 +11,7 @@ Public Class DialogCloser
     Private WithEvents mTimer As New Timer With {.Interval = 50, .Enabled = True}
 
     Private Sub mTimer_Tick(sender As Object, e As EventArgs) Handles mTimer.Tick
-        For Each box In Application.OpenForms.OfType(Of fMessageBox)().Where(Function(f) f.Visible).ToList()
+        For Each box In Application.OpenForms.OfType(Of fMessageBox)().Where(Function(f) f.Visible AndAlso f.AcceptButton IsNot Nothing).ToList()
             Messages.Add(box.Message)
             box.DialogResult = CType(box.AcceptButton, Button).DialogResult
         Next
