@@ -157,7 +157,7 @@ Public Class TalmeRaMobileTransferPatterns
             ' Assigned before the extension check; a non-txt file is overwritten by the next file,
             ' because index only advances for txt files, so Patterns(i) always matches L2 item i.
             Patterns(index) = f
-            Dim pos1 As Integer = f.LastIndexOfAny({"\"c, "/"c}) + 1
+            Dim pos1 As Integer = f.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1
             ' For "C:\App\Patterns\oil.txt" this gives "oil.txt" and "txt"; with no dot,
             ' LastIndexOf returns -1, so the whole path is compared and the file is skipped.
             Dim pos2 As Integer = f.LastIndexOf(".") + 1

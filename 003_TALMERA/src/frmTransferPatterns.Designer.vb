@@ -79,7 +79,7 @@ Partial Class frmTransferPatterns
         '
         Me.cmdSend.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
         resources.ApplyResources(Me.cmdSend, "cmdSend")
-        Me.cmdSend.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.cmdSend.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.cmdSend.Name = "cmdSend"
         '
         'Label5
