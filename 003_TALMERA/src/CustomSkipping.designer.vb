@@ -86,7 +86,7 @@ Partial Class CustomSkipping
         '
         resources.ApplyResources(Me.btnSendRightToLeft, "btnSendRightToLeft")
         Me.btnSendRightToLeft.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnSendRightToLeft.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnSendRightToLeft.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnSendRightToLeft.Name = "btnSendRightToLeft"
         Me.btnSendRightToLeft.Tag = "SR"
         '
@@ -106,7 +106,7 @@ Partial Class CustomSkipping
         '
         resources.ApplyResources(Me.btnSendLeftToRight, "btnSendLeftToRight")
         Me.btnSendLeftToRight.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnSendLeftToRight.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnSendLeftToRight.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnSendLeftToRight.Name = "btnSendLeftToRight"
         Me.btnSendLeftToRight.Tag = "SL"
         '
@@ -371,7 +371,7 @@ Partial Class CustomSkipping
         '
         resources.ApplyResources(Me.btnSaveLRDefaults, "btnSaveLRDefaults")
         Me.btnSaveLRDefaults.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnSaveLRDefaults.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnSaveLRDefaults.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnSaveLRDefaults.Name = "btnSaveLRDefaults"
         Me.btnSaveLRDefaults.Tag = "SL"
         '
@@ -379,7 +379,7 @@ Partial Class CustomSkipping
         '
         resources.ApplyResources(Me.btnSaveRLDefaults, "btnSaveRLDefaults")
         Me.btnSaveRLDefaults.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnSaveRLDefaults.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnSaveRLDefaults.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnSaveRLDefaults.Name = "btnSaveRLDefaults"
         Me.btnSaveRLDefaults.Tag = "SL"
         '
@@ -407,7 +407,7 @@ Partial Class CustomSkipping
         '
         resources.ApplyResources(Me.btnOpenLR, "btnOpenLR")
         Me.btnOpenLR.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnOpenLR.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnOpenLR.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnOpenLR.Name = "btnOpenLR"
         Me.btnOpenLR.Tag = "SL"
         '
@@ -415,7 +415,7 @@ Partial Class CustomSkipping
         '
         resources.ApplyResources(Me.btnPrintLeftRight, "btnPrintLeftRight")
         Me.btnPrintLeftRight.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnPrintLeftRight.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnPrintLeftRight.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnPrintLeftRight.Name = "btnPrintLeftRight"
         Me.btnPrintLeftRight.Tag = "RL"
         '
@@ -443,7 +443,7 @@ Partial Class CustomSkipping
         '
         resources.ApplyResources(Me.btnOpenRL, "btnOpenRL")
         Me.btnOpenRL.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnOpenRL.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnOpenRL.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnOpenRL.Name = "btnOpenRL"
         Me.btnOpenRL.Tag = "SL"
         '
@@ -451,7 +451,7 @@ Partial Class CustomSkipping
         '
         resources.ApplyResources(Me.btnPrintRL, "btnPrintRL")
         Me.btnPrintRL.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnPrintRL.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnPrintRL.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnPrintRL.Name = "btnPrintRL"
         Me.btnPrintRL.Tag = "RL"
         '
@@ -463,7 +463,7 @@ Partial Class CustomSkipping
         '
         resources.ApplyResources(Me.btnDeleteLeftRight, "btnDeleteLeftRight")
         Me.btnDeleteLeftRight.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnDeleteLeftRight.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnDeleteLeftRight.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnDeleteLeftRight.Name = "btnDeleteLeftRight"
         Me.btnDeleteLeftRight.Tag = "SL"
         '
@@ -471,7 +471,7 @@ Partial Class CustomSkipping
         '
         resources.ApplyResources(Me.btnSkip1LaneLeftRight, "btnSkip1LaneLeftRight")
         Me.btnSkip1LaneLeftRight.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnSkip1LaneLeftRight.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnSkip1LaneLeftRight.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnSkip1LaneLeftRight.Name = "btnSkip1LaneLeftRight"
         Me.btnSkip1LaneLeftRight.Tag = "SL"
         '
@@ -479,7 +479,7 @@ Partial Class CustomSkipping
         '
         resources.ApplyResources(Me.btnSkip1PairLeftRight, "btnSkip1PairLeftRight")
         Me.btnSkip1PairLeftRight.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnSkip1PairLeftRight.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnSkip1PairLeftRight.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnSkip1PairLeftRight.Name = "btnSkip1PairLeftRight"
         Me.btnSkip1PairLeftRight.Tag = "SL"
         '
@@ -487,7 +487,7 @@ Partial Class CustomSkipping
         '
         resources.ApplyResources(Me.btnSkip1PairRightleft, "btnSkip1PairRightleft")
         Me.btnSkip1PairRightleft.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnSkip1PairRightleft.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnSkip1PairRightleft.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnSkip1PairRightleft.Name = "btnSkip1PairRightleft"
         Me.btnSkip1PairRightleft.Tag = "SL"
         '
@@ -495,7 +495,7 @@ Partial Class CustomSkipping
         '
         resources.ApplyResources(Me.btnSkip1LaneRightLeft, "btnSkip1LaneRightLeft")
         Me.btnSkip1LaneRightLeft.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnSkip1LaneRightLeft.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnSkip1LaneRightLeft.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnSkip1LaneRightLeft.Name = "btnSkip1LaneRightLeft"
         Me.btnSkip1LaneRightLeft.Tag = "SL"
         '
@@ -503,7 +503,7 @@ Partial Class CustomSkipping
         '
         resources.ApplyResources(Me.btnDeleteRightLeft, "btnDeleteRightLeft")
         Me.btnDeleteRightLeft.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnDeleteRightLeft.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnDeleteRightLeft.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnDeleteRightLeft.Name = "btnDeleteRightLeft"
         Me.btnDeleteRightLeft.Tag = "SL"
         '

@@ -569,7 +569,7 @@ Partial Class GlobalLaneToLane
         '
         Me.btnAdjustRail.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
         resources.ApplyResources(Me.btnAdjustRail, "btnAdjustRail")
-        Me.btnAdjustRail.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnAdjustRail.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnAdjustRail.Name = "btnAdjustRail"
         Me.btnAdjustRail.Tag = "RL"
         '
@@ -577,7 +577,7 @@ Partial Class GlobalLaneToLane
         '
         Me.btnAdjustCapping.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
         resources.ApplyResources(Me.btnAdjustCapping, "btnAdjustCapping")
-        Me.btnAdjustCapping.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnAdjustCapping.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnAdjustCapping.Name = "btnAdjustCapping"
         Me.btnAdjustCapping.Tag = "RL"
         '

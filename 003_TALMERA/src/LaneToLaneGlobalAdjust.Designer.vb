@@ -79,7 +79,7 @@ Partial Class LaneToLaneGlobalAdjust
         '
         resources.ApplyResources(Me.btnSendRightToLeft, "btnSendRightToLeft")
         Me.btnSendRightToLeft.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnSendRightToLeft.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnSendRightToLeft.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnSendRightToLeft.Name = "btnSendRightToLeft"
         Me.btnSendRightToLeft.Tag = "SR"
         '
@@ -87,7 +87,7 @@ Partial Class LaneToLaneGlobalAdjust
         '
         resources.ApplyResources(Me.btnReadRightToLeft, "btnReadRightToLeft")
         Me.btnReadRightToLeft.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnReadRightToLeft.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnReadRightToLeft.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnReadRightToLeft.Name = "btnReadRightToLeft"
         Me.btnReadRightToLeft.Tag = "RR"
         '
@@ -109,7 +109,7 @@ Partial Class LaneToLaneGlobalAdjust
         '
         resources.ApplyResources(Me.btnSendLeftToRight, "btnSendLeftToRight")
         Me.btnSendLeftToRight.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnSendLeftToRight.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnSendLeftToRight.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnSendLeftToRight.Name = "btnSendLeftToRight"
         Me.btnSendLeftToRight.Tag = "SL"
         '
@@ -117,7 +117,7 @@ Partial Class LaneToLaneGlobalAdjust
         '
         resources.ApplyResources(Me.btnReadLeftToRight, "btnReadLeftToRight")
         Me.btnReadLeftToRight.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnReadLeftToRight.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnReadLeftToRight.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnReadLeftToRight.Name = "btnReadLeftToRight"
         Me.btnReadLeftToRight.Tag = "RL"
         '
@@ -368,7 +368,7 @@ Partial Class LaneToLaneGlobalAdjust
         '
         resources.ApplyResources(Me.btnSaveLRDefaults, "btnSaveLRDefaults")
         Me.btnSaveLRDefaults.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnSaveLRDefaults.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnSaveLRDefaults.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnSaveLRDefaults.Name = "btnSaveLRDefaults"
         Me.btnSaveLRDefaults.Tag = "SL"
         '
@@ -376,7 +376,7 @@ Partial Class LaneToLaneGlobalAdjust
         '
         resources.ApplyResources(Me.btnSaveRLDefaults, "btnSaveRLDefaults")
         Me.btnSaveRLDefaults.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnSaveRLDefaults.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnSaveRLDefaults.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnSaveRLDefaults.Name = "btnSaveRLDefaults"
         Me.btnSaveRLDefaults.Tag = "SL"
         '
@@ -384,7 +384,7 @@ Partial Class LaneToLaneGlobalAdjust
         '
         resources.ApplyResources(Me.btnAdjustCappingLR, "btnAdjustCappingLR")
         Me.btnAdjustCappingLR.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnAdjustCappingLR.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnAdjustCappingLR.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnAdjustCappingLR.Name = "btnAdjustCappingLR"
         Me.btnAdjustCappingLR.Tag = "RL"
         '
@@ -392,7 +392,7 @@ Partial Class LaneToLaneGlobalAdjust
         '
         resources.ApplyResources(Me.btnAdjustRailLR, "btnAdjustRailLR")
         Me.btnAdjustRailLR.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnAdjustRailLR.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnAdjustRailLR.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnAdjustRailLR.Name = "btnAdjustRailLR"
         Me.btnAdjustRailLR.Tag = "RL"
         '
@@ -400,7 +400,7 @@ Partial Class LaneToLaneGlobalAdjust
         '
         resources.ApplyResources(Me.btnAdjustRailRL, "btnAdjustRailRL")
         Me.btnAdjustRailRL.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnAdjustRailRL.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnAdjustRailRL.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnAdjustRailRL.Name = "btnAdjustRailRL"
         Me.btnAdjustRailRL.Tag = "RL"
         '
@@ -408,7 +408,7 @@ Partial Class LaneToLaneGlobalAdjust
         '
         resources.ApplyResources(Me.btnAdjustCappingRL, "btnAdjustCappingRL")
         Me.btnAdjustCappingRL.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnAdjustCappingRL.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnAdjustCappingRL.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnAdjustCappingRL.Name = "btnAdjustCappingRL"
         Me.btnAdjustCappingRL.Tag = "RL"
         '
@@ -416,7 +416,7 @@ Partial Class LaneToLaneGlobalAdjust
         '
         resources.ApplyResources(Me.btnOpenLeftRight, "btnOpenLeftRight")
         Me.btnOpenLeftRight.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnOpenLeftRight.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnOpenLeftRight.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnOpenLeftRight.Name = "btnOpenLeftRight"
         Me.btnOpenLeftRight.Tag = "RL"
         '
@@ -424,7 +424,7 @@ Partial Class LaneToLaneGlobalAdjust
         '
         resources.ApplyResources(Me.btnDeleteLeftRight, "btnDeleteLeftRight")
         Me.btnDeleteLeftRight.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnDeleteLeftRight.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnDeleteLeftRight.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnDeleteLeftRight.Name = "btnDeleteLeftRight"
         Me.btnDeleteLeftRight.Tag = "RL"
         '
@@ -432,7 +432,7 @@ Partial Class LaneToLaneGlobalAdjust
         '
         resources.ApplyResources(Me.btnOpenRightLeft, "btnOpenRightLeft")
         Me.btnOpenRightLeft.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnOpenRightLeft.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnOpenRightLeft.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnOpenRightLeft.Name = "btnOpenRightLeft"
         Me.btnOpenRightLeft.Tag = "RR"
         '
@@ -440,7 +440,7 @@ Partial Class LaneToLaneGlobalAdjust
         '
         resources.ApplyResources(Me.btnDeleteRightLeft, "btnDeleteRightLeft")
         Me.btnDeleteRightLeft.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnDeleteRightLeft.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnDeleteRightLeft.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnDeleteRightLeft.Name = "btnDeleteRightLeft"
         Me.btnDeleteRightLeft.Tag = "RR"
         '

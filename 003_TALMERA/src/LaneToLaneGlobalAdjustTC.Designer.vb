@@ -85,7 +85,7 @@ Partial Class LaneToLaneGlobalAdjustTC
         '
         resources.ApplyResources(Me.btnDefaults, "btnDefaults")
         Me.btnDefaults.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnDefaults.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnDefaults.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnDefaults.Name = "btnDefaults"
         Me.btnDefaults.Tag = "RL"
         '
@@ -93,7 +93,7 @@ Partial Class LaneToLaneGlobalAdjustTC
         '
         resources.ApplyResources(Me.btnSendRightToLeft, "btnSendRightToLeft")
         Me.btnSendRightToLeft.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnSendRightToLeft.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnSendRightToLeft.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnSendRightToLeft.Name = "btnSendRightToLeft"
         Me.btnSendRightToLeft.Tag = "SR"
         '
@@ -101,7 +101,7 @@ Partial Class LaneToLaneGlobalAdjustTC
         '
         resources.ApplyResources(Me.btnReadRightToLeft, "btnReadRightToLeft")
         Me.btnReadRightToLeft.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnReadRightToLeft.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnReadRightToLeft.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnReadRightToLeft.Name = "btnReadRightToLeft"
         Me.btnReadRightToLeft.Tag = "RR"
         '
@@ -123,7 +123,7 @@ Partial Class LaneToLaneGlobalAdjustTC
         '
         resources.ApplyResources(Me.btnSendLeftToRight, "btnSendLeftToRight")
         Me.btnSendLeftToRight.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnSendLeftToRight.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnSendLeftToRight.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnSendLeftToRight.Name = "btnSendLeftToRight"
         Me.btnSendLeftToRight.Tag = "SL"
         '
@@ -131,7 +131,7 @@ Partial Class LaneToLaneGlobalAdjustTC
         '
         resources.ApplyResources(Me.btnReadLeftToRight, "btnReadLeftToRight")
         Me.btnReadLeftToRight.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnReadLeftToRight.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnReadLeftToRight.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnReadLeftToRight.Name = "btnReadLeftToRight"
         Me.btnReadLeftToRight.Tag = "RL"
         '
@@ -386,7 +386,7 @@ Partial Class LaneToLaneGlobalAdjustTC
         '
         resources.ApplyResources(Me.btnSaveLRDefaults, "btnSaveLRDefaults")
         Me.btnSaveLRDefaults.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnSaveLRDefaults.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnSaveLRDefaults.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnSaveLRDefaults.Name = "btnSaveLRDefaults"
         Me.btnSaveLRDefaults.Tag = "SL"
         '
@@ -394,7 +394,7 @@ Partial Class LaneToLaneGlobalAdjustTC
         '
         resources.ApplyResources(Me.btnSaveRLDefaults, "btnSaveRLDefaults")
         Me.btnSaveRLDefaults.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnSaveRLDefaults.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnSaveRLDefaults.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnSaveRLDefaults.Name = "btnSaveRLDefaults"
         Me.btnSaveRLDefaults.Tag = "SL"
         '
@@ -402,7 +402,7 @@ Partial Class LaneToLaneGlobalAdjustTC
         '
         resources.ApplyResources(Me.btnAdjustCappingLR, "btnAdjustCappingLR")
         Me.btnAdjustCappingLR.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnAdjustCappingLR.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnAdjustCappingLR.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnAdjustCappingLR.Name = "btnAdjustCappingLR"
         Me.btnAdjustCappingLR.Tag = "RL"
         '
@@ -410,7 +410,7 @@ Partial Class LaneToLaneGlobalAdjustTC
         '
         resources.ApplyResources(Me.btnAdjustRailLR, "btnAdjustRailLR")
         Me.btnAdjustRailLR.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnAdjustRailLR.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnAdjustRailLR.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnAdjustRailLR.Name = "btnAdjustRailLR"
         Me.btnAdjustRailLR.Tag = "RL"
         '
@@ -418,7 +418,7 @@ Partial Class LaneToLaneGlobalAdjustTC
         '
         resources.ApplyResources(Me.btnAdjustRailRL, "btnAdjustRailRL")
         Me.btnAdjustRailRL.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnAdjustRailRL.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnAdjustRailRL.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnAdjustRailRL.Name = "btnAdjustRailRL"
         Me.btnAdjustRailRL.Tag = "RL"
         '
@@ -426,7 +426,7 @@ Partial Class LaneToLaneGlobalAdjustTC
         '
         resources.ApplyResources(Me.btnAdjustCappingRL, "btnAdjustCappingRL")
         Me.btnAdjustCappingRL.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnAdjustCappingRL.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnAdjustCappingRL.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnAdjustCappingRL.Name = "btnAdjustCappingRL"
         Me.btnAdjustCappingRL.Tag = "RL"
         '

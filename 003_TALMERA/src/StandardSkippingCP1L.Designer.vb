@@ -77,7 +77,7 @@ Partial Class StandardSkippingCP1L
         '
         resources.ApplyResources(Me.btnSendRightToLeft, "btnSendRightToLeft")
         Me.btnSendRightToLeft.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnSendRightToLeft.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnSendRightToLeft.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnSendRightToLeft.Name = "btnSendRightToLeft"
         Me.btnSendRightToLeft.Tag = "SR"
         '
@@ -85,7 +85,7 @@ Partial Class StandardSkippingCP1L
         '
         resources.ApplyResources(Me.btnReadRightToLeft, "btnReadRightToLeft")
         Me.btnReadRightToLeft.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnReadRightToLeft.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnReadRightToLeft.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnReadRightToLeft.Name = "btnReadRightToLeft"
         Me.btnReadRightToLeft.Tag = "RR"
         '
@@ -105,7 +105,7 @@ Partial Class StandardSkippingCP1L
         '
         resources.ApplyResources(Me.btnSendLeftToRight, "btnSendLeftToRight")
         Me.btnSendLeftToRight.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnSendLeftToRight.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnSendLeftToRight.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnSendLeftToRight.Name = "btnSendLeftToRight"
         Me.btnSendLeftToRight.Tag = "SL"
         '
@@ -113,7 +113,7 @@ Partial Class StandardSkippingCP1L
         '
         resources.ApplyResources(Me.btnReadLeftToRight, "btnReadLeftToRight")
         Me.btnReadLeftToRight.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnReadLeftToRight.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnReadLeftToRight.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnReadLeftToRight.Name = "btnReadLeftToRight"
         Me.btnReadLeftToRight.Tag = "RL"
         '
@@ -364,7 +364,7 @@ Partial Class StandardSkippingCP1L
         '
         resources.ApplyResources(Me.btnSaveLRDefaults, "btnSaveLRDefaults")
         Me.btnSaveLRDefaults.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnSaveLRDefaults.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnSaveLRDefaults.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnSaveLRDefaults.Name = "btnSaveLRDefaults"
         Me.btnSaveLRDefaults.Tag = "SL"
         '
@@ -372,7 +372,7 @@ Partial Class StandardSkippingCP1L
         '
         resources.ApplyResources(Me.btnSaveRLDefaults, "btnSaveRLDefaults")
         Me.btnSaveRLDefaults.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnSaveRLDefaults.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnSaveRLDefaults.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnSaveRLDefaults.Name = "btnSaveRLDefaults"
         Me.btnSaveRLDefaults.Tag = "SL"
         '
@@ -380,7 +380,7 @@ Partial Class StandardSkippingCP1L
         '
         resources.ApplyResources(Me.btnOpenLeftRight, "btnOpenLeftRight")
         Me.btnOpenLeftRight.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnOpenLeftRight.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnOpenLeftRight.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnOpenLeftRight.Name = "btnOpenLeftRight"
         Me.btnOpenLeftRight.Tag = "RL"
         '
@@ -388,7 +388,7 @@ Partial Class StandardSkippingCP1L
         '
         resources.ApplyResources(Me.btnDeleteLeftRight, "btnDeleteLeftRight")
         Me.btnDeleteLeftRight.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnDeleteLeftRight.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnDeleteLeftRight.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnDeleteLeftRight.Name = "btnDeleteLeftRight"
         Me.btnDeleteLeftRight.Tag = "RL"
         '
@@ -396,7 +396,7 @@ Partial Class StandardSkippingCP1L
         '
         resources.ApplyResources(Me.btnOpenRightLeft, "btnOpenRightLeft")
         Me.btnOpenRightLeft.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnOpenRightLeft.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnOpenRightLeft.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnOpenRightLeft.Name = "btnOpenRightLeft"
         Me.btnOpenRightLeft.Tag = "RR"
         '
@@ -404,7 +404,7 @@ Partial Class StandardSkippingCP1L
         '
         resources.ApplyResources(Me.btnDeleteRightLeft, "btnDeleteRightLeft")
         Me.btnDeleteRightLeft.FlatAppearance.BorderColor = System.Drawing.Color.DimGray
-        Me.btnDeleteRightLeft.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
+        Me.btnDeleteRightLeft.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(29, Byte), Integer), CType(CType(31, Byte), Integer), CType(CType(112, Byte), Integer))
         Me.btnDeleteRightLeft.Name = "btnDeleteRightLeft"
         Me.btnDeleteRightLeft.Tag = "RR"
         '

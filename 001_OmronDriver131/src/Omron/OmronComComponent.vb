@@ -153,7 +153,7 @@ Public MustInherit Class OmronComComponent
 
     Public Function ReadAny(startAddress As String, numberOfElements As Integer) As String() Implements IComComponent.ReadAny
         Dim r As Request = Submit(New OmronPlcAddress(startAddress, numberOfElements), Nothing, Nothing)
-        Return If(r.Reply Is Nothing, Nothing, r.Reply.Values.ToArray)
+        Return If(Not r.Sync OrElse r.Reply Is Nothing, Nothing, r.Reply.Values.ToArray)
     End Function
 
     Public Function WriteData(startAddress As String, dataToWrite As String) As String Implements IComComponent.WriteData
