@@ -423,7 +423,7 @@ Partial Public Class DesignerCP1L
         ' full path of dropdown item k.
         For Each var As String In Directory.GetFiles(common.AppPath & Folder)
             strArray(index) = var
-            Dim startpos As Integer = strArray(index).LastIndexOf("\") + 1
+            Dim startpos As Integer = strArray(index).LastIndexOf(IO.Path.DirectorySeparatorChar) + 1
             Dim extpos As Integer = strArray(index).LastIndexOf(".") + 1
             Dim ext As String
             ext = strArray(index).Substring(extpos)
@@ -438,7 +438,7 @@ Partial Public Class DesignerCP1L
         Next
         For Each var As String In Directory.GetFiles(common.AppPath & Folder)
             strArray(index) = var
-            Dim startpos As Integer = strArray(index).LastIndexOf("\") + 1
+            Dim startpos As Integer = strArray(index).LastIndexOf(IO.Path.DirectorySeparatorChar) + 1
             Dim extpos As Integer = strArray(index).LastIndexOf(".") + 1
             Dim ext As String
             ext = strArray(index).Substring(extpos)
@@ -451,7 +451,7 @@ Partial Public Class DesignerCP1L
         Next
         For Each var As String In Directory.GetFiles(common.AppPath & Folder)
             strArray(index) = var
-            Dim startpos As Integer = strArray(index).LastIndexOf("\") + 1
+            Dim startpos As Integer = strArray(index).LastIndexOf(IO.Path.DirectorySeparatorChar) + 1
             Dim extpos As Integer = strArray(index).LastIndexOf(".") + 1
             Dim ext As String
             ext = strArray(index).Substring(extpos)
@@ -599,7 +599,7 @@ Partial Public Class DesignerCP1L
                     Try
                         Dim testpath As New IO.FileInfo(sfd.FileName)
                         ' The folder comparison ignores case. Any save into PreLoaded is refused.
-                        If testpath.DirectoryName.ToUpper = AppPath.ToUpper() & "PRELOADED" Then
+                        If testpath.DirectoryName.ToUpper = IO.Path.GetFullPath(AppPath & "PreLoaded").ToUpper() Then
                             doBalloon(ml_string(1480, "Patterns can't be saved in the Preloaded Patterns folder"), 3)
                             Return False
                         End If
@@ -622,7 +622,7 @@ Partial Public Class DesignerCP1L
                     Dim testpath As New IO.FileInfo(mPattern.Path)
                     ' A pattern opened from PreLoaded is written to the same file name under
                     ' Patterns, leaving the preloaded file unchanged.
-                    If testpath.DirectoryName.ToUpper = AppPath.ToUpper() & "PRELOADED" Then
+                    If testpath.DirectoryName.ToUpper = IO.Path.GetFullPath(AppPath & "PreLoaded").ToUpper() Then
                         Dim sPath As String = mPattern.Path
                         sPath = sPath.Replace("PreLoaded", "Patterns")
                         mPattern.SaveAsTC(sPath, CurrentMachine)
@@ -665,7 +665,7 @@ Partial Public Class DesignerCP1L
             If sfd.FileName <> "" And result = DialogResult.OK Then
                 Try
                     Dim testpath As New IO.FileInfo(sfd.FileName)
-                    If testpath.DirectoryName.ToUpper = AppPath.ToUpper() & "PRELOADED" Then
+                    If testpath.DirectoryName.ToUpper = IO.Path.GetFullPath(AppPath & "PreLoaded").ToUpper() Then
                         doBalloon(ml_string(1486, "Patterns can't be saved in the preloaded patterns folder"), 3)
                         Exit Sub
                     End If

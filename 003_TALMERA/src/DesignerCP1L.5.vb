@@ -381,7 +381,7 @@ Partial Public Class DesignerCP1L
                     p.OpenPatternFromFile(openFileDialog1.FileName, False)
                     ' Folder and last file are stored only when the trial parse succeeds. dir has
                     ' no trailing backslash.
-                    Dim ind As Integer = openFileDialog1.FileName.LastIndexOf("\")
+                    Dim ind As Integer = openFileDialog1.FileName.LastIndexOf(IO.Path.DirectorySeparatorChar)
                     Dim dir As String = openFileDialog1.FileName.Substring(0, ind)
                     My.Settings.InitialDirectory = dir                                      '// Save last used folder
                     My.Settings.LastPatternOpened = openFileDialog1.FileName                ' This is the complete path and ffilename
