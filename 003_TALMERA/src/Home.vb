@@ -45,7 +45,11 @@ Public Class Home
 
         lModel = CType(CInt(My.Settings.MT), MachineAndModel)
         lMachine = Jalmeria.Machines.GetMachine(CInt(My.Settings.MT))
-        BROWSERCTRL.Url = New Uri(AppPath() + "web-default\index.html")
+        ' Where the browser has no engine (Mono) it throws here; the page then stays blank.
+        Try
+            BROWSERCTRL.Url = New Uri(AppPath() + "web-default\index.html")
+        Catch ex As NullReferenceException
+        End Try
 
         btnBatteryCheck.Visible = True
 
