@@ -10,10 +10,15 @@ Public Class DialogCloser
     Public ReadOnly Messages As New List(Of String)
     Private WithEvents mTimer As New Timer With {.Interval = 50, .Enabled = True}
 
+    Private ReadOnly mAnswered As New HashSet(Of Form)
+
     Private Sub mTimer_Tick(sender As Object, e As EventArgs) Handles mTimer.Tick
-        For Each box In Application.OpenForms.OfType(Of fMessageBox)().Where(Function(f) f.Visible AndAlso f.AcceptButton IsNot Nothing).ToList()
+        For Each box In Application.OpenForms.OfType(Of fMessageBox)().Where(Function(f) f.Visible AndAlso f.AcceptButton IsNot Nothing AndAlso mAnswered.Add(f)).ToList()
             Messages.Add(box.Message)
-            box.DialogResult = CType(box.AcceptButton, Button).DialogResult
+            Dim answer = CType(box.AcceptButton, Button).DialogResult
+            ' Answered on the box's own thread: a box shown on the PLC line's thread closed from here
+            ' leaves Mono's X11 driver waiting for the window to go.
+            box.BeginInvoke(Sub() box.DialogResult = answer)
         Next
     End Sub
 
