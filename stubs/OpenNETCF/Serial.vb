@@ -41,8 +41,12 @@ Namespace OpenNETCF.IO.Serial
         Private ReadOnly mPortName As String
         Private mClient As TcpClient
         Private ReadOnly mInput As New List(Of Byte)
+        Private mContext As SynchronizationContext
+        Private mPosted As Integer
 
-        ''' <summary>Raised on the port's reading thread whenever bytes have arrived; Input takes them.</summary>
+        ''' <summary>Raised whenever bytes have arrived; Input takes them. It is raised on the thread that opened
+        ''' the port where that thread has a synchronization context (a form's thread), as Mono's windows are
+        ''' used from their own thread only; else on the port's reading thread.</summary>
         Public Event DataReceived()
 
         Public Sub New(portName As String, settings As DetailedPortSettings)
@@ -70,6 +74,7 @@ Namespace OpenNETCF.IO.Serial
             Catch ex As SocketException
                 Throw New IOException(mPortName & " cannot be opened: nothing answers at " & host & ":" & tcpPort, ex)
             End Try
+            mContext = SynchronizationContext.Current
             Dim reader As New Thread(AddressOf ReadLoop) With {.IsBackground = True}
             reader.Start(mClient)
             Return True
@@ -112,7 +117,15 @@ Namespace OpenNETCF.IO.Serial
                     SyncLock mInput
                         mInput.AddRange(buffer.Take(count))
                     End SyncLock
-                    RaiseEvent DataReceived()
+                    If mContext Is Nothing Then
+                        RaiseEvent DataReceived()
+                    ElseIf Interlocked.Exchange(mPosted, 1) = 0 Then
+                        ' One raise is pending at a time: it takes every byte that has come by then.
+                        mContext.Post(Sub(s)
+                                          mPosted = 0
+                                          RaiseEvent DataReceived()
+                                      End Sub, Nothing)
+                    End If
                 Loop
             Catch ex As IOException
             Catch ex As ObjectDisposedException

@@ -99,6 +99,9 @@ Public Class BrowserTests
         Assert.Equal(4, frm.mnuSendtoMachine.DropDownItems.Count)
         frm.mnuSendtoMachine.DropDownItems(1).PerformClick()
         Assert.True(Pump(Function() mCloser.Messages.Contains("Download Complete!")))
+        ' The send is kept in the history after the box, on the PLC line's thread.
+        Dim history = common.AppPath() & "Patterns.xml"
+        Assert.True(Pump(Function() File.Exists(history) AndAlso File.ReadAllText(history).Contains("BrowserTest")))
         ' The wait box ends with its thread and leaves no window behind.
         Assert.True(Pump(Function() Not Application.OpenForms.OfType(Of Wait)().Any()))
         Dim dm = mStandIn.Server.Memory("DM")

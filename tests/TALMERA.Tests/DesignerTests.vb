@@ -144,6 +144,9 @@ Public Class DesignerTests
     Private Function SendSlot(slot As Integer) As String()
         mForm.mnuSendtoMachine.DropDownItems(slot - 1).PerformClick()
         Assert.True(Pump(Function() mCloser.Messages.Count > 1))
+        ' A send is kept in the history once the "Download Complete!" box closes, on the PLC line's thread.
+        Dim history = Path.Combine(mApp, "Patterns.xml")
+        If mCloser.Messages.Last() = "Download Complete!" Then Assert.True(Pump(Function() File.Exists(history) AndAlso File.ReadAllText(history).Contains(mForm.txtName.Text)))
         Return mCloser.Messages.ToArray()
     End Function
 
@@ -342,8 +345,6 @@ Public Class DesignerTests
         Assert.Equal("0030 0014 0014 0010", Words(1775, 4))
         Assert.Equal("0005 0010 0040 0040", Words(1520, 4))
         Assert.Equal("0035 0032 0000", Words(1535, 3))
-        ' The history row is added once the "Download Complete!" box closes.
-        Assert.True(Pump(Function() File.ReadAllText(Path.Combine(mApp, "Patterns.xml")).Contains("vdesign Send")))
         Dim history As New DataSet
         history.ReadXml(Path.Combine(mApp, "Patterns.xml"))
         Dim row = history.Tables(0).Rows(history.Tables(0).Rows.Count - 1)

@@ -12,6 +12,11 @@ Public Class DialogCloser
 
     Private ReadOnly mAnswered As New HashSet(Of Form)
 
+    Public Sub New()
+        ' The test's thread stands for the program's form thread, where the serial port's replies arrive.
+        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+    End Sub
+
     Private Sub mTimer_Tick(sender As Object, e As EventArgs) Handles mTimer.Tick
         For Each box In Application.OpenForms.OfType(Of fMessageBox)().Where(Function(f) f.Visible AndAlso f.AcceptButton IsNot Nothing AndAlso mAnswered.Add(f)).ToList()
             Messages.Add(box.Message)

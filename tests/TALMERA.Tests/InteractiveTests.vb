@@ -91,6 +91,9 @@ Public Class InteractiveTests
     Private Sub SendToSlot1(frm As Graphical)
         frm.mnuSendtoMachine.DropDownItems(0).PerformClick()
         Assert.True(Pump(Function() mCloser.Messages.Contains("Download Complete!")), String.Join("|", mCloser.Messages))
+        ' The send is kept in the history after the box, on the PLC line's thread.
+        Dim history = Path.Combine(mApp, "Patterns.xml")
+        Assert.True(Pump(Function() File.Exists(history) AndAlso File.ReadAllText(history).Contains("<Name>" & frm.txtName.Text & "</Name>")))
     End Sub
 
     <Fact>
@@ -145,8 +148,6 @@ Public Class InteractiveTests
         SendToSlot1(frm)
         Assert.Equal(&H39US, mDm(733))
         Assert.Equal({2US, 2US, 1US, 1US, 1US}, mDm.Skip(1610).Take(5).ToArray())
-        Dim history = Path.Combine(mApp, "Patterns.xml")
-        Assert.True(Pump(Function() File.Exists(history) AndAlso File.ReadAllText(history).Contains("<Name>House3</Name>")))
     End Sub
 
     <Fact>
@@ -201,6 +202,7 @@ Public Class InteractiveTests
             Assert.Equal("Tourn2", frm.txtName.Text)
             frm.mnuSendtoMachine.DropDownItems(0).PerformClick()
             Assert.True(Pump(Function() mCloser.Messages.Contains("Download Complete!")), String.Join("|", mCloser.Messages))
+            Assert.True(Pump(Function() IO.File.ReadAllText(Path.Combine(mApp, "Patterns.xml")).Contains("Tourn2")))
             ' Slot 30: name at D15580 ("To"), pump volume and travel in its settings block, loads at D5750 + 870.
             Assert.Equal(&H546FUS, mDm(15580))
             Assert.Equal({&H40US, &H40US}, {mDm(2523), mDm(2524)})

@@ -241,7 +241,7 @@ Public Class MachineSettingsTests
         Dim f = Open(Of TurnSettings)(MachineAndModel.KustodianWalkerZTR42)
         Click(f.btnRead)
         WaitForBox("Read Successful")
-        WaitFor(Function() "108".Equals(f.grd.Item(3, 7).Value))
+        WaitFor(Function() f.grd.Rows.Count > 7 AndAlso "108".Equals(f.grd.Item(3, 7).Value))
         f.grd.Item(3, 7).Value = "150"
         PutBcd(757, 0, 0, 0, 0, 0, 0, 0, 0)
         Click(f.btnSend)

@@ -80,7 +80,8 @@ Public Class ToolsTests
         Return f
     End Function
 
-    ''' <summary>Lets the forms and the port threads work until done() holds (at most 5 s).</summary>
+    ''' <summary>Lets the forms and the port threads work until done() holds (at most 5 s), then lets the
+    ''' reply to what done() saw in the stand-in's memory reach the form.</summary>
     Private Shared Sub WaitFor(done As Func(Of Boolean))
         Dim until = Date.Now.AddSeconds(5)
         While Not done() AndAlso Date.Now < until
@@ -88,6 +89,10 @@ Public Class ToolsTests
             Thread.Sleep(10)
         End While
         Assert.True(done())
+        For i = 1 To 10
+            Application.DoEvents()
+            Thread.Sleep(10)
+        Next
     End Sub
 
     ''' <summary>Lets replies that are under way arrive.</summary>
