@@ -45,10 +45,12 @@ Public Class Home
 
         lModel = CType(CInt(My.Settings.MT), MachineAndModel)
         lMachine = Jalmeria.Machines.GetMachine(CInt(My.Settings.MT))
-        ' Where the browser has no engine (Mono) it throws here; the page then stays blank.
+        ' Where the browser has no engine (Mono) it throws here; the page then stays blank, and the
+        ' browser leaves the form, as it throws again when a modal window disables Home.
         Try
             BROWSERCTRL.Url = New Uri(AppPath() + "web-default\index.html")
         Catch ex As NullReferenceException
+            BROWSERCTRL.Parent = Nothing
         End Try
 
         btnBatteryCheck.Visible = True
