@@ -61,16 +61,6 @@ Public Class BrowserTests
         Return p
     End Function
 
-    ''' <summary>Runs the message loop until done holds (or 10 s pass).</summary>
-    Private Shared Function Pump(done As Func(Of Boolean)) As Boolean
-        Dim until = Date.Now.AddSeconds(10)
-        Do Until done() OrElse Date.Now > until
-            Application.DoEvents()
-            Thread.Sleep(10)
-        Loop
-        Return done()
-    End Function
-
     ''' <summary>Opens the browser as the menu does and selects the test pattern.</summary>
     Private Function OpenBrowser() As frmPatternBrowser
         Dim frm As New frmPatternBrowser

@@ -75,16 +75,6 @@ Public Class DesignerTests
         If Not TypeOf e.Exception Is ThreadAbortException Then mFailures.Add(e.Exception)
     End Sub
 
-    ''' <summary>Runs the message loop until done holds (or 10 s pass).</summary>
-    Private Shared Function Pump(done As Func(Of Boolean)) As Boolean
-        Dim until = Date.Now.AddSeconds(10)
-        Do Until done() OrElse Date.Now > until
-            Application.DoEvents()
-            Thread.Sleep(10)
-        Loop
-        Return done()
-    End Function
-
     ''' <summary>
     ''' While the returned timer runs, each dialog of type T that shows is handed to answerIt once. What
     ''' answerIt throws closes the dialog and fails the test at its end (a timer stops on an exception).

@@ -63,16 +63,6 @@ Public Class InteractiveTests
         mStandIn.Dispose()
     End Sub
 
-    ''' <summary>Runs the message loop until done holds (or 10 s pass).</summary>
-    Private Shared Function Pump(done As Func(Of Boolean)) As Boolean
-        Dim until = Date.Now.AddSeconds(10)
-        Do Until done() OrElse Date.Now > until
-            Application.DoEvents()
-            Thread.Sleep(10)
-        Loop
-        Return done()
-    End Function
-
     Private Function Shown(Of T As Form)(frm As T) As T
         mForms.Add(frm)
         frm.Show()

@@ -35,18 +35,6 @@ Public Class MachineSettingsTests
         Return mStandIn.Server.Memory("DM")
     End Function
 
-    ''' <summary>A number as the PLC holds it: four BCD digits.</summary>
-    Private Shared Function Bcd(n As Integer) As UShort
-        Return Convert.ToUInt16(n.ToString, 16)
-    End Function
-
-    ''' <summary>Puts text in DM, two characters a word, as the identity words hold it.</summary>
-    Private Sub PutText(address As Integer, text As String)
-        For i = 0 To text.Length - 1 Step 2
-            DM()(address + i \ 2) = CUShort(AscW(text(i)) * 256 + AscW(text(i + 1)))
-        Next
-    End Sub
-
     Private Sub PutBcd(address As Integer, ParamArray values As Integer())
         For i = 0 To values.Length - 1
             DM()(address + i) = Bcd(values(i))
@@ -63,12 +51,7 @@ Public Class MachineSettingsTests
     End Function
 
     Private Shared Sub WaitFor(done As Func(Of Boolean))
-        Dim until = Date.Now.AddSeconds(8)
-        While Not done() AndAlso Date.Now < until
-            Application.DoEvents()
-            Thread.Sleep(10)
-        End While
-        Assert.True(done())
+        Assert.True(Pump(done, 8))
     End Sub
 
     ''' <summary>Waits until the program's box with this text has been shown and closed.</summary>
@@ -89,7 +72,7 @@ Public Class MachineSettingsTests
 
     <Fact>
     Public Sub KustodianSettingsReadTheRowsAndSendFromRow3()
-        PutText(73, "KU") : PutText(585, "9A")
+        PutText(DM(), 73, "KU") : PutText(DM(), 585, "9A")
         PutBcd(600, Enumerable.Range(1, 22).ToArray())
         Dim f = Open(Of SSKUST)(MachineAndModel.Kustodian9A)
         Click(f.btnRead)
@@ -105,7 +88,7 @@ Public Class MachineSettingsTests
 
     <Fact>
     Public Sub KustodianSettingsRefuseAnotherModel()
-        PutText(73, "KU") : PutText(585, "9D")
+        PutText(DM(), 73, "KU") : PutText(DM(), 585, "9D")
         DM()(600) = Bcd(5)
         Dim f = Open(Of SSKUST)(MachineAndModel.Kustodian9A)
         Click(f.btnRead)
@@ -131,7 +114,7 @@ Public Class MachineSettingsTests
 
     <Fact>
     Public Sub IonSettingsReadThroughTheIonChecks()
-        PutText(73, "I ") : PutText(585, "6 ")
+        PutText(DM(), 73, "I ") : PutText(DM(), 585, "6 ")
         PutBcd(600, Enumerable.Range(21, 12).ToArray())
         Dim f = Open(Of SSKPIO)(MachineAndModel.KustodianIONI16)
         Click(f.btnRead)
@@ -141,7 +124,7 @@ Public Class MachineSettingsTests
 
     <Fact>
     Public Sub WalkerStopOnApproachMovesTheFourDistancesAndIsSent()
-        PutText(94, "KW") : PutText(585, "39")
+        PutText(DM(), 94, "KW") : PutText(DM(), 585, "39")
         PutBcd(600, 2, 1, 1, 1, 80, 40, 30, 8, 8, 5, 0, 0, 0, 20, 150, 160, 170, 180, 80, 240, 120, 120, 515)
         Dim f = Open(Of SSKWalkerC)(MachineAndModel.KustodianWalkerZTR39)
         Click(f.btnRead)
@@ -177,7 +160,7 @@ Public Class MachineSettingsTests
 
     <Fact>
     Public Sub PhoenixBSettingsSendTheYesNoRowToHr99()
-        PutText(1019, "ST") : PutText(1013, "ST2005")
+        PutText(DM(), 1019, "ST") : PutText(DM(), 1013, "ST2005")
         PutBcd(72, Enumerable.Range(1, 12).ToArray())
         Dim f = Open(Of SSPXSMB09)(MachineAndModel.PhoenixSModelB2005)
         Click(f.btnRead)
@@ -192,7 +175,7 @@ Public Class MachineSettingsTests
 
     <Fact>
     Public Sub StandardSettingsTakeTheESoftwareWordWhenTheSWordDiffers()
-        PutText(1019, "ST") : PutText(1013, "S3003 ") : PutText(1029, "E1003 ")
+        PutText(DM(), 1019, "ST") : PutText(DM(), 1013, "S3003 ") : PutText(DM(), 1029, "E1003 ")
         PutBcd(72, Enumerable.Range(1, 14).ToArray())
         Dim f = Open(Of SSSTPXSMC09)(MachineAndModel.StandardE1003)
         Click(f.btnRead)
@@ -236,7 +219,7 @@ Public Class MachineSettingsTests
 
     <Fact>
     Public Sub TurnSettingsSendEveryRowAfterARead()
-        PutText(585, "42")
+        PutText(DM(), 585, "42")
         PutBcd(757, 101, 102, 103, 104, 105, 106, 107, 108)
         Dim f = Open(Of TurnSettings)(MachineAndModel.KustodianWalkerZTR42)
         Click(f.btnRead)

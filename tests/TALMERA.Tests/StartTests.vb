@@ -43,15 +43,6 @@ Public Class StartTests
         mCloser.Dispose()
     End Sub
 
-    Private Shared Function Pump(done As Func(Of Boolean)) As Boolean
-        Dim until = Date.Now.AddSeconds(10)
-        Do Until done() OrElse Date.Now > until
-            Application.DoEvents()
-            Thread.Sleep(10)
-        Loop
-        Return done()
-    End Function
-
     ''' <summary>Shows the main window as the start does and waits for Home in it.</summary>
     Private Function Start() As MdiMain
         mMain = Global.TALMERA.My.MyProject.Forms.MdiMain

@@ -37,18 +37,6 @@ Public Class ToolsTests
         Return mStandIn.Server.Memory(area)(address)
     End Function
 
-    ''' <summary>A number as the PLC holds it: four BCD digits (CPM2A words).</summary>
-    Private Shared Function Bcd(n As Integer) As UShort
-        Return Convert.ToUInt16(n.ToString, 16)
-    End Function
-
-    ''' <summary>Puts text in DM as the PLC holds it, two characters a word.</summary>
-    Private Sub PutText(address As Integer, text As String)
-        For i = 0 To text.Length - 1 Step 2
-            DM()(address + i \ 2) = CUShort(AscW(text(i)) * 256 + AscW(text(i + 1)))
-        Next
-    End Sub
-
     ''' <summary>The driver's network path (a name with a ".", TCP port 5000), led to the stand-in; returns the name.</summary>
     Private Function NetPath() As String
         Dim listener As New TcpListener(IPAddress.Parse("127.0.0.66"), 5000)
@@ -83,12 +71,7 @@ Public Class ToolsTests
     ''' <summary>Lets the forms and the port threads work until done() holds (at most 5 s), then lets the
     ''' reply to what done() saw in the stand-in's memory reach the form.</summary>
     Private Shared Sub WaitFor(done As Func(Of Boolean))
-        Dim until = Date.Now.AddSeconds(5)
-        While Not done() AndAlso Date.Now < until
-            Application.DoEvents()
-            Thread.Sleep(10)
-        End While
-        Assert.True(done())
+        Assert.True(Pump(done, 5))
         For i = 1 To 10
             Application.DoEvents()
             Thread.Sleep(10)
@@ -188,7 +171,7 @@ Public Class ToolsTests
 
     <Fact>
     Public Sub SpeedReadsTheDriveSpeedsOfAWalkerAndSendsThem()
-        PutText(585, "39")
+        PutText(DM(), 585, "39")
         For i = 0 To 9
             DM()(681 + i) = Bcd(30 + i)
         Next
@@ -204,7 +187,7 @@ Public Class ToolsTests
 
     <Fact>
     Public Sub SpeedRefusesAnotherMachine()
-        PutText(585, "9A")
+        PutText(DM(), 585, "9A")
         DM()(681) = Bcd(30)
         Dim f = Open(Of SpeedKW)(MachineAndModel.KustodianWalkerZTR39)
         Click(f.btnRead)
@@ -297,7 +280,7 @@ Public Class ToolsTests
     <Fact>
     Public Sub KeypadShowsTheMachineDisplayAndPressesKeys()
         DM()(20) = Bcd(100)
-        PutText(100, "KUSTODIAN  READYLANE 01 OIL ON  ")
+        PutText(DM(), 100, "KUSTODIAN  READYLANE 01 OIL ON  ")
         Dim log As New StringWriter
         mStandIn.Server.Log = TextWriter.Synchronized(log)
         Dim f = Open(Of CPM2AKeypad)(MachineAndModel.KustodianWalkerZTR40)
