@@ -182,7 +182,7 @@ Public Class MdiMain
         mstr = "Jalmeria KOSI 2011 - " & Machines.EnumToMachineAndModelString(mMachNumber)
         Me.Text = mstr
 
-        mnuPatternWizard.Visible = False
+        mnuPatternWizard.Visible = (My.Settings.Brush = "Y")
         ' Leaves mnuJalmeriaUtilies with no sub-items, so clicking it only shows the balloon in
         ' mnuJalmeriaUtilies_Click.
         Do Until mnuJalmeriaUtilies.DropDownItems.Count = 0

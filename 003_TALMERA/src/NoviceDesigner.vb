@@ -755,8 +755,11 @@ Public Class NoviceDesigner
 
     Private Sub RbtnHouse_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RbtnHouse.CheckedChanged
         ' Only the newly checked button acts, since CheckedChanged also fires on the button being
-        ' cleared. The numeric suffix is kept, and with no rating yet the name is just the prefix.
+        ' cleared. Each button sits in a panel of its own, so it clears the other two itself. The
+        ' numeric suffix is kept, and with no rating yet the name is just the prefix.
         If RbtnHouse.Checked Then
+            RbtnSport.Checked = False
+            RbtnTourn.Checked = False
             If mPatternName.Length > 5 Then
                 mPatternName = "House" & mPatternName.Substring(5)
             Else
@@ -767,6 +770,8 @@ Public Class NoviceDesigner
 
     Private Sub RbtnSport_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RbtnSport.CheckedChanged
         If RbtnSport.Checked Then
+            RbtnHouse.Checked = False
+            RbtnTourn.Checked = False
             If mPatternName.Length > 5 Then
                 mPatternName = "Sport" & mPatternName.Substring(5)
             Else
@@ -777,6 +782,8 @@ Public Class NoviceDesigner
 
     Private Sub RbtnTourn_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RbtnTourn.CheckedChanged
         If RbtnTourn.Checked Then
+            RbtnHouse.Checked = False
+            RbtnSport.Checked = False
             If mPatternName.Length > 5 Then
                 mPatternName = "Tourn" & mPatternName.Substring(5)
             Else

@@ -25,16 +25,16 @@ Public Class InteractiveTests
     Private ReadOnly mForms As New List(Of Form)
 
     Public Sub New()
-        mOld = {mSettings.MT, mSettings.Comm, mSettings.LastPatternOpened, mSettings.UseMicsPerLoad, mSettings.EnableHelpQMarks}
+        mOld = {mSettings.MT, mSettings.Comm, mSettings.LastPatternOpened, mSettings.UseMicsPerLoad, mSettings.EnableHelpQMarks, mSettings.Brush}
         mSettings.MT = MachineAndModel.Kustodian7P
         mSettings.Comm = "1"
         mDm(73) = &H4B55 ' "KU"
         mDm(585) = &H3750 ' "7P"
-        ' AppPath is the test host's folder: the wizard's data files are put there, and removed at the end.
-        For Each folder In {"PreLoaded", "Patterns", "PatternArchive"}
+        ' AppPath is the test host's folder: the wizard's and the start's data files are put there, and removed at the end.
+        For Each folder In {"PreLoaded", "Patterns", "PatternArchive", "Reports", "Tapes"}
             If Not Directory.Exists(Path.Combine(mApp, folder)) Then mFolders.Add(Directory.CreateDirectory(Path.Combine(mApp, folder)).FullName)
         Next
-        Dim names = {"lanes.xml", "InitialNewWalkerPatternSettingsDMs.xml"}.Concat(Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PreLoaded")).Select(Function(f) Path.Combine("PreLoaded", Path.GetFileName(f))))
+        Dim names = {"lanes.xml", "InitialNewWalkerPatternSettingsDMs.xml", "kazi.wav"}.Concat(Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PreLoaded")).Select(Function(f) Path.Combine("PreLoaded", Path.GetFileName(f))))
         For Each name In names.Concat({"Patterns.xml"})
             If Not File.Exists(Path.Combine(mApp, name)) Then mWritten.Add(Path.Combine(mApp, name))
         Next
@@ -58,7 +58,7 @@ Public Class InteractiveTests
             If Not Directory.EnumerateFileSystemEntries(folder).Any() Then Directory.Delete(folder)
         Next
         mSettings.MT = mOld(0) : mSettings.Comm = mOld(1) : mSettings.LastPatternOpened = mOld(2)
-        mSettings.UseMicsPerLoad = mOld(3) : mSettings.EnableHelpQMarks = mOld(4)
+        mSettings.UseMicsPerLoad = mOld(3) : mSettings.EnableHelpQMarks = mOld(4) : mSettings.Brush = mOld(5)
         mCloser.Dispose()
         mStandIn.Dispose()
     End Sub
@@ -123,6 +123,32 @@ Public Class InteractiveTests
             ' The main window is not shown here, so the child's load is run directly.
             GetType(Form).GetMethod("OnLoad", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(designer, {EventArgs.Empty})
             Assert.True(Pump(Function() designer.txtName.Text = "Sport4"))
+        Finally
+            main.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub WizardIsOnTheMenuWithTheBrushAndHouseAfterSportOpensHouse()
+        mSettings.Brush = "Y"
+        Dim main = Global.TALMERA.My.MyProject.Forms.MdiMain
+        Try
+            ' The start builds the menus (the Reports folder is there, so no report template is needed).
+            main.Show()
+            Assert.True(Pump(Function() TypeOf main.frmDialog Is Home))
+            Assert.True(main.mnuPatternWizard.Available)
+            main.mnuPatternWizard.PerformClick()
+            Dim wizard = Assert.IsType(Of NoviceDesigner)(main.frmDialog)
+            wizard.RbtnSport.PerformClick()
+            wizard.RbtnHouse.PerformClick()
+            Assert.False(wizard.RbtnSport.Checked)
+            ' Wood (0) + Old (2) + third lineage (2): House4.
+            wizard.drpLaneType.SelectedIndex = 0
+            wizard.drpAge.SelectedIndex = 2
+            wizard.drpLineage.SelectedIndex = 2
+            wizard.BtnOpen.PerformClick()
+            Dim designer = Assert.IsType(Of Graphical)(main.frmDialog)
+            Assert.True(Pump(Function() designer.txtName.Text = "House4"))
         Finally
             main.Dispose()
         End Try
