@@ -87,6 +87,7 @@ Partial Class MdiMain
         Me.mnuLibrary = New System.Windows.Forms.ToolStripDropDownButton()
         Me.mnuMAINTENANCEVIDEOS = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuMaintenanceProcedures = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ElectronicManualToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuJalmeriaNetLibrary = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuPatternLibrary = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuWhitePapers = New System.Windows.Forms.ToolStripMenuItem()
@@ -456,7 +457,7 @@ Partial Class MdiMain
         'mnuLibrary
         '
         Me.mnuLibrary.AutoToolTip = False
-        Me.mnuLibrary.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuMAINTENANCEVIDEOS, Me.mnuMaintenanceProcedures, Me.mnuJalmeriaNetLibrary, Me.mnuJalmeriaPatternReports})
+        Me.mnuLibrary.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuMAINTENANCEVIDEOS, Me.mnuMaintenanceProcedures, Me.ElectronicManualToolStripMenuItem, Me.mnuJalmeriaNetLibrary, Me.mnuJalmeriaPatternReports})
         Me.mnuLibrary.ForeColor = System.Drawing.Color.RoyalBlue
         resources.ApplyResources(Me.mnuLibrary, "mnuLibrary")
         Me.mnuLibrary.Name = "mnuLibrary"
@@ -470,6 +471,11 @@ Partial Class MdiMain
         '
         Me.mnuMaintenanceProcedures.Name = "mnuMaintenanceProcedures"
         resources.ApplyResources(Me.mnuMaintenanceProcedures, "mnuMaintenanceProcedures")
+        '
+        'ElectronicManualToolStripMenuItem
+        '
+        Me.ElectronicManualToolStripMenuItem.Name = "ElectronicManualToolStripMenuItem"
+        resources.ApplyResources(Me.ElectronicManualToolStripMenuItem, "ElectronicManualToolStripMenuItem")
         '
         'mnuJalmeriaNetLibrary
         '
@@ -634,6 +640,7 @@ Partial Class MdiMain
     Friend WithEvents Sep4 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mnuLibrary As System.Windows.Forms.ToolStripDropDownButton
     Friend WithEvents mnuMaintenanceProcedures As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ElectronicManualToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuJalmeriaNetLibrary As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Sep5 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mnuHelp As System.Windows.Forms.ToolStripDropDownButton

@@ -869,9 +869,9 @@ Public Class MdiMain
     End Sub
     Private Sub mnuLaneTapes_Click(sender As System.Object, e As System.EventArgs) Handles mnuLaneTapes.Click
     End Sub
-    Private Sub mnuProductCalculator_Click(sender As System.Object, e As System.EventArgs) Handles mnuProductCalculator.Click
-        ' Clicking the parent item opens the web calculator; its sub-items handle the other ways
-        ' in.
+    Private Sub mnuProductCalculator_Click(sender As System.Object, e As System.EventArgs) Handles mnuProductCalculator.Click, mnuProductCalcOnline.Click
+        ' Clicking the parent item or its Online item opens the web calculator; Spreadsheet opens
+        ' the sheet.
         Process.Start("http://www.lanecare.example/productcalculator")
 
     End Sub
@@ -940,7 +940,7 @@ Public Class MdiMain
         End Select
 
     End Sub
-    Private Sub ElectronicManualToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ElectronicManualToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ElectronicManualToolStripMenuItem.Click
         OpenElectronicManual()
     End Sub
 

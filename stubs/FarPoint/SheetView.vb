@@ -93,6 +93,7 @@ Namespace FarPoint.Win.Spread
         Friend Owner As SheetCells
         Friend Row, Column As Integer
         Friend mValue As Object
+        Friend mFormula As String
         Private mBorder As ComplexBorder
 
         Public Property Value As Object
@@ -640,10 +641,11 @@ Namespace FarPoint.Win.Spread
             Dim r = DataRowOf(row)
             Return If(r < 0, Nothing, ValueAt(r, column))
         End Function
-        ''' <summary>Sets a cell from text, read by the cell's type (text stays text when it has none).</summary>
+        ''' <summary>Sets a cell from text, read by the cell's type (text stays text when it has none), and computes the formulas again.</summary>
         Public Sub SetText(row As Integer, column As Integer, text As String)
             Dim t = Effective(row, column).mCellType
             SetValueAt(row, column, If(t Is Nothing, text, t.Parse(text)))
+            Calculate()
         End Sub
 
         Public Sub ClearRange(row As Integer, column As Integer, rowCount As Integer, columnCount As Integer, dataOnly As Boolean)

@@ -69,7 +69,7 @@ Namespace FarPoint.Win.Spread
             s.DataSource = Nothing
             s.GroupBy(-1)
             For Each c In s.Cells.Store.Values
-                c.mValue = Nothing
+                c.mValue = Nothing : c.mFormula = Nothing
             Next
             If name <> "" Then s.SheetName = name
             s.RowCount = rows : s.ColumnCount = columns
@@ -111,7 +111,7 @@ Namespace FarPoint.Win.Spread
             Return New XElement(SS + "Cell", New XElement(SS + "Data", New XAttribute(SS + "Type", t), text))
         End Function
 
-        ''' <summary>Reads a workbook (.xlsx, or SpreadsheetML as SaveExcel writes) into the sheets: values only.</summary>
+        ''' <summary>Reads a workbook (.xlsx, or SpreadsheetML as SaveExcel writes) into the sheets: values, and the formulas of an .xlsx (computed by the sheet).</summary>
         Public Sub OpenExcel(fileName As String)
             Dim books As List(Of KeyValuePair(Of String, List(Of Tuple(Of Integer, Integer, Object))))
             Dim head = New Byte(1) {}
@@ -123,8 +123,9 @@ Namespace FarPoint.Win.Spread
                 Dim cells = books(i).Value
                 Dim s = PrepareSheet(i, books(i).Key, If(cells.Count = 0, 0, cells.Max(Function(t) t.Item1) + 1), If(cells.Count = 0, 0, cells.Max(Function(t) t.Item2) + 1))
                 For Each t In cells
-                    s.SetValueAt(t.Item1, t.Item2, t.Item3)
+                    If TypeOf t.Item3 Is XElement Then s.Cells(t.Item1, t.Item2).mFormula = DirectCast(t.Item3, XElement).Value Else s.SetValueAt(t.Item1, t.Item2, t.Item3)
                 Next
+                s.Calculate()
             Next
             Invalidate()
         End Sub
@@ -184,7 +185,10 @@ Namespace FarPoint.Win.Spread
                             End If
                             Dim v = CStr(cell.Element(ns + "v")), t = CStr(cell.@t)
                             Dim value As Object = Nothing
-                            If t = "inlineStr" Then
+                            If cell.Element(ns + "f") IsNot Nothing Then
+                                ' A formula: OpenExcel keeps its element's text for the sheet to compute.
+                                value = cell.Element(ns + "f")
+                            ElseIf t = "inlineStr" Then
                                 value = String.Concat(cell.Descendants(ns + "t").Select(Function(x) x.Value))
                             ElseIf v Is Nothing Then
                                 Continue For
