@@ -27,7 +27,7 @@ Public Class PelreLia
         paths = System.IO.Directory.GetFiles(AppPath() & Folder)
         ' Extract just the file name and load list box with the matching file names
         For Each path In paths
-            fileStart = path.LastIndexOf("\") + 1
+            fileStart = path.LastIndexOfAny({"\"c, "/"c}) + 1
             extStart = path.LastIndexOf(".") + 1
             ' The text after the last dot must equal Extension exactly, case included.
             If path.Substring(extStart) = Extension Then
@@ -35,10 +35,9 @@ Public Class PelreLia
                 ' j stays 0, so this is the count of names read from JalmeriaReports.txt.
                 For i = 0 To Patterns.GetLength(j) - 1
                     If Patterns(i) = fileName1 Then
-                        ' Full paths are written over Patterns from slot 0 in list order, so list
-                        ' box item n and Patterns(n) name the same report; btnReport_Click relies
-                        ' on this.
-                        Patterns(index) = path
+                        ' Full paths go into bf in list order, so list box item n and bf(n) name
+                        ' the same report; btnReport_Click relies on this.
+                        bf(index) = path
                         PatternList.Items.Add(fileName1)
                         index += 1
                     End If
@@ -87,7 +86,7 @@ Public Class PelreLia
     Private Sub btnReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReport.Click
         If PatternList.SelectedIndex >= 0 Then
             ' Opens the file with the program the system associates with it.
-            System.Diagnostics.Process.Start(Patterns(PatternList.SelectedIndex))
+            System.Diagnostics.Process.Start(bf(PatternList.SelectedIndex))
         End If
     End Sub
 

@@ -302,6 +302,7 @@ Namespace FarPoint.Win.Spread
             Dim cell = s.ColumnHeader.Cells.Peek(headerRow, c)
             If cell IsNot Nothing AndAlso cell.mValue IsNot Nothing Then Return Convert.ToString(cell.mValue)
             If headerRow <> s.ColumnHeader.RowCount - 1 Then Return ""
+            If s.IsBound AndAlso s.Columns.Peek(c)?.DataField <> "" Then Return s.Columns.Peek(c).DataField
             Return If(s.ReferenceStyle = ReferenceStyle.R1C1, CStr(c + 1), ColumnName(c))
         End Function
 

@@ -519,7 +519,8 @@ Namespace FarPoint.Win.Spread
         End Property
 
         ''' <summary>Binds the sheet to a DataTable, DataView, DataSet (its first table) or a list of objects:
-        ''' one column per field, one row per item, read and written through.</summary>
+        ''' one column per field, one row per item, read and written through. A column shows the field its
+        ''' DataField names, under its own label (the field's name when it has none).</summary>
         Public Property DataSource As Object
             Get
                 Return mSource
@@ -541,7 +542,6 @@ Namespace FarPoint.Win.Spread
                 Columns.Count = mProps.Count
                 For i = 0 To mProps.Count - 1
                     Columns(i).DataField = mProps(i).Name
-                    Columns(i).Label = mProps(i).DisplayName
                 Next
                 For Each c In Cells.Store.Values
                     c.mValue = Nothing

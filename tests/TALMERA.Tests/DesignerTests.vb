@@ -391,6 +391,23 @@ Public Class DesignerTests
     End Sub
 
     <Fact>
+    Public Sub GraphDataGridShowsEachFieldUnderItsHeader()
+        Dim frm = OpenDesigner(MachineAndModel.Kustodian7P, "vdesign Data")
+        Dim shown As New List(Of String)
+        Using Answer(Of GraphsC)(Sub(g)
+                                     For Each sheet In {g.fpData.Sheets(0), g.fpData.Sheets(1)}
+                                         shown.Add(String.Join(",", Enumerable.Range(0, 9).Select(Function(c) sheet.Columns(c).Label & " " & sheet.GetText(1, c))))
+                                     Next
+                                     g.Close()
+                                 End Sub)
+            frm.mnuOverheadGraph.PerformClick()
+        End Using
+        ' The second load each way: 10L-10R (21 boards) and 8L-8R (25 boards), 2 loads each, 50 uL a board.
+        Assert.Equal({"Start 10L,Stop 10R,Loads 2,Speed 18,Crossed 42,Start 5.0,End 10.0,Feet 5.0,T.Oil 2100",
+                      "Start 8L,Stop 8R,Loads 2,Speed 14,Crossed 50,Start 35.0,End 32.0,Feet -3.0,T.Oil 2500"}, shown)
+    End Sub
+
+    <Fact>
     Public Sub ExcelExportFillsTheTemplateWithTheLoads()
         Dim frm = OpenDesigner(MachineAndModel.Kustodian7P, "vdesign Excel")
         Dim xls = Path.Combine(mApp, "Patterns", "vdesign Excel.xls")

@@ -1,4 +1,7 @@
 Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports TALMERA
 Imports TALMERA.Jalmeria
 Imports Xunit
 
@@ -47,5 +50,82 @@ Public Class TapesTests
         Finally
             IO.File.Delete(file)
         End Try
+    End Sub
+
+    ''' <summary>Writes count tapes, ids from firstId, each at its own distance, as LMReadings.WriteXML does.</summary>
+    Private Shared Function WriteTapes(file As String, firstId As Integer, count As Integer) As String
+        Dim readings As New LMReadings
+        For id = firstId To firstId + count - 1
+            Dim reading As New LMReadings.LMReading With {.Id = id, .CenterName = "Main Lanes", .LaneNumber = id, .TapeDate = New Date(2024, 3, id),
+                .Distance = 30 + id, .PatternName = "House", .AvgUnits = 12.5F, .Board2 = "2"}
+            For board = 1 To 39
+                reading(board) = board + id / 2.0F
+            Next
+            readings.Add(reading)
+        Next
+        ' WriteXML reads schema.xml beside the program's assembly, and keeps it open until it is collected.
+        GC.Collect() : GC.WaitForPendingFinalizers()
+        IO.File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "schema.xml"), Path.Combine(Path.GetDirectoryName(GetType(LMReadings).Assembly.Location), "schema.xml"), True)
+        Assert.True(readings.WriteXML(file))
+        GC.Collect() : GC.WaitForPendingFinalizers()
+        Return file
+    End Function
+
+    ''' <summary>While the returned timer runs, each file dialog that shows is answered with the next file, typed into its name box.</summary>
+    Private Shared Function AnswerFileDialogs(ParamArray files As String()) As IDisposable
+        Dim answers As New Queue(Of String)(files)
+        Dim seen As New HashSet(Of Form)
+        Dim tmr As New Timer With {.Interval = 50, .Enabled = True}
+        AddHandler tmr.Tick, Sub()
+                                 For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso x.GetType().Name = "DialogForm" AndAlso seen.Add(x)).ToList()
+                                     Dim dialog = f.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+                                     Dim part = Function(name As String) GetType(FileDialog).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog)
+                                     CType(part("fileNameComboBox"), ComboBox).Text = answers.Dequeue()
+                                     CType(part("openSaveButton"), Button).PerformClick()
+                                 Next
+                             End Sub
+        Return tmr
+    End Function
+
+    ''' <summary>The rows of a tape grid as text, a line a tape.</summary>
+    Private Shared Function Tapes(grid As FarPoint.Win.Spread.FpSpread) As String()
+        Dim s = grid.Sheets(0)
+        Return Enumerable.Range(0, s.RowCount).Select(Function(r) String.Join(",", Enumerable.Range(0, s.ColumnCount).Select(Function(c) s.GetText(r, c)))).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub TapesSavedByExtractTapesOpenAgainInExtractAndCompareTapes()
+        Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "TapesTests")).FullName
+        Dim saved = Path.Combine(folder, "selected.xml")
+        IO.File.Delete(saved)
+        Dim settings = Global.TALMERA.My.MySettings.Default, oldFolder = settings.InitialDirectory
+        Dim picked As String()
+        Using closer As New DialogCloser, extractor As New TapeExtractor,
+              answers = AnswerFileDialogs(WriteTapes(Path.Combine(folder, "three.xml"), 1, 3), WriteTapes(Path.Combine(folder, "two.xml"), 4, 2), saved, saved, saved)
+            extractor.Show()
+            extractor.mnuOpenXML.PerformClick()
+            extractor.mnuOpenXML.PerformClick()
+            Assert.Equal(5, extractor.grd.Sheets(0).RowCount)
+            ' Tapes 2 and 5 selected as Ctrl+clicks on their rows select them, and the selection change handled.
+            extractor.grd.Sheets(0).AddSelection(1, -1, 1, -1)
+            extractor.grd.Sheets(0).AddSelection(4, -1, 1, -1)
+            GetType(TapeExtractor).GetMethod("grd_SelectionChanged", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(extractor, {extractor.grd, Nothing})
+            picked = Tapes(extractor.grdList)
+            extractor.btnSave.PerformClick()
+            Assert.Equal({"File Saved: " & vbCr & saved}, closer.Messages)
+
+            extractor.mnuClearSelectionGrid.PerformClick()
+            extractor.mnuOpenXML.PerformClick()
+            Assert.Equal(picked, Tapes(extractor.grd))
+
+            Using compare As New CompareTapes
+                compare.Show()
+                compare.mnuOpenXML.PerformClick()
+                Assert.Equal({"2", "5"}, Enumerable.Range(0, compare.grd.Sheets(0).RowCount).Select(Function(r) compare.grd.Sheets(0).GetText(r, 0)))
+                Assert.Equal({"File Saved: " & vbCr & saved}, closer.Messages)
+            End Using
+        End Using
+        settings.InitialDirectory = oldFolder
+        settings.Save()
     End Sub
 End Class

@@ -388,4 +388,35 @@ Public Class ToolsTests
         ' 10 lanes x 30 microliters a day: 9000 a month is 1.9 containers of 4730, so 2.
         Assert.Equal({"2", "24"}, {f.txtCondPerMonthConatiner.Text, f.txtCondPerYearContainer.Text})
     End Sub
+
+    <Fact>
+    Public Sub JalmeriaPatternReportsListsAndOpensEveryReportNamed()
+        Dim reports = Directory.CreateDirectory(Path.Combine(Application.StartupPath, "Reports")).FullName
+        Dim list = Path.Combine(Application.StartupPath, "JalmeriaReports.txt"), opened = Path.Combine(Path.GetTempPath(), "ReportOpened.txt")
+        Dim kept = If(File.Exists(list), File.ReadAllBytes(list), Nothing)
+        File.Delete(opened)
+        ' Each report is a script that notes its name when started, as a viewer would show it.
+        For Each name In {"House", "Sport"}
+            File.WriteAllText(Path.Combine(reports, name & ".pdf"), "#!/bin/sh" & vbLf & "echo " & name & " >> '" & opened & "'" & vbLf)
+            Process.Start("chmod", "+x """ & Path.Combine(reports, name & ".pdf") & """").WaitForExit()
+        Next
+        Dim listed = Directory.GetFiles(reports).Select(Function(f) Path.GetFileName(f)).Where(Function(n) n = "House.pdf" OrElse n = "Sport.pdf").ToArray()
+        ' Named in the other order than the folder lists them.
+        File.WriteAllLines(list, listed.Reverse())
+        Try
+            Dim f = Open(Of PelreLia)(MachineAndModel.Kustodian9A)
+            Assert.Equal(listed, f.PatternList.Items.Cast(Of String))
+            For i = 0 To 1
+                f.PatternList.SelectedIndex = i
+                Click(f.btnReport)
+                WaitFor(Function() File.Exists(opened) AndAlso File.ReadAllLines(opened).Length = i + 1)
+            Next
+            Assert.Equal(listed.Select(Function(n) Path.GetFileNameWithoutExtension(n)), File.ReadAllLines(opened))
+        Finally
+            If kept Is Nothing Then File.Delete(list) Else File.WriteAllBytes(list, kept)
+            For Each name In {"House.pdf", "Sport.pdf", opened}
+                File.Delete(Path.Combine(reports, name))
+            Next
+        End Try
+    End Sub
 End Class

@@ -395,9 +395,9 @@ Public Class LMReadings
     End Function
 
     ''' <summary>
-    ''' Reads the z:row elements of a file written by WriteXML, replacing the readings held. Returns
-    ''' False, keeping them, when the file cannot be read, has no rows or its rows are not in the
-    ''' layout TapeSampleSize selects (RE-1… or R1…).
+    ''' Reads the z:row elements of a file written by WriteXML, or the Data elements of one saved by
+    ''' Extract Tapes, replacing the readings held. Returns False, keeping them, when the file cannot
+    ''' be read, has no rows or its rows are not in the layout TapeSampleSize selects (RE-1… or R1…).
     ''' </summary>
     Public Function ReadXML(ByVal path As String) As Boolean
 
@@ -414,6 +414,14 @@ Public Class LMReadings
                 doc.Load(reader)
             End Using
             Dim rows As XmlNodeList = doc.GetElementsByTagName("z:row")
+            ' A file the Extract Tapes form saved holds a Data element a tape with a child element a
+            ' field (2Board as _x0032_Board); its fields are read as the attributes of a z:row.
+            If rows.Count = 0 Then rows = doc.GetElementsByTagName("Data")
+            For Each row As XmlElement In rows
+                For Each field As XmlElement In row.SelectNodes("*")
+                    row.SetAttribute(If(field.Name = "_x0032_Board", "Board2", field.Name), field.InnerText)
+                Next
+            Next
             If rows.Count = 0 OrElse Not CType(rows(0), XmlElement).HasAttribute(If(mSize > 0, "RE-1", "R1")) Then Return False
 
             For Each row As XmlElement In rows
