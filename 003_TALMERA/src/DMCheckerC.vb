@@ -101,6 +101,12 @@ Public Class DMCheckerC
 
     End Sub
 
+    Private Sub btnWriteHR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWriteHR.Click
+        Dim WriteValue(0) As Integer
+        If rdOn.Checked Then WriteValue(0) = 1
+        mPLC.Write(PLC.MemoryType.HR, common.FillZeroBefore(txtHRAddress.Text, 4), WriteValue)
+    End Sub
+
     Private Sub mPLC_ReadDone(ByVal type As PLC.MemoryType, ByVal Initial As String, ByVal message As String, ByVal values() As Integer, ByVal valuesBCD() As Integer, ByVal stringValue As String) Handles mPLC.ReadDone
 
         ' Invoke runs the update on the form's thread. Only the first word is shown, matching the

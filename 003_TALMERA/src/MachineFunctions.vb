@@ -23,9 +23,10 @@ Public Enum Machine
     KustodianWalker = 6
     WalkerTC = 7
     IONTC = 8
+    ' Center Information's names for the WalkerTC family, which holds the 32-lane Walker models.
+    Walker = WalkerTC
+    Walker_32 = WalkerTC
     ' Families the pattern and settings code tests for; GetMachine never returns them.
-    Walker = 9
-    Walker_32 = 10
     KP42HC = 11
     KP48HC = 12
     Kustodian9DM = 13

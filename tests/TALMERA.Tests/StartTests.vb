@@ -118,6 +118,18 @@ Public Class StartTests
         Assert.Equal("Old Name", mSettings.Center)
     End Sub
 
+    ''' <summary>Write Center Name shows for the listed 32-lane Walker models only.</summary>
+    <Fact>
+    Public Sub CenterInformationShowsWriteCenterNameForA32LaneWalker()
+        Dim shown = Function(model As MachineAndModel)
+                        mSettings.MT = model
+                        mMain.mnuCenterInformation.PerformClick()
+                        Return DirectCast(mMain.frmDialog, CenterInfo).btnWriteCenterName.Visible
+                    End Function
+        Start()
+        Assert.Equal({False, True, False}, {shown(MachineAndModel.Kustodian7P), shown(MachineAndModel.WalkerM32L), shown(MachineAndModel.WalkerM28)})
+    End Sub
+
     <Fact>
     Public Sub KosiSettingsMachineChoiceSavesTheModelAndRebuildsTheMenus()
         Dim kosi = OpenKosiSettings()
@@ -138,7 +150,7 @@ Public Class StartTests
         Dim kosi = OpenKosiSettings()
         For i = kosi.drpMachine.Items.Count - 1 To 0 Step -1
             kosi.drpMachine.SelectedIndex = i
-            Assert.Equal(kosi.drpMachine.Text.Replace(" ", ""), Machines.GetMachine(mSettings.MT).ToString())
+            Assert.Equal([Enum].Parse(GetType(Machine), kosi.drpMachine.Text.Replace(" ", "")), Machines.GetMachine(mSettings.MT))
         Next
         Assert.True(mMain.mnuSystemSettingsKUST.Available)
         Assert.False(mMain.mnuWalkSettingsTC.Available)

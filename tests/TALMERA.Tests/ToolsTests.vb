@@ -309,6 +309,18 @@ Public Class ToolsTests
     End Sub
 
     <Fact>
+    Public Sub DMCheckerWritesTheOnOffChoiceToTheHRWord()
+        Dim f = Open(Of DMCheckerC)(MachineAndModel.Kustodian7P)
+        f.txtHRAddress.Text = "6"
+        f.rdOn.Checked = True
+        Click(f.btnWriteHR)
+        WaitFor(Function() Mem("HR", 6) = 1 AndAlso mCloser.Messages.Count = 1)
+        f.rdOff.Checked = True
+        Click(f.btnWriteHR)
+        WaitFor(Function() Mem("HR", 6) = 0 AndAlso mCloser.Messages.Count = 2)
+    End Sub
+
+    <Fact>
     Public Sub HRManagementTogglesTheBitAfterConfirmation()
         mStandIn.Server.Memory("HR")(4) = 1
         Dim f = Open(Of HRC)(MachineAndModel.Kustodian9A)

@@ -328,6 +328,8 @@ Public Module Machines
                 returnValue = "Kustodian Walker ZTR48 ( New Math )"
             Case MachineAndModel.KustodianWalkerZTR49
                 returnValue = "Kustodian Walker ZTR49 ( New Math )"
+            Case MachineAndModel.Walker_32NE To MachineAndModel.AMF90_JOJ_32_LANE
+                returnValue = machine.ToString().Replace("_", " ") & "( New Math )"
 
         End Select
         Return returnValue

@@ -1100,8 +1100,8 @@ Public Class Pattern
             ' executable, replacing what the pattern file held. Rows 3 to 18, column 3, map to
             ' fixed fields. Row 16 is not read, so AdvanceBufferDrop keeps the file value. A
             ' missing file or row is raised as a load error.
-            Select Case mMachine
-                Case Machine.Walker, Machine.Kustodian9DM
+            Select Case mModel
+                Case MachineAndModel.Walker, MachineAndModel.Kustodian9DM
                     Dim ds As New DataSet
                     ds.ReadXml(AppPath() & "InitialNewWalkerPatternSettingsDMs.xml")
                     mCleanOilBoth = CInt(ds.Tables(0).Rows(3).Item(3))
