@@ -488,6 +488,10 @@ Partial Public Class Designer
             ShowToolTips = False
         End If
 
+        ' A pattern is opened into the settings grid once SetIntialPatternSettings has filled it.
+        While SetIntialPattern.IsAlive
+            Application.DoEvents()
+        End While
         ' "None" marks that no pattern has been opened yet.
         Dim LastPattern As String = My.Settings.LastPatternOpened
         If mPatternPath <> "" Then

@@ -278,8 +278,8 @@ Partial Public Class DesignerTC
 
     Public Sub New(ByVal Path As String)
 
-        ' The path is stored after full initialization. DesignerTC_LoadCompleted later overwrites
-        ' it when LastPatternOpened is not "None".
+        ' The path is stored after full initialization. DesignerTC_LoadCompleted opens it in place
+        ' of LastPatternOpened.
         Me.New()
 
         mPatternPath = Path
@@ -477,6 +477,7 @@ Partial Public Class DesignerTC
         End If
 
         lastfile = My.Settings.Item("LastPatternOpened")
+        If mPatternPath <> "" Then lastfile = mPatternPath
         ' "None" marks that no pattern has been opened before.
         If lastfile <> "None" Then
             OpenPatternFromDropDown(lastfile)

@@ -96,6 +96,7 @@ Partial Public Class frmPatternBrowser
                         slot = CInt(s.Substring(a))
                     End If
                 Next
+                common.DownloadSlot = slot.ToString
                 ' Validate returns an empty string when the pattern is acceptable. Otherwise its
                 ' text is shown and nothing is sent.
                 Dim ErrMsg As String = mPattern.Validate()

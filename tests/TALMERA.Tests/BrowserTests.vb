@@ -18,19 +18,26 @@ Public Class BrowserTests
     Private ReadOnly mDevice As String = Path.Combine(Path.GetTempPath(), "BrowserTestsDevice")
     Private ReadOnly mMade As New List(Of String)
     Private mForm As Form
+    Private WithEvents mMsgBoxes As New Windows.Forms.Timer With {.Interval = 50, .Enabled = True}
 
     Public Sub New()
-        mOld = {mSettings.MT, mSettings.Comm}
+        mOld = {mSettings.MT, mSettings.Comm, mSettings.LastPatternOpened, mSettings.EnableHelpQMarks}
         mSettings.MT = MachineAndModel.Kustodian7P
         mSettings.Comm = "1"
         Dim dm = mStandIn.Server.Memory("DM")
         dm(73) = &H4B55 ' "KU"
         dm(585) = &H3750 ' "7P"
         ' AppPath is the test host's folder: what is made there is removed at the end.
-        For Each made In {"Patterns", "PreLoaded", "Patterns.xml"}.Select(Function(n) common.AppPath() & n)
+        Dim shipped = {"InitialPatternSettingsKUSTOld.xml", "InitialNewWalkerPatternSettingsDMs.xml", "PressReport.rtf", "kazi.wav"}
+        For Each made In {"Patterns", "PatternArchive", "PreLoaded", "Patterns.xml", "Reports", "Reports\PressReport.rtf", "Tapes"}.Concat(shipped).Select(Function(n) common.AppPath() & n)
             If Not File.Exists(made) AndAlso Not Directory.Exists(made) Then mMade.Insert(0, made)
         Next
+        ' The main window's start and the designers' settings grids read these from there too.
+        For Each name In shipped.Where(Function(n) Not File.Exists(common.AppPath() & n))
+            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, name), common.AppPath() & name)
+        Next
         Directory.CreateDirectory(common.AppPath() & "Patterns")
+        Directory.CreateDirectory(common.AppPath() & "PatternArchive")
         Directory.CreateDirectory(common.AppPath() & "PreLoaded")
         MakePattern(Machines.GetMathType(MachineAndModel.Kustodian7P)).SaveAs(mFile, "Kustodian")
     End Sub
@@ -43,9 +50,18 @@ Public Class BrowserTests
         Next
         If Directory.Exists(mDevice) Then Directory.Delete(mDevice, True)
         Environment.SetEnvironmentVariable("OPENNETCF_RAPI_DEVICEFOLDER", Nothing)
-        mSettings.MT = mOld(0) : mSettings.Comm = mOld(1)
+        mSettings.MT = mOld(0) : mSettings.Comm = mOld(1) : mSettings.LastPatternOpened = mOld(2) : mSettings.EnableHelpQMarks = mOld(3)
+        mMsgBoxes.Dispose()
         mCloser.Dispose()
         mStandIn.Dispose()
+    End Sub
+
+    ''' <summary>Closes a plain message box (MsgBox) when it shows, keeping its text with the answered boxes.</summary>
+    Private Sub mMsgBoxes_Tick(sender As Object, e As EventArgs) Handles mMsgBoxes.Tick
+        For Each box In Application.OpenForms.OfType(Of Form)().Where(Function(f) f.Visible AndAlso f.GetType().Name = "MessageBoxForm").ToList()
+            mCloser.Messages.Add(CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)))
+            box.Close()
+        Next
     End Sub
 
     ''' <summary>Forward: 3 loads on boards 2-38, 4 on 10-30, then buff to 40 ft; reverse: 2 loads on 8-32, then buff to the foul line.</summary>
@@ -91,7 +107,7 @@ Public Class BrowserTests
         Assert.True(Pump(Function() mCloser.Messages.Contains("Download Complete!")))
         ' The send is kept in the history after the box, on the PLC line's thread.
         Dim history = common.AppPath() & "Patterns.xml"
-        Assert.True(Pump(Function() File.Exists(history) AndAlso File.ReadAllText(history).Contains("BrowserTest")))
+        Assert.True(Pump(Function() File.Exists(history) AndAlso System.Text.RegularExpressions.Regex.IsMatch(File.ReadAllText(history), "<Programs>2</Programs>\s*<Name>BrowserTest</Name>")))
         ' The wait box ends with its thread and leaves no window behind.
         Assert.True(Pump(Function() Not Application.OpenForms.OfType(Of Wait)().Any()))
         Dim dm = mStandIn.Server.Memory("DM")
@@ -114,6 +130,40 @@ Public Class BrowserTests
         Finally
             main.Dispose()
         End Try
+    End Sub
+
+    ''' <summary>Shows the main window as the start does, picks the test pattern in its Pattern Browser and opens the Advanced Designer from there.</summary>
+    Private Function OpenInDesigner(Of T As Form)() As T
+        Dim main = Global.TALMERA.My.MyProject.Forms.MdiMain
+        mForm = main
+        mSettings.LastPatternOpened = "None"
+        mSettings.EnableHelpQMarks = False
+        main.Show()
+        Assert.True(Pump(Function() TypeOf main.frmDialog Is Home))
+        main.mnuPatternBrowser.PerformClick()
+        Dim list = CType(main.frmDialog.Controls.Find("L", True)(0), ListBox)
+        list.SelectedIndex = list.Items.IndexOf("BrowserTest.txt")
+        CType(main.frmDialog.Controls.Find("mnuMain", True)(0), ToolStrip).Items("mnuAdvancedDesigner").PerformClick()
+        Return Assert.IsType(Of T)(main.frmDialog)
+    End Function
+
+    <Fact>
+    Public Sub AdvancedDesignerShowsTheBrowsedPatternsLoads()
+        Dim designer = OpenInDesigner(Of Designer)()
+        Assert.Equal("BrowserTest", designer.txtName.Text)
+        Assert.Empty(mCloser.Messages)
+        Assert.Equal("12.25 mL", designer.lblOVT.Text)
+        Assert.Equal({3, 3}, {designer.FpForward.ActiveSheet.RowCount, designer.FpReverse.ActiveSheet.RowCount})
+        Assert.Equal({"50", "40", "40"}, Enumerable.Range(0, 3).Select(Function(r) CStr(designer.grdInitialSettings(3, r).Value)))
+    End Sub
+
+    <Fact>
+    Public Sub TcAdvancedDesignerShowsTheBrowsedPatternsLoads()
+        mSettings.MT = MachineAndModel.WalkerM31
+        Dim designer = OpenInDesigner(Of DesignerTC)()
+        Assert.Equal("BrowserTest", designer.txtName.Text)
+        Assert.Equal({3, 3}, {designer.FpForward.ActiveSheet.RowCount, designer.FpReverse.ActiveSheet.RowCount})
+        Assert.Equal({"50", "40", "40"}, Enumerable.Range(0, 3).Select(Function(r) CStr(designer.grdTCSettings(3, r).Value)))
     End Sub
 
     <Fact>
