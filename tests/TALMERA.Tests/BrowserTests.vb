@@ -103,6 +103,7 @@ Public Class BrowserTests
     Public Sub SendToSlotTwoWritesThePatternIntoTheMachine()
         Dim frm = OpenBrowser()
         Assert.Equal(4, frm.mnuSendtoMachine.DropDownItems.Count)
+        common.DownloadSlot = ""
         frm.mnuSendtoMachine.DropDownItems(1).PerformClick()
         Assert.True(Pump(Function() mCloser.Messages.Contains("Download Complete!")))
         ' The send is kept in the history after the box, on the PLC line's thread.

@@ -100,6 +100,10 @@ Public Class TapesTests
         IO.File.Delete(saved)
         Dim settings = Global.TALMERA.My.MySettings.Default, oldFolder = settings.InitialDirectory
         Dim picked As String()
+        ' Compare Tapes reads PelreLia.txt and lists the Tapes folder of the program's folder (the test host's here).
+        Dim app = common.AppPath(), made = {"PelreLia.txt", "Tapes"}.Where(Function(n) Not File.Exists(app & n) AndAlso Not Directory.Exists(app & n)).ToList()
+        Directory.CreateDirectory(app & "Tapes")
+        If made.Contains("PelreLia.txt") Then IO.File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PelreLia.txt"), app & "PelreLia.txt")
         Using closer As New DialogCloser, extractor As New TapeExtractor,
               answers = AnswerFileDialogs(WriteTapes(Path.Combine(folder, "three.xml"), 1, 3), WriteTapes(Path.Combine(folder, "two.xml"), 4, 2), saved, saved, saved)
             extractor.Show()
@@ -127,5 +131,7 @@ Public Class TapesTests
         End Using
         settings.InitialDirectory = oldFolder
         settings.Save()
+        If made.Contains("Tapes") Then Directory.Delete(app & "Tapes", True)
+        If made.Contains("PelreLia.txt") Then IO.File.Delete(app & "PelreLia.txt")
     End Sub
 End Class

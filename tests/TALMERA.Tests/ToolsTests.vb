@@ -403,6 +403,7 @@ Public Class ToolsTests
 
     <Fact>
     Public Sub JalmeriaPatternReportsListsAndOpensEveryReportNamed()
+        Dim madeReports = Not Directory.Exists(Path.Combine(Application.StartupPath, "Reports"))
         Dim reports = Directory.CreateDirectory(Path.Combine(Application.StartupPath, "Reports")).FullName
         Dim list = Path.Combine(Application.StartupPath, "JalmeriaReports.txt"), opened = Path.Combine(Path.GetTempPath(), "ReportOpened.txt")
         Dim kept = If(File.Exists(list), File.ReadAllBytes(list), Nothing)
@@ -429,6 +430,7 @@ Public Class ToolsTests
             For Each name In {"House.pdf", "Sport.pdf", opened}
                 File.Delete(Path.Combine(reports, name))
             Next
+            If madeReports Then Directory.Delete(reports)
         End Try
     End Sub
 End Class
