@@ -416,12 +416,14 @@ Public Class LMReadings
             Dim rows As XmlNodeList = doc.GetElementsByTagName("z:row")
             ' A file the Extract Tapes form saved holds a Data element a tape with a child element a
             ' field (2Board as _x0032_Board); its fields are read as the attributes of a z:row.
-            If rows.Count = 0 Then rows = doc.GetElementsByTagName("Data")
-            For Each row As XmlElement In rows
-                For Each field As XmlElement In row.SelectNodes("*")
-                    row.SetAttribute(If(field.Name = "_x0032_Board", "Board2", field.Name), field.InnerText)
+            If rows.Count = 0 Then
+                rows = doc.GetElementsByTagName("Data")
+                For Each row As XmlElement In rows
+                    For Each field As XmlElement In row.SelectNodes("*")
+                        row.SetAttribute(If(field.Name = "_x0032_Board", "Board2", field.Name), field.InnerText)
+                    Next
                 Next
-            Next
+            End If
             If rows.Count = 0 OrElse Not CType(rows(0), XmlElement).HasAttribute(If(mSize > 0, "RE-1", "R1")) Then Return False
 
             For Each row As XmlElement In rows
