@@ -18,7 +18,6 @@ Public Class BrowserTests
     Private ReadOnly mDevice As String = Path.Combine(Path.GetTempPath(), "BrowserTestsDevice")
     Private ReadOnly mMade As New List(Of String)
     Private mForm As Form
-    Private WithEvents mMsgBoxes As New Windows.Forms.Timer With {.Interval = 50, .Enabled = True}
 
     Public Sub New()
         mOld = {mSettings.MT, mSettings.Comm, mSettings.LastPatternOpened, mSettings.EnableHelpQMarks}
@@ -51,17 +50,8 @@ Public Class BrowserTests
         If Directory.Exists(mDevice) Then Directory.Delete(mDevice, True)
         Environment.SetEnvironmentVariable("OPENNETCF_RAPI_DEVICEFOLDER", Nothing)
         mSettings.MT = mOld(0) : mSettings.Comm = mOld(1) : mSettings.LastPatternOpened = mOld(2) : mSettings.EnableHelpQMarks = mOld(3)
-        mMsgBoxes.Dispose()
         mCloser.Dispose()
         mStandIn.Dispose()
-    End Sub
-
-    ''' <summary>Closes a plain message box (MsgBox) when it shows, keeping its text with the answered boxes.</summary>
-    Private Sub mMsgBoxes_Tick(sender As Object, e As EventArgs) Handles mMsgBoxes.Tick
-        For Each box In Application.OpenForms.OfType(Of Form)().Where(Function(f) f.Visible AndAlso f.GetType().Name = "MessageBoxForm").ToList()
-            mCloser.Messages.Add(CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)))
-            box.Close()
-        Next
     End Sub
 
     ''' <summary>Forward: 3 loads on boards 2-38, 4 on 10-30, then buff to 40 ft; reverse: 2 loads on 8-32, then buff to the foul line.</summary>

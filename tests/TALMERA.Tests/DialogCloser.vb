@@ -2,7 +2,8 @@ Imports System.Windows.Forms
 
 ''' <summary>
 ''' Answers the program's modal boxes while a test runs: every fMessageBox that shows is closed with
-''' its default button (Yes/OK), and its text is kept in Messages.
+''' its default button (Yes/OK), and a plain MsgBox (Mono's MessageBoxForm) is closed; their texts are
+''' kept in Messages.
 ''' </summary>
 Public Class DialogCloser
     Implements IDisposable
@@ -24,6 +25,10 @@ Public Class DialogCloser
             ' Answered on the box's own thread: a box shown on the PLC line's thread closed from here
             ' leaves Mono's X11 driver waiting for the window to go.
             box.BeginInvoke(Sub() box.DialogResult = answer)
+        Next
+        For Each box In Application.OpenForms.OfType(Of Form)().Where(Function(f) f.Visible AndAlso f.GetType().Name = "MessageBoxForm").ToList()
+            Messages.Add(CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)))
+            box.Close()
         Next
     End Sub
 
