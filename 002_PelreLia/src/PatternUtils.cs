@@ -56,7 +56,7 @@ namespace PelreLia
 
 				// Distance of pattern
 				PatternDistance = Int32.Parse(patternarray[12]);
-				DropBrushDistance = Int32.Parse(patternarray[250]);
+				DropBrushDistance = String.IsNullOrEmpty(patternarray[250]) ? PatternDistance : Int32.Parse(patternarray[250]);
 
 				// Mics array
 				MicsStream = new string[30];
