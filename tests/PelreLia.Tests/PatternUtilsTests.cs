@@ -47,6 +47,16 @@ public class PatternUtilsTests
     }
 
     [Fact]
+    public void BlankDropBrushLineIsAtPatternDistance()
+    {
+        var path = WritePattern("", new string[0], new string[0], new string[0]);
+        var p = new PatternUtils();
+        p.LoadPattern(path);
+        Assert.Equal(40, p.DropBrushDistance);
+        Assert.False(p.IsReverseDropBrush);
+    }
+
+    [Fact]
     public void ShortFileIsPaddedAndMissingLinesReadAsZero()
     {
         var path = Path.GetTempFileName();
