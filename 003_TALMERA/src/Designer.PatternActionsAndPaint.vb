@@ -585,8 +585,8 @@ Partial Public Class Designer
             Dim startChar As Integer = tapePathandName.LastIndexOf("\") + 1
             Dim endChar As Integer = tapePathandName.LastIndexOf(".") + 1
             ' This cuts the name back out of the path: the text after the last backslash, minus
-            ' its four-character ".xml". It equals cv whenever the file exists and the name holds
-            ' no backslash.
+            ' its four-character ".xml". It equals txtName.Text whenever the file exists and the
+            ' name holds no backslash.
             tapename = tapePathandName.Substring(startChar)
             tapename = tapename.Substring(0, tapename.Length - 4)
 

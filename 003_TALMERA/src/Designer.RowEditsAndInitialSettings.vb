@@ -572,14 +572,14 @@ Partial Public Class Designer
         Dim mSetting As String = grdInitialSettings.Item(3, rIndex).Value.ToString
         ' In every layout of SetGridDataOnOpenPattern, rows 1 and 2 hold Travel and RTravel. They
         ' are read before the name check and converted to Integer.
-        Dim mMinUnload As Integer = grdInitialSettings.Item(3, 1).Value
-        Dim mMinReload As Integer = grdInitialSettings.Item(3, 2).Value
+        Dim travel As Integer = grdInitialSettings.Item(3, 1).Value
+        Dim rTravel As Integer = grdInitialSettings.Item(3, 2).Value
         ' Rows with an empty name or the translated "Open" name do not open the dialog.
         Select Case sName
             Case "", MLString.ml_string(1806, "Open")
                 Exit Sub
         End Select
-        f = New SetIntialPattern(rIndex, sName, mSetting, mMinUnload, mMinReload)
+        f = New SetIntialPattern(rIndex, sName, mSetting, travel, rTravel)
         f.ShowDialog()
 
         ' A cancelled dialog leaves the cell unchanged.
