@@ -311,7 +311,7 @@ Partial Public Class Designer
                 ' Insert and Edit both leave the button in a non-Add state. Resetting its text
                 ' here makes the next click an Add again.
                 If btn.Text.Substring(0, 1) <> "A" Then
-                    SetLoadScreenCombos(0)
+                    SetLoadScreenCombos(LoadScreenSelection.Forward)
                     cmdFAdd.Text = "Add"
                     cmdFCancel.Enabled = False
                 Else
@@ -348,7 +348,7 @@ Partial Public Class Designer
             Else
                 SetGrid(FpReverse, mPattern.Reverses)
                 If btn.Text.Substring(0, 1) <> "A" Then
-                    SetLoadScreenCombos(1)
+                    SetLoadScreenCombos(LoadScreenSelection.Reverse)
                     cmdRAdd.Text = "Add"
                     cmdRCancel.Enabled = False
                 End If
@@ -383,12 +383,12 @@ Partial Public Class Designer
     End Sub
     Private Sub cmdFCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFCancel.Click, cmdRCancel.Click
         If CType(sender, Button).Name.Substring(3, 1) = "F" Then
-            SetLoadScreenCombos(0)
+            SetLoadScreenCombos(LoadScreenSelection.Forward)
             cmdFAdd.Text = "Add"
             cmdFCancel.Enabled = False
             FpForward.Sheets(0).ClearSelection()
         Else
-            SetLoadScreenCombos(1)
+            SetLoadScreenCombos(LoadScreenSelection.Reverse)
             cmdRAdd.Text = "Add"
             cmdRCancel.Enabled = False
             FpReverse.Sheets(0).ClearSelection()
@@ -530,7 +530,7 @@ Partial Public Class Designer
                 doBalloon(MLString.ml_string(1484, "Invalid row selection"), 3)
                 Exit Sub
             End If
-            SetLoadScreenCombos(0)
+            SetLoadScreenCombos(LoadScreenSelection.Forward)
             ' This text starts with "I", which switches cmdFAdd_Click to the insert path.
             cmdFAdd.Text = "Insert Load"
             cmdFCancel.Enabled = True
@@ -541,7 +541,7 @@ Partial Public Class Designer
     Private Sub InsertRowToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InsertRowToolStripMenuItem2.Click
         Try
             If FpReverse.ActiveSheet.GetSelection(0).Row < 0 Then Exit Sub
-            SetLoadScreenCombos(1)
+            SetLoadScreenCombos(LoadScreenSelection.Reverse)
             cmdRAdd.Text = "Insert Load"
             cmdRCancel.Enabled = True
         Catch ex As Exception

@@ -87,13 +87,13 @@ Partial Public Class Designer
       SetGrid(FpReverse, mPattern.Reverses)
       SetGrid(grdForwardReadOnly, mPattern.Forwards)
       SetGrid(grdReverseReadOnly, mPattern.Reverses)
-      SetLoadScreenCombos(0)
-      SetLoadScreenCombos(1)
+      SetLoadScreenCombos(LoadScreenSelection.Forward)
+      SetLoadScreenCombos(LoadScreenSelection.Reverse)
       cmdFAdd.Text = "Add"
-      EnableLoadScreenCombos(0)
+      EnableLoadScreenCombos(LoadScreenSelection.Forward)
       cmdFCancel.Enabled = False
       cmdRAdd.Text = "Add"
-      EnableLoadScreenCombos(1)
+      EnableLoadScreenCombos(LoadScreenSelection.Reverse)
       cmdRCancel.Enabled = False
       ' mIsLoading is cleared and mChanged reset only after every grid and combo is filled, so the
       ' opened pattern starts out unmodified.
@@ -572,7 +572,7 @@ Partial Public Class Designer
         mWait = New Thread(AddressOf DoWait)
         mWait.Start()
         Graphs = New GraphsC(mPattern, index, mWait, txtNotes.Text)
-        Graphs.C1DockingTab.SelectedIndex = 2
+        Graphs.C1DockingTab.SelectedIndex = Jalmeria.Pattern.GraphType.LoadDistribution
         Graphs.ShowDialog()
       Catch ex As Exception
         msg = ex.Message

@@ -135,15 +135,15 @@ Partial Public Class Designer
             SetGrid(FpForward, mPattern.Forwards)
             SetGrid(FpReverse, mPattern.Reverses)
 
-            SetLoadScreenCombos(0)
-            SetLoadScreenCombos(1)
+            SetLoadScreenCombos(LoadScreenSelection.Forward)
+            SetLoadScreenCombos(LoadScreenSelection.Reverse)
 
             cmdFAdd.Text = "Add"
-            EnableLoadScreenCombos(0)
+            EnableLoadScreenCombos(LoadScreenSelection.Forward)
             cmdFCancel.Enabled = False
 
             cmdRAdd.Text = "Add"
-            EnableLoadScreenCombos(1)
+            EnableLoadScreenCombos(LoadScreenSelection.Reverse)
             cmdRCancel.Enabled = False
 
             lblOVF.Text = "00.00"
@@ -382,18 +382,18 @@ Partial Public Class Designer
         txtName.Text = mPattern.Pattern
         txtNotes.Text = mPattern.Notes
         SetGridDataOnOpenPattern()
-        SetLoadScreenCombos(0)
-        SetLoadScreenCombos(1)
+        SetLoadScreenCombos(LoadScreenSelection.Forward)
+        SetLoadScreenCombos(LoadScreenSelection.Reverse)
 
         cmdFAdd.Text = "Add"
-        EnableLoadScreenCombos(0)
+        EnableLoadScreenCombos(LoadScreenSelection.Forward)
         cmdFCancel.Enabled = False
 
         cmdRAdd.Text = "Add"
         SetGrid(FpForward, mPattern.Forwards)
         SetGrid(FpReverse, mPattern.Reverses)
 
-        EnableLoadScreenCombos(1)
+        EnableLoadScreenCombos(LoadScreenSelection.Reverse)
         cmdRCancel.Enabled = False
 
         mIsLoading = False
@@ -611,15 +611,15 @@ Partial Public Class Designer
         SetGrid(grdForwardReadOnly, mPattern.Forwards)
         SetGrid(grdReverseReadOnly, mPattern.Reverses)
 
-        SetLoadScreenCombos(0)
-        SetLoadScreenCombos(1)
+        SetLoadScreenCombos(LoadScreenSelection.Forward)
+        SetLoadScreenCombos(LoadScreenSelection.Reverse)
 
         cmdFAdd.Text = "Add"
-        EnableLoadScreenCombos(0)
+        EnableLoadScreenCombos(LoadScreenSelection.Forward)
         cmdFCancel.Enabled = False
 
         cmdRAdd.Text = "Add"
-        EnableLoadScreenCombos(1)
+        EnableLoadScreenCombos(LoadScreenSelection.Reverse)
         cmdRCancel.Enabled = False
 
         mIsLoading = False

@@ -43,7 +43,7 @@ Partial Public Class Designer
             If common.DoQuestionBalloon(msg) = Windows.Forms.DialogResult.No Then Exit Sub
             ' This leaves edit mode before rows are removed. An edit started with "Edit Load"
             ' could refer to a row that this loop is about to delete.
-            SetLoadScreenCombos(0)
+            SetLoadScreenCombos(LoadScreenSelection.Forward)
             cmdFAdd.Text = "Add"
             cmdFCancel.Enabled = False
             ' Walks from the last row down to the selected one so that each RemoveAt index is
@@ -73,7 +73,7 @@ Partial Public Class Designer
             If common.DoQuestionBalloon(msg) = Windows.Forms.DialogResult.No Then Exit Sub
             ' This leaves reverse edit mode before rows are removed, so an edit in progress cannot
             ' refer to a deleted row.
-            SetLoadScreenCombos(1)
+            SetLoadScreenCombos(LoadScreenSelection.Reverse)
             cmdRAdd.Text = "Add"
             cmdRCancel.Enabled = False
             ' Removes from the end backwards for the same reason as the forward loop, so each

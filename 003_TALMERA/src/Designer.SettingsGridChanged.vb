@@ -89,8 +89,8 @@ Partial Public Class Designer
                 My.Settings.Save()
                 ' Load-screen combos 0 (forward) and 1 (reverse) are enabled only when the
                 ' matching distance is set.
-                If CInt(grdInitialSettings.Item(3, 1).Value) <> -1 Then EnableLoadScreenCombos(0)
-                If CInt(grdInitialSettings.Item(3, 2).Value) <> -1 Then EnableLoadScreenCombos(1)
+                If CInt(grdInitialSettings.Item(3, 1).Value) <> -1 Then EnableLoadScreenCombos(LoadScreenSelection.Forward)
+                If CInt(grdInitialSettings.Item(3, 2).Value) <> -1 Then EnableLoadScreenCombos(LoadScreenSelection.Reverse)
                 SetGrid(FpForward, mPattern.Forwards)
                 SetGrid(FpReverse, mPattern.Reverses)
             Case 1 'Pattern Distance Forward
@@ -108,7 +108,7 @@ Partial Public Class Designer
                 mPattern.Travel = grdInitialSettings.Item(3, index).Value
                 ' The forward combos also need a volume, so both rows 0 and 1 must be set before
                 ' they are enabled.
-                If CInt(grdInitialSettings.Item(3, 0).Value) <> -1 Then EnableLoadScreenCombos(0)
+                If CInt(grdInitialSettings.Item(3, 0).Value) <> -1 Then EnableLoadScreenCombos(LoadScreenSelection.Forward)
                 If CInt(grdInitialSettings.Item(3, 2).Value) <> -1 Then
                     ' Keep the reverse distance at least 5 below the forward distance. For
                     ' example, forward 40 with reverse 38 differs by 2, so row 2 becomes "35".
@@ -151,7 +151,7 @@ Partial Public Class Designer
                         If CInt(grdInitialSettings.Item(3, index).Value) <> -1 Then
                             mPattern.RTravel = grdInitialSettings.Item(3, index).Value
                             ' The reverse combos need a volume as well as a reverse distance.
-                            If CInt(grdInitialSettings.Item(3, 0).Value) <> -1 Then EnableLoadScreenCombos(1)
+                            If CInt(grdInitialSettings.Item(3, 0).Value) <> -1 Then EnableLoadScreenCombos(LoadScreenSelection.Reverse)
                             ' Seed one reverse segment when none exist, so CheckForwardsAndReverse
                             ' has a reverse list to reconcile against the new RTravel.
                             If mPattern.Reverses.Count = 0 Then mPattern.Reverses.Add(2, 38, 0, 30, 2.0F)
@@ -188,8 +188,8 @@ Partial Public Class Designer
                 mPattern.FVPB = grdInitialSettings.Item(3, index).Value
                 My.Settings.DefaultMicroliters = grdInitialSettings.Item(3, index).Value
                 My.Settings.Save()
-                If CInt(grdInitialSettings.Item(3, 1).Value) <> -1 Then EnableLoadScreenCombos(0)
-                If CInt(grdInitialSettings.Item(3, 2).Value) <> -1 Then EnableLoadScreenCombos(1)
+                If CInt(grdInitialSettings.Item(3, 1).Value) <> -1 Then EnableLoadScreenCombos(LoadScreenSelection.Forward)
+                If CInt(grdInitialSettings.Item(3, 2).Value) <> -1 Then EnableLoadScreenCombos(LoadScreenSelection.Reverse)
                 SetGrid(FpForward, mPattern.Forwards)
                 SetGrid(FpReverse, mPattern.Reverses)
             Case 1 'Pattern Distance Forward
@@ -201,7 +201,7 @@ Partial Public Class Designer
                 Dim i As Integer = mPattern.Forwards.Count - 1
                 If i <> -1 Then mPattern.Forwards(i).EndFootage = grdInitialSettings.Item(3, index).Value
                 mPattern.Travel = grdInitialSettings.Item(3, index).Value
-                If CInt(grdInitialSettings.Item(3, 0).Value) <> -1 Then EnableLoadScreenCombos(0)
+                If CInt(grdInitialSettings.Item(3, 0).Value) <> -1 Then EnableLoadScreenCombos(LoadScreenSelection.Forward)
                 If CInt(grdInitialSettings.Item(3, 2).Value) <> -1 Then
                     If CInt(grdInitialSettings.Item(3, index).Value) - CInt(grdInitialSettings.Item(3, 2).Value) < 5 Then
                         grdInitialSettings.Item(3, 2).Value = (CInt(grdInitialSettings.Item(3, index).Value) - 5).ToString
@@ -228,7 +228,7 @@ Partial Public Class Designer
                         End If
                         If CInt(grdInitialSettings.Item(3, index).Value) <> -1 Then
                             mPattern.RTravel = grdInitialSettings.Item(3, index).Value
-                            If CInt(grdInitialSettings.Item(3, 0).Value) <> -1 Then EnableLoadScreenCombos(1)
+                            If CInt(grdInitialSettings.Item(3, 0).Value) <> -1 Then EnableLoadScreenCombos(LoadScreenSelection.Reverse)
                             If mPattern.Reverses.Count = 0 Then mPattern.Reverses.Add(2, 38, 0, 30, 2.0F)
                             mPattern.CheckForwardsAndReverse()
                             If Not mIsLoading Then
@@ -261,8 +261,8 @@ Partial Public Class Designer
                 My.Settings.DefaultMicroliters = grdInitialSettings.Item(3, index).Value
                 My.Settings.Save()
 
-                If CInt(grdInitialSettings.Item(3, 1).Value) <> -1 Then EnableLoadScreenCombos(0)
-                If CInt(grdInitialSettings.Item(3, 2).Value) <> -1 Then EnableLoadScreenCombos(1)
+                If CInt(grdInitialSettings.Item(3, 1).Value) <> -1 Then EnableLoadScreenCombos(LoadScreenSelection.Forward)
+                If CInt(grdInitialSettings.Item(3, 2).Value) <> -1 Then EnableLoadScreenCombos(LoadScreenSelection.Reverse)
                 SetGrid(FpForward, mPattern.Forwards)
                 SetGrid(FpReverse, mPattern.Reverses)
             Case 1 'Pattern Distance Forward
@@ -274,7 +274,7 @@ Partial Public Class Designer
                 Dim i As Integer = mPattern.Forwards.Count - 1
                 If i <> -1 Then mPattern.Forwards(i).EndFootage = grdInitialSettings.Item(3, index).Value
                 mPattern.Travel = grdInitialSettings.Item(3, index).Value
-                If CInt(grdInitialSettings.Item(3, 0).Value) <> -1 Then EnableLoadScreenCombos(0)
+                If CInt(grdInitialSettings.Item(3, 0).Value) <> -1 Then EnableLoadScreenCombos(LoadScreenSelection.Forward)
                 If CInt(grdInitialSettings.Item(3, 2).Value) <> -1 Then
                     If CInt(grdInitialSettings.Item(3, index).Value) - CInt(grdInitialSettings.Item(3, 2).Value) < 5 Then
                         grdInitialSettings.Item(3, 2).Value = (CInt(grdInitialSettings.Item(3, index).Value) - 5).ToString
@@ -300,7 +300,7 @@ Partial Public Class Designer
                         End If
                         If CInt(grdInitialSettings.Item(3, index).Value) <> -1 Then
                             mPattern.RTravel = grdInitialSettings.Item(3, index).Value
-                            If CInt(grdInitialSettings.Item(3, 0).Value) <> -1 Then EnableLoadScreenCombos(1)
+                            If CInt(grdInitialSettings.Item(3, 0).Value) <> -1 Then EnableLoadScreenCombos(LoadScreenSelection.Reverse)
                             If mPattern.Reverses.Count = 0 Then mPattern.Reverses.Add(2, 38, 0, 30, 2.0F)
                             mPattern.CheckForwardsAndReverse()
                             If Not mIsLoading Then
@@ -334,8 +334,8 @@ Partial Public Class Designer
                 My.Settings.DefaultMicroliters = grdInitialSettings.Item(3, index).Value
                 My.Settings.Save()
 
-                If CInt(grdInitialSettings.Item(3, 1).Value) <> -1 Then EnableLoadScreenCombos(0)
-                If CInt(grdInitialSettings.Item(3, 2).Value) <> -1 Then EnableLoadScreenCombos(1)
+                If CInt(grdInitialSettings.Item(3, 1).Value) <> -1 Then EnableLoadScreenCombos(LoadScreenSelection.Forward)
+                If CInt(grdInitialSettings.Item(3, 2).Value) <> -1 Then EnableLoadScreenCombos(LoadScreenSelection.Reverse)
                 SetGrid(FpForward, mPattern.Forwards)
                 SetGrid(FpReverse, mPattern.Reverses)
             Case 1 'Pattern Distance Forward
@@ -347,7 +347,7 @@ Partial Public Class Designer
                 Dim i As Integer = mPattern.Forwards.Count - 1
                 If i <> -1 Then mPattern.Forwards(i).EndFootage = grdInitialSettings.Item(3, index).Value
                 mPattern.Travel = grdInitialSettings.Item(3, index).Value
-                If CInt(grdInitialSettings.Item(3, 0).Value) <> -1 Then EnableLoadScreenCombos(0)
+                If CInt(grdInitialSettings.Item(3, 0).Value) <> -1 Then EnableLoadScreenCombos(LoadScreenSelection.Forward)
                 If CInt(grdInitialSettings.Item(3, 2).Value) <> -1 Then
                     If CInt(grdInitialSettings.Item(3, index).Value) - CInt(grdInitialSettings.Item(3, 2).Value) < 5 Then
                         grdInitialSettings.Item(3, 2).Value = (CInt(grdInitialSettings.Item(3, index).Value) - 5).ToString
@@ -373,7 +373,7 @@ Partial Public Class Designer
                         End If
                         If CInt(grdInitialSettings.Item(3, index).Value) <> -1 Then
                             mPattern.RTravel = grdInitialSettings.Item(3, index).Value
-                            If CInt(grdInitialSettings.Item(3, 0).Value) <> -1 Then EnableLoadScreenCombos(1)
+                            If CInt(grdInitialSettings.Item(3, 0).Value) <> -1 Then EnableLoadScreenCombos(LoadScreenSelection.Reverse)
                             If mPattern.Reverses.Count = 0 Then mPattern.Reverses.Add(2, 38, 0, 30, 2.0F)
                             mPattern.CheckForwardsAndReverse()
                             If Not mIsLoading Then
@@ -403,8 +403,8 @@ Partial Public Class Designer
                 My.Settings.DefaultMicroliters = grdInitialSettings.Item(3, index).Value
                 My.Settings.Save()
 
-                If CInt(grdInitialSettings.Item(3, 1).Value) <> -1 Then EnableLoadScreenCombos(0)
-                If CInt(grdInitialSettings.Item(3, 2).Value) <> -1 Then EnableLoadScreenCombos(1)
+                If CInt(grdInitialSettings.Item(3, 1).Value) <> -1 Then EnableLoadScreenCombos(LoadScreenSelection.Forward)
+                If CInt(grdInitialSettings.Item(3, 2).Value) <> -1 Then EnableLoadScreenCombos(LoadScreenSelection.Reverse)
                 SetGrid(FpForward, mPattern.Forwards)
                 SetGrid(FpReverse, mPattern.Reverses)
             Case 1 'Pattern Distance Forward
@@ -416,7 +416,7 @@ Partial Public Class Designer
                 Dim i As Integer = mPattern.Forwards.Count - 1
                 If i <> -1 Then mPattern.Forwards(i).EndFootage = grdInitialSettings.Item(3, index).Value
                 mPattern.Travel = grdInitialSettings.Item(3, index).Value
-                If CInt(grdInitialSettings.Item(3, 0).Value) <> -1 Then EnableLoadScreenCombos(0)
+                If CInt(grdInitialSettings.Item(3, 0).Value) <> -1 Then EnableLoadScreenCombos(LoadScreenSelection.Forward)
                 If CInt(grdInitialSettings.Item(3, 2).Value) <> -1 Then
                     If CInt(grdInitialSettings.Item(3, index).Value) - CInt(grdInitialSettings.Item(3, 2).Value) < 5 Then
                         grdInitialSettings.Item(3, 2).Value = (CInt(grdInitialSettings.Item(3, index).Value) - 5).ToString
@@ -442,7 +442,7 @@ Partial Public Class Designer
                         End If
                         If CInt(grdInitialSettings.Item(3, index).Value) <> -1 Then
                             mPattern.RTravel = grdInitialSettings.Item(3, index).Value
-                            If CInt(grdInitialSettings.Item(3, 0).Value) <> -1 Then EnableLoadScreenCombos(1)
+                            If CInt(grdInitialSettings.Item(3, 0).Value) <> -1 Then EnableLoadScreenCombos(LoadScreenSelection.Reverse)
                             If mPattern.Reverses.Count = 0 Then mPattern.Reverses.Add(2, 38, 0, 30, 2.0F)
                             mPattern.CheckForwardsAndReverse()
                             If Not mIsLoading Then

@@ -454,7 +454,7 @@ Partial Public Class Designer
             mDisableReadSendMenu = True
         End Try
 
-        SetLoadScreenCombos(2)
+        SetLoadScreenCombos(LoadScreenSelection.Both)
 
         LoadMenus()
 
