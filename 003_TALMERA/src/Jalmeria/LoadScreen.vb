@@ -232,9 +232,7 @@ Public Class LoadScreen
             Else
 
                 Dim footage1 As Single = CSng(Decimal.Truncate(mSpeed * mLoads * 17 / 12))
-                Dim footage2 As Single = CSng((StartFootage * 10 + footage1) / 10)
-
-                Return footage2
+                Return CSng((StartFootage * 10 + footage1) / 10)
             End If
         Else
             Return mEndFootage

@@ -675,8 +675,8 @@ Public Class Pattern
                 items(44 + i) = mForward(i).Loads.ToString
                 items(59 + i) = mForward(i).Speed.ToString
                 items(136 + i) = mForward(i).EndFootage.ToString
-                items(151 + i) = mForward(i).StartText.ToString
-                items(166 + i) = mForward(i).StopText.ToString
+                items(151 + i) = mForward(i).StartText
+                items(166 + i) = mForward(i).StopText
             Next
 
             For i As Integer = 0 To mReverse.Count - 1
@@ -685,8 +685,8 @@ Public Class Pattern
                 items(105 + i) = mReverse(i).Loads.ToString
                 items(120 + i) = mReverse(i).Speed.ToString
                 items(211 + i) = mReverse(i).EndFootage.ToString
-                items(181 + i) = mReverse(i).StartText.ToString
-                items(196 + i) = mReverse(i).StopText.ToString
+                items(181 + i) = mReverse(i).StartText
+                items(196 + i) = mReverse(i).StopText
             Next
             ' Points 0 to 10 go to slots 227 to 237 and are converted implicitly from Decimal to
             ' text.
@@ -706,7 +706,7 @@ Public Class Pattern
             s.Close()
 
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
             Throw ex
         End Try
     End Sub
@@ -811,8 +811,8 @@ Public Class Pattern
                 items(44 + i) = mForward(i).Loads.ToString
                 items(59 + i) = mForward(i).Speed.ToString
                 items(136 + i) = mForward(i).EndFootage.ToString
-                items(151 + i) = mForward(i).StartText.ToString
-                items(166 + i) = mForward(i).StopText.ToString
+                items(151 + i) = mForward(i).StartText
+                items(166 + i) = mForward(i).StopText
             Next
 
             For i As Integer = 0 To mReverse.Count - 1
@@ -821,8 +821,8 @@ Public Class Pattern
                 items(105 + i) = mReverse(i).Loads.ToString
                 items(120 + i) = mReverse(i).Speed.ToString
                 items(211 + i) = mReverse(i).EndFootage.ToString
-                items(181 + i) = mReverse(i).StartText.ToString
-                items(196 + i) = mReverse(i).StopText.ToString
+                items(181 + i) = mReverse(i).StartText
+                items(196 + i) = mReverse(i).StopText
             Next
             For i As Integer = 227 To 237
                 items(i) = mPoints(i - 227)
@@ -857,7 +857,7 @@ Public Class Pattern
             s.Close()
 
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
             Throw ex
         End Try
     End Sub
@@ -910,8 +910,7 @@ Public Class Pattern
     Private Function AppPath() As String
         Dim temp As String = System.Reflection.Assembly.GetExecutingAssembly.Location
         Dim FileName As String = Dir(temp, FileAttribute.Normal)
-        Dim Path As String = System.IO.Path.GetFullPath(Left(temp, Len(temp) - Len(FileName)))
-        Return Path
+        Return System.IO.Path.GetFullPath(Left(temp, Len(temp) - Len(FileName)))
     End Function
 
     Public Sub OpenPattern(ByVal path As String)
