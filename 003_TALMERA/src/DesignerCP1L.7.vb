@@ -529,7 +529,7 @@ Partial Public Class DesignerCP1L
         ' travel and rTravel always come from rows 1 and 2, whichever row was clicked, and are
         ' passed to the selection form.
         Dim id As String = grdInitialSettings(0, rIndex).Value.ToString
-        Dim toe As String = grdInitialSettings(3, rIndex).Value.ToString
+        Dim curValue As String = grdInitialSettings(3, rIndex).Value.ToString
         Dim travel As Integer = grdInitialSettings(3, 1).Value
         Dim rTravel As Integer = grdInitialSettings(3, 2).Value
         Dim intialForm As SetIntialPattern
@@ -542,7 +542,7 @@ Partial Public Class DesignerCP1L
             Case "", MLString.ml_string(1806, "Open")
                 'Do nothing
             Case Else
-                intialForm = New SetIntialPattern(rIndex, id, toe, travel, rTravel)
+                intialForm = New SetIntialPattern(rIndex, id, curValue, travel, rTravel)
                 intialForm.ShowDialog()
                 If intialForm.DialogResult = Windows.Forms.DialogResult.OK Then
                     If intialForm.ComboValue <> -1 Then
