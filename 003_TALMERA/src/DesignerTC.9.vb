@@ -21,18 +21,18 @@ Partial Public Class DesignerTC
         'if you get focus on the textbox, a click will detect the change
         'the problem is that it doesn't work if clicking right on the textbox the first time you click on it from a different window
 
-        Dim mCv As String = grdTCSettings.Item(0, e.RowIndex).Value.ToString
-        Dim mUnit As String = grdTCSettings.Item(3, e.RowIndex).Value.ToString
-        Dim fvpb As Integer = grdTCSettings.Item(3, 1).Value
-        Dim travel As Integer = grdTCSettings.Item(3, 2).Value
+        Dim caption As String = grdTCSettings.Item(0, e.RowIndex).Value.ToString
+        Dim curValue As String = grdTCSettings.Item(3, e.RowIndex).Value.ToString
+        Dim travel As Integer = grdTCSettings.Item(3, 1).Value
+        Dim rTravel As Integer = grdTCSettings.Item(3, 2).Value
 
-        Select Case mCv
+        Select Case caption
 
             ' Empty rows and "Open" rows have no settings dialog.
             Case "", MLString.ml_string(1806, "Open")
 
             Case Else
-                Dim x As New SetIntialPattern(e.RowIndex, mCv, mUnit, fvpb, travel)
+                Dim x As New SetIntialPattern(e.RowIndex, caption, curValue, travel, rTravel)
                 x.ShowDialog()
                 If x.DialogResult = Windows.Forms.DialogResult.OK Then
                     grdTCSettings.Item(3, e.RowIndex).Value = x.ComboValue
