@@ -726,15 +726,15 @@ Partial Public Class DesignerTC
         Dim SaveDialog1 As New SaveFileDialog
         Dim savedialogresult As DialogResult
         Dim dirInfo As IO.FileInfo
-        Dim km As String
+        Dim startFolder As String
 
         SaveDialog1.Filter = "Pattern Files (*.txt)|*.*|All Files|*.*"
         SaveDialog1.DefaultExt = "txt"
 
-        km = My.Settings.InitialDirectory
-        SaveDialog1.InitialDirectory = km
+        startFolder = My.Settings.InitialDirectory
+        SaveDialog1.InitialDirectory = startFolder
 
-        Select Case km
+        Select Case startFolder
 
             ' An empty or PreLoaded start folder is redirected to Patterns and saved for next
             ' time.
