@@ -192,7 +192,7 @@ Partial Public Class DesignerTC
                 red = 0
                 green = 55
                 Dim i As Double = (red - FpLane.ActiveSheet.Cells(59 - travel, col - 1).BackColor.R)
-                Dim final_val As Double = FpLane.ActiveSheet.Cells(59 - travel, col - 1).BackColor.G
+                Dim cellGreen As Double = FpLane.ActiveSheet.Cells(59 - travel, col - 1).BackColor.G
                 Dim j As Double = (Blue - FpLane.ActiveSheet.Cells(59 - travel, col - 1).BackColor.B)
                 Dim x As Double = FpLane.ActiveSheet.Cells(59 - travel - 1, col - 1).BackColor.R
                 Dim y As Double = FpLane.ActiveSheet.Cells(59 - travel - 1, col - 1).BackColor.G
@@ -202,7 +202,7 @@ Partial Public Class DesignerTC
                 ' From that cell up to Travel the column is repainted from (7,62,255), adding 7 to
                 ' red and green per row, capped at 255. Red and green are reset for every cell
                 ' checked, so every run starts from the same shade.
-                If (y <> 0 And final_val = 0) Then
+                If (y <> 0 And cellGreen = 0) Then
                     For t As Integer = travel To mPattern.Travel
                         red = red + 7
                         green = green + 7
