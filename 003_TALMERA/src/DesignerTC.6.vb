@@ -151,7 +151,7 @@ Partial Public Class DesignerTC
             For i As Integer = index To 14
                 ' Unused reverse screens end at zero, unlike the forward array, which pads with
                 ' Travel.
-                CommonData.REndFootage.SetValue(CInt(0), i)
+                CommonData.REndFootage.SetValue(0, i)
             Next
             Return CommonData.REndFootage.GetValue(14)
 
@@ -289,7 +289,7 @@ Partial Public Class DesignerTC
         Dim NewLabel As Label
 
         NewLabel = CType(sender, Label)
-        ToolTip1.SetToolTip(CType(NewLabel, Control), NewLabel.Text)
+        ToolTip1.SetToolTip(NewLabel, NewLabel.Text)
     End Sub
 
     Private Sub Designer_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
@@ -346,10 +346,10 @@ Partial Public Class DesignerTC
                 ' Column 2 holds a resource ID. When it is empty, the text in column 0 is kept as
                 ' is; otherwise it is replaced with the localized resource string.
                 If mydataset.Tables(0).Rows(p).Item(2).Equals("") Then
-                    Dim s As String = CType(mydataset.Tables(0).Rows(p).Item(0).ToString, String)
+                    Dim s As String = mydataset.Tables(0).Rows(p).Item(0).ToString
                     mydataset.Tables(0).Rows(p).Item(0) = s
                 Else
-                    Dim s As String = CType(ml_resource(CInt(mydataset.Tables(0).Rows(p).Item(2))), String)
+                    Dim s As String = ml_resource(CInt(mydataset.Tables(0).Rows(p).Item(2)))
                     mydataset.Tables(0).Rows(p).Item(0) = s
                 End If
 

@@ -367,7 +367,7 @@ Partial Public Class DesignerTC
             Try
                 mWait = New Threading.Thread(AddressOf DoWait)
                 mWait.Start()
-                Dim frmGraph As New GraphsC(mPattern, overhead, mWait, CStr(txtNotes.Text), mMachine)
+                Dim frmGraph As New GraphsC(mPattern, overhead, mWait, txtNotes.Text, mMachine)
 
                 mMessage = ml_string(865, "Calculating Graphs...")
                 If overhead Then
