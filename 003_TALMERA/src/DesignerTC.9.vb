@@ -294,7 +294,6 @@ Partial Public Class DesignerTC
     End Sub
 
     Private Sub txtName_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtName.TextChanged
-        'MS-4588-PA_Variable Name
         If mIsLoading Then Exit Sub 'Me is called from Me_GotPattern Event
         mPattern.Pattern = txtName.Text
         mChanged = True
@@ -558,7 +557,7 @@ Partial Public Class DesignerTC
                 IO.File.Delete(AppPath() & "Patterns\" & txtName.Text & ".xls")
             Catch ex As Exception
                 MsgBox(MLString.ml_string(1529, "A spreadsheet named ") & txtName.Text & MLString.ml_string(1530, " is already open.") & vbCr + _
-       MLString.ml_string(1531, "Close the spreadsheet and export again")) ''PGM-PR61-1447
+       MLString.ml_string(1531, "Close the spreadsheet and export again"))
 
                 Exit Sub
             End Try
