@@ -716,7 +716,7 @@ Partial Public Class OmronDriverDesignerTC
     Private Sub SetGrid(ByVal fpData As FarPoint.Win.Spread.FpSpread, _
                         ByVal dataSource As PatternLoadScreensMicsPerLoad)
 
-        Dim callback As New FarPoint.Win.Spread.CellType.GeneralCellType
+        Dim footageCellType As New FarPoint.Win.Spread.CellType.GeneralCellType
         Dim nfi As System.Globalization.NumberFormatInfo
 
         ' set changed flag
@@ -726,8 +726,8 @@ Partial Public Class OmronDriverDesignerTC
         nfi = New System.Globalization.NumberFormatInfo
         ' Footage columns show one decimal; for example 12.345 is shown as 12.3.
         nfi.NumberDecimalDigits = 1
-        callback.NumberFormat = nfi
-        callback.FormatString = "n"
+        footageCellType.NumberFormat = nfi
+        footageCellType.FormatString = "n"
 
         ' set data source
         Application.DoEvents()
@@ -744,11 +744,11 @@ Partial Public Class OmronDriverDesignerTC
         fpData.Sheets(0).Columns(4).DataField = "Speed"
         fpData.Sheets(0).Columns(5).DataField = "Crossed"
         fpData.Sheets(0).Columns(6).DataField = "StartFootage"
-        fpData.Sheets(0).Columns(6).CellType = callback
+        fpData.Sheets(0).Columns(6).CellType = footageCellType
         fpData.Sheets(0).Columns(7).DataField = "EndFootage"
-        fpData.Sheets(0).Columns(7).CellType = callback
+        fpData.Sheets(0).Columns(7).CellType = footageCellType
         fpData.Sheets(0).Columns(8).DataField = "FeetTravel"
-        fpData.Sheets(0).Columns(8).CellType = callback
+        fpData.Sheets(0).Columns(8).CellType = footageCellType
         ' Column 9 must follow the same rdON choice as CalculateOilTotals, so the per-row oil and
         ' the totals use the same measure.
         If rdON.Checked Then
