@@ -168,16 +168,16 @@ Partial Public Class OmronDriverDesignerTC
 
     Sub mnu_Sendslot_ItemClick(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim mnu As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
-        Dim chart As String = mnu.Text
+        Dim itemText As String = mnu.Text
         Dim P As Integer = 0
         Try
-            For z = 0 To chart.Length - 1
-                If Char.IsDigit(chart(z)) Then
+            For z = 0 To itemText.Length - 1
+                If Char.IsDigit(itemText(z)) Then
                     ' The first digit starts a CInt over the rest of the text, so " to slot # 30"
                     ' yields "0" & "30", that is 30, and the loop stops once P exceeds 9. A
                     ' translated label with a digit before the slot number makes CInt throw, and
                     ' the Catch reports it.
-                    P = CStr(P) + CStr(CInt(chart.Substring(z)))
+                    P = CStr(P) + CStr(CInt(itemText.Substring(z)))
                     ' P only feeds common.DownloadSlot; the send below always goes to slot 30.
                     common.DownloadSlot = P.ToString
                     If P > 9 Then Exit For
@@ -213,12 +213,12 @@ Partial Public Class OmronDriverDesignerTC
 
     Sub mnu_Readslot_ItemClick(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim mnu As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
-        Dim chart As String = mnu.Text
+        Dim itemText As String = mnu.Text
         Dim P As Integer = 0
         Try
-            For z = 0 To chart.Length - 1
-                If Char.IsDigit(chart(z)) Then
-                    P = CStr(P) + CStr(CInt(chart.Substring(z)))
+            For z = 0 To itemText.Length - 1
+                If Char.IsDigit(itemText(z)) Then
+                    P = CStr(P) + CStr(CInt(itemText.Substring(z)))
                     If P > 9 Then Exit For
                 End If
             Next
