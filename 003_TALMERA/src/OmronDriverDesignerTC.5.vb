@@ -372,7 +372,7 @@ Partial Public Class OmronDriverDesignerTC
         ' The tape file is Tapes\<pattern name>.xml under the application folder.
         tapePathandName = common.AppPath() & "Tapes\" & txtName.Text & ".xml"
 
-        Dim Thna As String = ""
+        Dim tapeName As String = ""
         If Not IO.File.Exists(tapePathandName) Then
             tapePathandName = ""
         Else
@@ -381,11 +381,11 @@ Partial Public Class OmronDriverDesignerTC
             Dim extrapart = tapePathandName.Substring(startExt)
 
             ' Strip the folder and the last four characters (".xml"), so "Tapes\House.xml" gives
-            ' "House"; when no tape exists Thna stays "" and the graph menu is disabled.
-            Thna = tapePathandName.Substring(start)
-            Thna = Thna.Substring(0, Thna.Length - 4)
+            ' "House"; when no tape exists tapeName stays "" and the graph menu is disabled.
+            tapeName = tapePathandName.Substring(start)
+            tapeName = tapeName.Substring(0, tapeName.Length - 4)
         End If
-        If mPattern.Pattern = Thna Then
+        If mPattern.Pattern = tapeName Then
             mnuTapeGraphs.Enabled = True
         Else
             mnuTapeGraphs.Enabled = False
