@@ -306,16 +306,16 @@ Partial Public Class OmronDriverDesignerTC
             For j As Integer = 0 To mPattern.Travel
                 red = 0
                 blue = 55
-                Dim oldRed As Integer = FpLane.ActiveSheet.Cells(59 - j, k - 1).BackColor.R
-                Dim newred As Integer = FpLane.ActiveSheet.Cells(59 - j, k - 1).BackColor.G
-                Dim oldBLue As Integer = FpLane.ActiveSheet.Cells(59 - j, k - 1).BackColor.B
-                Dim oldRed2 As Integer = FpLane.ActiveSheet.Cells((59 - j) - 1, k - 1).BackColor.R
-                Dim Blue2 As Byte = FpLane.ActiveSheet.Cells((59 - j) - 1, k - 1).BackColor.G
-                Dim newBLue2 As Integer = FpLane.ActiveSheet.Cells((59 - j) - 1, k - 1).BackColor.B
+                Dim cellRed As Integer = FpLane.ActiveSheet.Cells(59 - j, k - 1).BackColor.R
+                Dim cellGreen As Integer = FpLane.ActiveSheet.Cells(59 - j, k - 1).BackColor.G
+                Dim cellBlue As Integer = FpLane.ActiveSheet.Cells(59 - j, k - 1).BackColor.B
+                Dim nextCellRed As Integer = FpLane.ActiveSheet.Cells((59 - j) - 1, k - 1).BackColor.R
+                Dim nextCellGreen As Byte = FpLane.ActiveSheet.Cells((59 - j) - 1, k - 1).BackColor.G
+                Dim nextCellBlue As Integer = FpLane.ActiveSheet.Cells((59 - j) - 1, k - 1).BackColor.B
                 ' The trigger is an arrow cell (green 0) whose next cell downlane is not an arrow.
                 ' From there to Travel the cells get lighter blues, red and green rising by 7 per
                 ' row from 7, capped at 255 after 37 rows.
-                If Blue2 <> 0 And newred = 0 Then
+                If nextCellGreen <> 0 And cellGreen = 0 Then
                     For l As Integer = j To mPattern.Travel
                         red += 7
                         blue += 7
