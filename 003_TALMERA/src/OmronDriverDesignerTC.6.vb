@@ -163,20 +163,20 @@ Partial Public Class OmronDriverDesignerTC
 
     Private Sub grdTCSettings_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grdTCSettings.CellClick
         Dim settingName As String
-        Dim descr As String
-        Dim DropBrushValue, pbValue As Integer
+        Dim curValue As String
+        Dim rTravel, travel As Integer
         Dim settingForm As SetIntialPattern
 
         settingName = grdTCSettings(0, e.RowIndex).Value.ToString
-        descr = grdTCSettings(3, e.RowIndex).Value.ToString
-        pbValue = CInt(grdTCSettings(3, 1).Value)
+        curValue = grdTCSettings(3, e.RowIndex).Value.ToString
+        travel = CInt(grdTCSettings(3, 1).Value)
 
-        DropBrushValue = CInt(grdTCSettings(3, 2).Value)
+        rTravel = CInt(grdTCSettings(3, 2).Value)
         Select Case settingName
             ' Blank rows and rows named "Open" open no dialog.
             Case Is = "", ml_string(1806, "Open")
             Case Else
-                settingForm = New SetIntialPattern(e.RowIndex, settingName, descr, pbValue, DropBrushValue)
+                settingForm = New SetIntialPattern(e.RowIndex, settingName, curValue, travel, rTravel)
                 settingForm.ShowDialog()
                 If settingForm.DialogResult = DialogResult.OK Then
                     grdTCSettings(3, e.RowIndex).Value = settingForm.ComboValue
