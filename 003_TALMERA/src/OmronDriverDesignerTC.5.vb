@@ -13,20 +13,20 @@ Partial Public Class OmronDriverDesignerTC
         Dim tLanes(39) As Single
         Dim tLanesReverse(39) As Single
 
-        Dim csrs As Jalmeria.LoadScreenMicsPerLoad
-        For Each csrs In mPattern.Forwards
-            Dim tens As Integer = csrs.MicsPerLoad
+        Dim ls As Jalmeria.LoadScreenMicsPerLoad
+        For Each ls In mPattern.Forwards
+            Dim micsPerLoad As Integer = ls.MicsPerLoad
             Dim f As Integer
-            For f = csrs.Start To csrs.Stop
-                tLanes(f) += tens * csrs.Loads
+            For f = ls.Start To ls.Stop
+                tLanes(f) += micsPerLoad * ls.Loads
             Next
         Next
-        For Each csrs In mPattern.Reverses
-            If csrs.Loads <> 0 Then
-                Dim tens As Integer = csrs.MicsPerLoad
+        For Each ls In mPattern.Reverses
+            If ls.Loads <> 0 Then
+                Dim micsPerLoad As Integer = ls.MicsPerLoad
                 Dim f As Integer
-                For f = csrs.Start To csrs.Stop
-                    tLanesReverse(f) += tens * csrs.Loads
+                For f = ls.Start To ls.Stop
+                    tLanesReverse(f) += micsPerLoad * ls.Loads
                 Next
             End If
         Next
