@@ -11,7 +11,7 @@ Partial Public Class OmronDriverDesignerTC
     ''' files.
     ''' </summary>
     Private Sub ListPatterns(ByVal Folder As String, ByVal Dropdown As ComboBox, ByVal strArray() As String)
-        Dim pointPosition As Integer, filekindPosition As Integer
+        Dim pointPosition As Integer, fileNamePosition As Integer
         Dim filePath As String
         Dim tempName As String
 
@@ -26,11 +26,11 @@ Partial Public Class OmronDriverDesignerTC
             ' Dropdown item i. strArray needs room for one slot beyond the matching files, or
             ' IndexOutOfRangeException is raised.
             strArray(index) = filePath
-            filekindPosition = filePath.LastIndexOf("\") + 1
+            fileNamePosition = filePath.LastIndexOf("\") + 1
             pointPosition = filePath.LastIndexOf(".") + 1
             'Load only the Pattern files (*.txt)
             If filePath.Substring(pointPosition) = "txt" Then
-                tempName = filePath.Substring(filekindPosition)
+                tempName = filePath.Substring(fileNamePosition)
 
                 Dropdown.Items.Add(tempName)
                 index += 1
@@ -41,11 +41,11 @@ Partial Public Class OmronDriverDesignerTC
         For Each filePath In System.IO.Directory.GetFiles(AppPath() + Folder)
 
             strArray(index) = filePath
-            filekindPosition = filePath.LastIndexOf("\") + 1
+            fileNamePosition = filePath.LastIndexOf("\") + 1
             pointPosition = filePath.LastIndexOf(".") + 1
             'Load only the Brushing Files (*.bru)
             If filePath.Substring(pointPosition) = "bru" Then
-                tempName = filePath.Substring(filekindPosition)
+                tempName = filePath.Substring(fileNamePosition)
 
                 Dropdown.Items.Add(tempName)
                 index += 1
@@ -56,11 +56,11 @@ Partial Public Class OmronDriverDesignerTC
         For Each filePath In System.IO.Directory.GetFiles(AppPath() + Folder)
 
             strArray(index) = filePath
-            filekindPosition = filePath.LastIndexOf("\") + 1
+            fileNamePosition = filePath.LastIndexOf("\") + 1
             pointPosition = filePath.LastIndexOf(".") + 1
             'Load only the Rollering Files (*.rol)
             If filePath.Substring(pointPosition) = "rol" Then
-                tempName = filePath.Substring(filekindPosition)
+                tempName = filePath.Substring(fileNamePosition)
 
                 Dropdown.Items.Add(tempName)
                 index += 1
@@ -135,14 +135,14 @@ Partial Public Class OmronDriverDesignerTC
                 If Not System.IO.File.Exists(tapePathandName) = False Then
 
 
-                    Dim filekindPosition1, pointPosition1 As Integer
+                    Dim fileNamePosition1, pointPosition1 As Integer
 
 
-                    filekindPosition1 = tapePathandName.LastIndexOf("\") + 1
+                    fileNamePosition1 = tapePathandName.LastIndexOf("\") + 1
                     pointPosition1 = tapePathandName.LastIndexOf(".") + 1
                     Dim filekind1 As String = tapePathandName.Substring(pointPosition1)
 
-                    result = tapePathandName.Substring(filekindPosition1)
+                    result = tapePathandName.Substring(fileNamePosition1)
                     ' Drops the 4-character ".xml"; for example ...\Tapes\House.xml gives "House",
                     ' which is then compared with the pattern name.
                     result = result.Substring(0, result.Length - 4)
