@@ -506,7 +506,6 @@ Partial Public Class OmronDriverDesignerTC
         Dim patternName As String
 
         ' prompt if needed
-        '2.5.0 Bug Fix 179 - set EditDropBrush for a new pattern
         If CheckChanged() Then
 
             'Set flag for editing section to drop brush on back of strip for the new pattern.
