@@ -416,8 +416,8 @@ Partial Public Class OmronDriverDesignerTC
         mPatternPath = Path
     End Sub
     Private Sub lbl_MouseOver(sender As Object, e As EventArgs)
-        Dim pe As Label = CType(sender, Label)
-        Me.ToolTip1.SetToolTip(pe, pe.Text)
+        Dim senderLabel As Label = CType(sender, Label)
+        Me.ToolTip1.SetToolTip(senderLabel, senderLabel.Text)
     End Sub
 	Private Sub Designer_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 		Dim rData As String
