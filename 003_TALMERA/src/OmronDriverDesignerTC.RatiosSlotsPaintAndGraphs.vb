@@ -13,20 +13,20 @@ Partial Public Class OmronDriverDesignerTC
         Dim tLanes(39) As Single
         Dim tLanesReverse(39) As Single
 
-        Dim csrs As Jalmeria.LoadScreenMicsPerLoad
-        For Each csrs In mPattern.Forwards
-            Dim tens As Integer = csrs.MicsPerLoad
+        Dim ls As Jalmeria.LoadScreenMicsPerLoad
+        For Each ls In mPattern.Forwards
+            Dim micsPerLoad As Integer = ls.MicsPerLoad
             Dim f As Integer
-            For f = csrs.Start To csrs.Stop
-                tLanes(f) += tens * csrs.Loads
+            For f = ls.Start To ls.Stop
+                tLanes(f) += micsPerLoad * ls.Loads
             Next
         Next
-        For Each csrs In mPattern.Reverses
-            If csrs.Loads <> 0 Then
-                Dim tens As Integer = csrs.MicsPerLoad
+        For Each ls In mPattern.Reverses
+            If ls.Loads <> 0 Then
+                Dim micsPerLoad As Integer = ls.MicsPerLoad
                 Dim f As Integer
-                For f = csrs.Start To csrs.Stop
-                    tLanesReverse(f) += tens * csrs.Loads
+                For f = ls.Start To ls.Stop
+                    tLanesReverse(f) += micsPerLoad * ls.Loads
                 Next
             End If
         Next
@@ -168,16 +168,16 @@ Partial Public Class OmronDriverDesignerTC
 
     Sub mnu_Sendslot_ItemClick(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim mnu As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
-        Dim chart As String = mnu.Text
+        Dim itemText As String = mnu.Text
         Dim P As Integer = 0
         Try
-            For z = 0 To chart.Length - 1
-                If Char.IsDigit(chart(z)) Then
+            For z = 0 To itemText.Length - 1
+                If Char.IsDigit(itemText(z)) Then
                     ' The first digit starts a CInt over the rest of the text, so " to slot # 30"
                     ' yields "0" & "30", that is 30, and the loop stops once P exceeds 9. A
                     ' translated label with a digit before the slot number makes CInt throw, and
                     ' the Catch reports it.
-                    P = CStr(P) + CStr(CInt(chart.Substring(z)))
+                    P = CStr(P) + CStr(CInt(itemText.Substring(z)))
                     ' P only feeds common.DownloadSlot; the send below always goes to slot 30.
                     common.DownloadSlot = P.ToString
                     If P > 9 Then Exit For
@@ -213,12 +213,12 @@ Partial Public Class OmronDriverDesignerTC
 
     Sub mnu_Readslot_ItemClick(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim mnu As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
-        Dim chart As String = mnu.Text
+        Dim itemText As String = mnu.Text
         Dim P As Integer = 0
         Try
-            For z = 0 To chart.Length - 1
-                If Char.IsDigit(chart(z)) Then
-                    P = CStr(P) + CStr(CInt(chart.Substring(z)))
+            For z = 0 To itemText.Length - 1
+                If Char.IsDigit(itemText(z)) Then
+                    P = CStr(P) + CStr(CInt(itemText.Substring(z)))
                     If P > 9 Then Exit For
                 End If
             Next
@@ -306,16 +306,16 @@ Partial Public Class OmronDriverDesignerTC
             For j As Integer = 0 To mPattern.Travel
                 red = 0
                 blue = 55
-                Dim oldRed As Integer = FpLane.ActiveSheet.Cells(59 - j, k - 1).BackColor.R
-                Dim newred As Integer = FpLane.ActiveSheet.Cells(59 - j, k - 1).BackColor.G
-                Dim oldBLue As Integer = FpLane.ActiveSheet.Cells(59 - j, k - 1).BackColor.B
-                Dim oldRed2 As Integer = FpLane.ActiveSheet.Cells((59 - j) - 1, k - 1).BackColor.R
-                Dim Blue2 As Byte = FpLane.ActiveSheet.Cells((59 - j) - 1, k - 1).BackColor.G
-                Dim newBLue2 As Integer = FpLane.ActiveSheet.Cells((59 - j) - 1, k - 1).BackColor.B
+                Dim cellRed As Integer = FpLane.ActiveSheet.Cells(59 - j, k - 1).BackColor.R
+                Dim cellGreen As Integer = FpLane.ActiveSheet.Cells(59 - j, k - 1).BackColor.G
+                Dim cellBlue As Integer = FpLane.ActiveSheet.Cells(59 - j, k - 1).BackColor.B
+                Dim nextCellRed As Integer = FpLane.ActiveSheet.Cells((59 - j) - 1, k - 1).BackColor.R
+                Dim nextCellGreen As Byte = FpLane.ActiveSheet.Cells((59 - j) - 1, k - 1).BackColor.G
+                Dim nextCellBlue As Integer = FpLane.ActiveSheet.Cells((59 - j) - 1, k - 1).BackColor.B
                 ' The trigger is an arrow cell (green 0) whose next cell downlane is not an arrow.
                 ' From there to Travel the cells get lighter blues, red and green rising by 7 per
                 ' row from 7, capped at 255 after 37 rows.
-                If Blue2 <> 0 And newred = 0 Then
+                If nextCellGreen <> 0 And cellGreen = 0 Then
                     For l As Integer = j To mPattern.Travel
                         red += 7
                         blue += 7
@@ -372,7 +372,7 @@ Partial Public Class OmronDriverDesignerTC
         ' The tape file is Tapes\<pattern name>.xml under the application folder.
         tapePathandName = common.AppPath() & "Tapes\" & txtName.Text & ".xml"
 
-        Dim Thna As String = ""
+        Dim tapeName As String = ""
         If Not IO.File.Exists(tapePathandName) Then
             tapePathandName = ""
         Else
@@ -381,11 +381,11 @@ Partial Public Class OmronDriverDesignerTC
             Dim extrapart = tapePathandName.Substring(startExt)
 
             ' Strip the folder and the last four characters (".xml"), so "Tapes\House.xml" gives
-            ' "House"; when no tape exists Thna stays "" and the graph menu is disabled.
-            Thna = tapePathandName.Substring(start)
-            Thna = Thna.Substring(0, Thna.Length - 4)
+            ' "House"; when no tape exists tapeName stays "" and the graph menu is disabled.
+            tapeName = tapePathandName.Substring(start)
+            tapeName = tapeName.Substring(0, tapeName.Length - 4)
         End If
-        If mPattern.Pattern = Thna Then
+        If mPattern.Pattern = tapeName Then
             mnuTapeGraphs.Enabled = True
         Else
             mnuTapeGraphs.Enabled = False

@@ -11,7 +11,7 @@ Partial Public Class OmronDriverDesignerTC
     ''' files.
     ''' </summary>
     Private Sub ListPatterns(ByVal Folder As String, ByVal Dropdown As ComboBox, ByVal strArray() As String)
-        Dim pointPosition As Integer, filekindPosition As Integer
+        Dim pointPosition As Integer, fileNamePosition As Integer
         Dim filePath As String
         Dim tempName As String
 
@@ -26,11 +26,11 @@ Partial Public Class OmronDriverDesignerTC
             ' Dropdown item i. strArray needs room for one slot beyond the matching files, or
             ' IndexOutOfRangeException is raised.
             strArray(index) = filePath
-            filekindPosition = filePath.LastIndexOf("\") + 1
+            fileNamePosition = filePath.LastIndexOf("\") + 1
             pointPosition = filePath.LastIndexOf(".") + 1
             'Load only the Pattern files (*.txt)
             If filePath.Substring(pointPosition) = "txt" Then
-                tempName = filePath.Substring(filekindPosition)
+                tempName = filePath.Substring(fileNamePosition)
 
                 Dropdown.Items.Add(tempName)
                 index += 1
@@ -41,11 +41,11 @@ Partial Public Class OmronDriverDesignerTC
         For Each filePath In System.IO.Directory.GetFiles(AppPath() + Folder)
 
             strArray(index) = filePath
-            filekindPosition = filePath.LastIndexOf("\") + 1
+            fileNamePosition = filePath.LastIndexOf("\") + 1
             pointPosition = filePath.LastIndexOf(".") + 1
             'Load only the Brushing Files (*.bru)
             If filePath.Substring(pointPosition) = "bru" Then
-                tempName = filePath.Substring(filekindPosition)
+                tempName = filePath.Substring(fileNamePosition)
 
                 Dropdown.Items.Add(tempName)
                 index += 1
@@ -56,11 +56,11 @@ Partial Public Class OmronDriverDesignerTC
         For Each filePath In System.IO.Directory.GetFiles(AppPath() + Folder)
 
             strArray(index) = filePath
-            filekindPosition = filePath.LastIndexOf("\") + 1
+            fileNamePosition = filePath.LastIndexOf("\") + 1
             pointPosition = filePath.LastIndexOf(".") + 1
             'Load only the Rollering Files (*.rol)
             If filePath.Substring(pointPosition) = "rol" Then
-                tempName = filePath.Substring(filekindPosition)
+                tempName = filePath.Substring(fileNamePosition)
 
                 Dropdown.Items.Add(tempName)
                 index += 1
@@ -135,14 +135,14 @@ Partial Public Class OmronDriverDesignerTC
                 If Not System.IO.File.Exists(tapePathandName) = False Then
 
 
-                    Dim filekindPosition1, pointPosition1 As Integer
+                    Dim fileNamePosition1, pointPosition1 As Integer
 
 
-                    filekindPosition1 = tapePathandName.LastIndexOf("\") + 1
+                    fileNamePosition1 = tapePathandName.LastIndexOf("\") + 1
                     pointPosition1 = tapePathandName.LastIndexOf(".") + 1
                     Dim filekind1 As String = tapePathandName.Substring(pointPosition1)
 
-                    result = tapePathandName.Substring(filekindPosition1)
+                    result = tapePathandName.Substring(fileNamePosition1)
                     ' Drops the 4-character ".xml"; for example ...\Tapes\House.xml gives "House",
                     ' which is then compared with the pattern name.
                     result = result.Substring(0, result.Length - 4)
@@ -506,7 +506,6 @@ Partial Public Class OmronDriverDesignerTC
         Dim patternName As String
 
         ' prompt if needed
-        '2.5.0 Bug Fix 179 - set EditDropBrush for a new pattern
         If CheckChanged() Then
 
             'Set flag for editing section to drop brush on back of strip for the new pattern.
@@ -716,7 +715,7 @@ Partial Public Class OmronDriverDesignerTC
     Private Sub SetGrid(ByVal fpData As FarPoint.Win.Spread.FpSpread, _
                         ByVal dataSource As PatternLoadScreensMicsPerLoad)
 
-        Dim callback As New FarPoint.Win.Spread.CellType.GeneralCellType
+        Dim footageCellType As New FarPoint.Win.Spread.CellType.GeneralCellType
         Dim nfi As System.Globalization.NumberFormatInfo
 
         ' set changed flag
@@ -726,8 +725,8 @@ Partial Public Class OmronDriverDesignerTC
         nfi = New System.Globalization.NumberFormatInfo
         ' Footage columns show one decimal; for example 12.345 is shown as 12.3.
         nfi.NumberDecimalDigits = 1
-        callback.NumberFormat = nfi
-        callback.FormatString = "n"
+        footageCellType.NumberFormat = nfi
+        footageCellType.FormatString = "n"
 
         ' set data source
         Application.DoEvents()
@@ -744,11 +743,11 @@ Partial Public Class OmronDriverDesignerTC
         fpData.Sheets(0).Columns(4).DataField = "Speed"
         fpData.Sheets(0).Columns(5).DataField = "Crossed"
         fpData.Sheets(0).Columns(6).DataField = "StartFootage"
-        fpData.Sheets(0).Columns(6).CellType = callback
+        fpData.Sheets(0).Columns(6).CellType = footageCellType
         fpData.Sheets(0).Columns(7).DataField = "EndFootage"
-        fpData.Sheets(0).Columns(7).CellType = callback
+        fpData.Sheets(0).Columns(7).CellType = footageCellType
         fpData.Sheets(0).Columns(8).DataField = "FeetTravel"
-        fpData.Sheets(0).Columns(8).CellType = callback
+        fpData.Sheets(0).Columns(8).CellType = footageCellType
         ' Column 9 must follow the same rdON choice as CalculateOilTotals, so the per-row oil and
         ' the totals use the same measure.
         If rdON.Checked Then
