@@ -3,7 +3,7 @@ Partial Class GraphsOld
 
     ''' <summary>
     ''' Builds the 3-D tab (TabPage3: Lane3D, the view buttons, the rotation boxes) and the report
-    ''' menu items declared in GraphsOld.6.Designer.vb and GraphsOld.vb.
+    ''' menu items declared in GraphsOld.ControlFields.Designer.vb and GraphsOld.vb.
     ''' </summary>
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponentPart6()
