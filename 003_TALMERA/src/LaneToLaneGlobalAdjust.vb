@@ -177,7 +177,7 @@ Public Class LaneToLaneGlobalAdjust
     End Sub
 
     Private Sub SaveLeftRightAsDefault()
-        'This is a Save As Default button routine,line added for Issue 1983
+        'This is a Save As Default button routine
         Dim r As DialogResult = DoQuestionBalloon(MLString.ml_string(1642, "SAVE CURRENTLY DISPLAYED LEFT TO RIGHT SKIPPING AS DEFAULTS?"))
         ' Only No and Cancel abort; any other result writes the file.
         If r = Windows.Forms.DialogResult.No Or r = Windows.Forms.DialogResult.Cancel Then
@@ -188,7 +188,7 @@ Public Class LaneToLaneGlobalAdjust
         doBalloon(MLString.ml_string(1643, "LEFT TO RIGHT SKIPPING AS DEFAULTS SAVED."), Common.AlertType.Information)
     End Sub
     Private Sub SaveRightLeftAsDefault()
-        'This is a Save As Default button routine,line added for Issue 1983
+        'This is a Save As Default button routine
         Dim r As DialogResult = DoQuestionBalloon(MLString.ml_string(1526, "SAVE CURRENTLY DISPLAYED  RIGHT TO LEFT  SKIPPING AS DEFAULTS?"))
         If r = Windows.Forms.DialogResult.No Or r = Windows.Forms.DialogResult.Cancel Then
             Exit Sub
@@ -313,7 +313,7 @@ Public Class LaneToLaneGlobalAdjust
     End Sub
 
     Private Sub btnDefaults_Click(sender As Object, e As EventArgs)
-        'This is for loading the deaults only,line added for Issue 1983
+        'This is for loading the deaults only
         LoadDefaults()
     End Sub
 
