@@ -917,18 +917,18 @@ Public Class CustomSkippingCP1L
 
         Next i
 
-        Dim paradse As DataTable
+        Dim tblSystem As DataTable
         ' This runs once, from Load. A second call fails at Tables.Add because the System table
         ' already exists. Lanes must be set first, since it decides the row count: 12 lanes give
         ' 11 rows, labelled "1-2" through "11-12".
-        paradse = ds.Tables.Add("System")
+        tblSystem = ds.Tables.Add("System")
 
-        paradse.Columns.Add("Lanes", GetType(String))
-        paradse.Columns.Add("Value", GetType(String))
-        paradse.Columns.Add("Inches", GetType(String))
-        paradse.Columns.Add("Centimeter", GetType(String))
-        paradse.Columns.Add("From", GetType(String))
-        paradse.Columns.Add("To", GetType(String))
+        tblSystem.Columns.Add("Lanes", GetType(String))
+        tblSystem.Columns.Add("Value", GetType(String))
+        tblSystem.Columns.Add("Inches", GetType(String))
+        tblSystem.Columns.Add("Centimeter", GetType(String))
+        tblSystem.Columns.Add("From", GetType(String))
+        tblSystem.Columns.Add("To", GetType(String))
 
         For i = 0 To Lanes - 2
             Dim r As DataRow = ds.Tables("System").NewRow()
@@ -955,17 +955,17 @@ Public Class CustomSkippingCP1L
             GridProperty(i) = CStr(startLane & "-" & CInt(startLane - 1))
         Next i
 
-        Dim paradse As DataTable
+        Dim tblSystem As DataTable
         ' This also runs only once. Labels count down from Lanes, so 12 lanes give "12-11" through
         ' "2-1".
-        paradse = dsR.Tables.Add("System")
+        tblSystem = dsR.Tables.Add("System")
 
-        paradse.Columns.Add("Lanes", GetType(String))
-        paradse.Columns.Add("Value", GetType(String))
-        paradse.Columns.Add("Inches", GetType(String))
-        paradse.Columns.Add("Centimeter", GetType(String))
-        paradse.Columns.Add("From", GetType(String))
-        paradse.Columns.Add("To", GetType(String))
+        tblSystem.Columns.Add("Lanes", GetType(String))
+        tblSystem.Columns.Add("Value", GetType(String))
+        tblSystem.Columns.Add("Inches", GetType(String))
+        tblSystem.Columns.Add("Centimeter", GetType(String))
+        tblSystem.Columns.Add("From", GetType(String))
+        tblSystem.Columns.Add("To", GetType(String))
 
         For i = 0 To Lanes - 2
             Dim r As DataRow = dsR.Tables("System").NewRow()
@@ -1481,15 +1481,15 @@ Public Class CustomSkippingCP1L
 
         Next i
 
-        Dim paradse As DataTable
-        paradse = ds.Tables.Add("System")
+        Dim tblSystem As DataTable
+        tblSystem = ds.Tables.Add("System")
 
-        paradse.Columns.Add("Lanes", GetType(String))
-        paradse.Columns.Add("Value", GetType(String))
-        paradse.Columns.Add("Inches", GetType(String))
-        paradse.Columns.Add("Centimeter", GetType(String))
-        paradse.Columns.Add("From", GetType(String))
-        paradse.Columns.Add("To", GetType(String))
+        tblSystem.Columns.Add("Lanes", GetType(String))
+        tblSystem.Columns.Add("Value", GetType(String))
+        tblSystem.Columns.Add("Inches", GetType(String))
+        tblSystem.Columns.Add("Centimeter", GetType(String))
+        tblSystem.Columns.Add("From", GetType(String))
+        tblSystem.Columns.Add("To", GetType(String))
 
         ' Rows step From/To by two (1-3, 3-5, 5-7), and each starts at 425 counts, which is 131.75
         ' in.
@@ -1532,15 +1532,15 @@ Public Class CustomSkippingCP1L
 
         Next i
 
-        Dim paradse As DataTable
-        paradse = dsR.Tables.Add("System")
+        Dim tblSystem As DataTable
+        tblSystem = dsR.Tables.Add("System")
 
-        paradse.Columns.Add("Lanes", GetType(String))
-        paradse.Columns.Add("Value", GetType(String))
-        paradse.Columns.Add("Inches", GetType(String))
-        paradse.Columns.Add("Centimeter", GetType(String))
-        paradse.Columns.Add("From", GetType(String))
-        paradse.Columns.Add("To", GetType(String))
+        tblSystem.Columns.Add("Lanes", GetType(String))
+        tblSystem.Columns.Add("Value", GetType(String))
+        tblSystem.Columns.Add("Inches", GetType(String))
+        tblSystem.Columns.Add("Centimeter", GetType(String))
+        tblSystem.Columns.Add("From", GetType(String))
+        tblSystem.Columns.Add("To", GetType(String))
 
         For i = 0 To (LanesInPattern - 2)
             Dim r As DataRow = dsR.Tables("System").NewRow()
@@ -1579,15 +1579,15 @@ Public Class CustomSkippingCP1L
 
         Next i
 
-        Dim paradse As DataTable
-        paradse = ds.Tables.Add("System")
+        Dim tblSystem As DataTable
+        tblSystem = ds.Tables.Add("System")
 
-        paradse.Columns.Add("Lanes", GetType(String))
-        paradse.Columns.Add("Value", GetType(String))
-        paradse.Columns.Add("Inches", GetType(String))
-        paradse.Columns.Add("Centimeter", GetType(String))
-        paradse.Columns.Add("From", GetType(String))
-        paradse.Columns.Add("To", GetType(String))
+        tblSystem.Columns.Add("Lanes", GetType(String))
+        tblSystem.Columns.Add("Value", GetType(String))
+        tblSystem.Columns.Add("Inches", GetType(String))
+        tblSystem.Columns.Add("Centimeter", GetType(String))
+        tblSystem.Columns.Add("From", GetType(String))
+        tblSystem.Columns.Add("To", GetType(String))
         FromLane = 1
         ToLane = 2
         ' From/To step by four (1-2, 5-6, 9-10), while the labels step by two.
@@ -1641,15 +1641,15 @@ Public Class CustomSkippingCP1L
 
         Next i
 
-        Dim paradse As DataTable
-        paradse = dsR.Tables.Add("System")
+        Dim tblSystem As DataTable
+        tblSystem = dsR.Tables.Add("System")
 
-        paradse.Columns.Add("Lanes", GetType(String))
-        paradse.Columns.Add("Value", GetType(String))
-        paradse.Columns.Add("Inches", GetType(String))
-        paradse.Columns.Add("Centimeter", GetType(String))
-        paradse.Columns.Add("From", GetType(String))
-        paradse.Columns.Add("To", GetType(String))
+        tblSystem.Columns.Add("Lanes", GetType(String))
+        tblSystem.Columns.Add("Value", GetType(String))
+        tblSystem.Columns.Add("Inches", GetType(String))
+        tblSystem.Columns.Add("Centimeter", GetType(String))
+        tblSystem.Columns.Add("From", GetType(String))
+        tblSystem.Columns.Add("To", GetType(String))
         ' Right-to-left pairs start at Lanes and Lanes - 1 and step down by four. With 12 lanes
         ' they run 12-11, 8-7, 4-3.
         FromLane = Lanes
