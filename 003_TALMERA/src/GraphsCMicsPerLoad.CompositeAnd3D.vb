@@ -432,7 +432,7 @@ Partial Public Class GraphsCMicsPerLoad
         Dim ReverseLoads As Integer
         Dim ReverseSpeed As Integer
         Dim EndArmFootage As Integer
-        Dim EndReverseFruitFootage As Integer
+        Dim PrevEndArmFootage As Integer
 
         For g = 0 To (mPattern.Reverses.Count - 1)
             ReverseLoads = mPattern.Reverses(g).Loads
@@ -448,7 +448,7 @@ Partial Public Class GraphsCMicsPerLoad
             End If
             If ReverseLoads = 0 Then
                 If EndArmFootage > 0 Then
-                    EndReverseFruitFootage = mPattern.Travel
+                    PrevEndArmFootage = mPattern.Travel
                 End If
             End If
 
@@ -456,22 +456,22 @@ Partial Public Class GraphsCMicsPerLoad
                 ' Walks down from the upper footage to this entry's EndFootage, and runs zero
                 ' times when the upper footage is already below it. The next entry then starts one
                 ' foot below this one.
-                For d = EndReverseFruitFootage To EndArmFootage Step -1
+                For d = PrevEndArmFootage To EndArmFootage Step -1
                     For t = StartReverse To StopReverse
                         Units(t, d) = Units(t, d) + (Units(t, d) + (339 / ReverseSpeed))
                         Lane3D.ChartGroups.[Group0].ChartData.SetGrid.SetValue(t, d, Units(t, d))
                     Next
                 Next
-                EndReverseFruitFootage = EndArmFootage - 1
+                PrevEndArmFootage = EndArmFootage - 1
             ElseIf EndArmFootage = 0 Then
-                For d = EndReverseFruitFootage To EndArmFootage Step -1
+                For d = PrevEndArmFootage To EndArmFootage Step -1
                     For t = StartReverse To StopReverse
                         Units(t, d) = Units(t, d) + (Units(t, d) + (339 / ReverseSpeed))
                         Lane3D.ChartGroups.[Group0].ChartData.SetGrid.SetValue(t, d, Units(t, d))
                     Next
                 Next
             Else
-                EndReverseFruitFootage = EndArmFootage - 1
+                PrevEndArmFootage = EndArmFootage - 1
             End If
 
         Next
