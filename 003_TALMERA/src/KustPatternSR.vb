@@ -182,7 +182,7 @@ Public Class KustPatternSR
     Private Sub mPLC_ReadDone(ByVal type As PLC.MemoryType, ByVal Initial As String, ByVal message As String, ByVal values() As Integer, ByVal valuesBCD() As Integer, ByVal stringValue As String) Handles mPLC.ReadDone
         ' Parsed as a number so replies match the Integer addresses whatever their leading zeros.
         ' The two ID reads are matched as exact text first.
-        Dim FirstANSItem As Double = CDbl(Initial)
+        Dim InitialAsDouble As Double = CDbl(Initial)
 
         If Initial = "0073" Then
             ' Any of these three IDs at DM 0073 lets the sequence go on to the model check.
@@ -211,7 +211,7 @@ Public Class KustPatternSR
                 mPassword = False
             End If
 
-        ElseIf FirstANSItem = mInitialSettingsToReadWrite Then
+        ElseIf InitialAsDouble = mInitialSettingsToReadWrite Then
 
             Dim ret As Integer = CInt(My.Settings.DefaultMicroliters)
 
@@ -242,7 +242,7 @@ Public Class KustPatternSR
             ' This note is replaced by the upload note when the last reverse load is read.
             mPattern.Notes = MLString.ml_string(965, "This Pattern Up Loaded From Slot # ") & mSlot & " In Lane Machine On " & Now.ToShortDateString & " " & Now.ToShortTimeString
 
-        ElseIf FirstANSItem = mSRFootageDM And mCheckRTravel = False Then
+        ElseIf InitialAsDouble = mSRFootageDM And mCheckRTravel = False Then
             If Not mOldMath Then
                 ' CInt rounds halves to even, so a raw 445 gives RTravel 44 and 455 gives 46.
                 mPattern.RTravel = CInt(values(0) / 10)
@@ -251,7 +251,7 @@ Public Class KustPatternSR
                 mPattern.RTravel = values(0)
             End If
 
-        ElseIf (FirstANSItem >= mSFLeftDM And FirstANSItem <= mSFLeftDM + 28) Then
+        ElseIf (InitialAsDouble >= mSFLeftDM And InitialAsDouble <= mSFLeftDM + 28) Then
             'for some reason these are reversed, although this should not make a differnce
             mPattern.Forwards.Add()
             ' Each load is linked to the one before it, and the first has none.
@@ -266,7 +266,7 @@ Public Class KustPatternSR
             ' Each load takes two words, start and stop.
             mSFLeft += 2
 
-        ElseIf (FirstANSItem >= mSRLeftDM And FirstANSItem <= mSRLeftDM + 28) Then
+        ElseIf (InitialAsDouble >= mSRLeftDM And InitialAsDouble <= mSRLeftDM + 28) Then
             mPattern.Reverses.Add()
             If mPattern.Reverses.Count > 1 Then
                 mPattern.Reverses(mPattern.Reverses.Count - 1).PreviousLoadScreen = mPattern.Reverses(mPattern.Reverses.Count - 2)
@@ -276,7 +276,7 @@ Public Class KustPatternSR
             mPattern.Reverses(mPattern.Reverses.Count - 1).Stop = values(1)
             mSRLeft += 2
 
-        ElseIf FirstANSItem >= mSFLoadsDM And FirstANSItem <= mSFLoadsDM + 14 Then
+        ElseIf InitialAsDouble >= mSFLoadsDM And InitialAsDouble <= mSFLoadsDM + 14 Then
             ' The sequence always reads a pair before its loads, speed and footage, so the last
             ' load in the list is the one these words belong to.
             mPattern.Forwards(mPattern.Forwards.Count - 1).Loads = values(0)
@@ -289,7 +289,7 @@ Public Class KustPatternSR
 
             mSFLoads += 1
 
-        ElseIf FirstANSItem >= mSRLoadsDM And FirstANSItem <= mSRLoadsDM + 14 Then
+        ElseIf InitialAsDouble >= mSRLoadsDM And InitialAsDouble <= mSRLoadsDM + 14 Then
             mPattern.Reverses(mPattern.Reverses.Count - 1).Loads = values(0)
             If mPattern.Reverses(mPattern.Reverses.Count - 1).Loads = 0 Then
                 mPattern.Reverses(mPattern.Reverses.Count - 1).Start = 2
@@ -297,15 +297,15 @@ Public Class KustPatternSR
             End If
             mSRLoads += 1
 
-        ElseIf FirstANSItem >= mSFSpeedDM And FirstANSItem <= mSFSpeedDM + 14 Then
+        ElseIf InitialAsDouble >= mSFSpeedDM And InitialAsDouble <= mSFSpeedDM + 14 Then
             mPattern.Forwards(mPattern.Forwards.Count - 1).Speed = values(0)
             mSFSpeed += 1
 
-        ElseIf FirstANSItem >= mSRSpeedDM And FirstANSItem <= mSRSpeedDM + 14 Then
+        ElseIf InitialAsDouble >= mSRSpeedDM And InitialAsDouble <= mSRSpeedDM + 14 Then
             mPattern.Reverses(mPattern.Reverses.Count - 1).Speed = values(0)
             mSRSpeed += 1
 
-        ElseIf FirstANSItem >= mSFFootageDM And FirstANSItem <= mSFFootageDM + 14 Then
+        ElseIf InitialAsDouble >= mSFFootageDM And InitialAsDouble <= mSFFootageDM + 14 Then
             If Not mOldMath Then
                 ' New-math footages are stored in tenths, so 455 becomes 45.5. Old math keeps the
                 ' raw value.
@@ -315,7 +315,7 @@ Public Class KustPatternSR
             End If
             mSFFootage += 1
 
-        ElseIf FirstANSItem >= mSRFootageDM And FirstANSItem <= mSRFootageDM + 14 Then
+        ElseIf InitialAsDouble >= mSRFootageDM And InitialAsDouble <= mSRFootageDM + 14 Then
             If Not mOldMath Then
 
                 mPattern.Reverses(mPattern.Reverses.Count - 1).EndFootage = CSng(values(0) / 10)
@@ -337,7 +337,7 @@ Public Class KustPatternSR
     ''' with GotError.
     ''' </summary>
     Private Sub mPLC_AfterReadDone(ByVal type As PLC.MemoryType, ByVal Initial As String) Handles mPLC.AfterReadDone
-        Dim FirstANSItem As Double = CDbl(Initial)
+        Dim InitialAsDouble As Double = CDbl(Initial)
 
         'if the machine is not in the right spot we return
         If Not mCheckMachine Then
@@ -385,13 +385,13 @@ Public Class KustPatternSR
         ElseIf mPassword Then
 
             'if the establishmene X are done reading
-            If FirstANSItem = mInitialSettingsToReadWrite Then
+            If InitialAsDouble = mInitialSettingsToReadWrite Then
                 mPLC.Read(PLC.MemoryType.DM, mSRFootage, 1)
 
                 'Please notice we are getting SR footage at the beginning and then RTRAvel
 
 
-            ElseIf (FirstANSItem >= mSRFootageDM And FirstANSItem <= mSRFootageDM + 14 And mCheckRTravel = False) Then
+            ElseIf (InitialAsDouble >= mSRFootageDM And InitialAsDouble <= mSRFootageDM + 14 And mCheckRTravel = False) Then
                 ' After RTravel, reading restarts at the first forward start/stop pair. Setting
                 ' mCheckRTravel makes every later reply from the reverse footage range count as a
                 ' load's end footage.
@@ -401,31 +401,31 @@ Public Class KustPatternSR
                 mCheckRTravel = True
 
                 'if the forward loads are finished reading
-            ElseIf (FirstANSItem >= mSFLeftDM And FirstANSItem <= mSFLeftDM + 28) Then
+            ElseIf (InitialAsDouble >= mSFLeftDM And InitialAsDouble <= mSFLeftDM + 28) Then
                 mPLC.Read(PLC.MemoryType.DM, mSFLoads, 1)
 
                 'if the reverse loads are finished reading
-            ElseIf (FirstANSItem >= mSRLeftDM And FirstANSItem <= mSRLeftDM + 28) Then
+            ElseIf (InitialAsDouble >= mSRLeftDM And InitialAsDouble <= mSRLeftDM + 28) Then
                 mPLC.Read(PLC.MemoryType.DM, mSRLoads, 1)
 
                 'if the forward speeds are finished reading
-            ElseIf (FirstANSItem >= mSFLoadsDM And FirstANSItem <= mSFLoadsDM + 14) Then
+            ElseIf (InitialAsDouble >= mSFLoadsDM And InitialAsDouble <= mSFLoadsDM + 14) Then
                 mPLC.Read(PLC.MemoryType.DM, mSFSpeed, 1)
 
                 'if the reverse speeds are finished reading
-            ElseIf (FirstANSItem >= mSRLoadsDM And FirstANSItem <= mSRLoadsDM + 14) Then
+            ElseIf (InitialAsDouble >= mSRLoadsDM And InitialAsDouble <= mSRLoadsDM + 14) Then
                 mPLC.Read(PLC.MemoryType.DM, mSRSpeed, 1)
 
                 'if the forward footages are returned
-            ElseIf (FirstANSItem >= mSFSpeedDM And FirstANSItem <= mSFSpeedDM + 14) Then
+            ElseIf (InitialAsDouble >= mSFSpeedDM And InitialAsDouble <= mSFSpeedDM + 14) Then
                 mPLC.Read(PLC.MemoryType.DM, mSFFootage, 1)
 
                 'if the reverse footages are returned
-            ElseIf (FirstANSItem >= mSRSpeedDM And FirstANSItem <= mSRSpeedDM + 14) Then
+            ElseIf (InitialAsDouble >= mSRSpeedDM And InitialAsDouble <= mSRSpeedDM + 14) Then
                 mPLC.Read(PLC.MemoryType.DM, mSRFootage, 1)
 
                 'if the ending forward footage was returned
-            ElseIf (FirstANSItem >= mSFFootageDM And FirstANSItem <= mSFFootageDM + 14) Then
+            ElseIf (InitialAsDouble >= mSFFootageDM And InitialAsDouble <= mSFFootageDM + 14) Then
                 ' Forward loads keep coming until one ends at the pattern's Travel, then reverse
                 ' loads start. If none matches, reads move past the 15-load range, no branch
                 ' matches, and neither GotPattern nor GotError is raised.
@@ -437,7 +437,7 @@ Public Class KustPatternSR
                 End If
 
                 'if the enfing reverse footage was returned
-            ElseIf (FirstANSItem >= mSRFootageDM And FirstANSItem <= mSRFootageDM + 14) Then
+            ElseIf (InitialAsDouble >= mSRFootageDM And InitialAsDouble <= mSRFootageDM + 14) Then
                 ' Reverse loads end at the first one whose end footage is 0, and only then is the
                 ' pattern raised.
                 If mPattern.Reverses(mPattern.Reverses.Count - 1).EndFootage <> 0 Then
