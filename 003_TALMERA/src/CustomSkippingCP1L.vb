@@ -913,7 +913,7 @@ Public Class CustomSkippingCP1L
         'For Left  to right vise versa label the grids.
         For i = 0 To (Lanes - 2)
             startLane = i + 1
-            GridProperty(i) = CStr(startLane & "-" & CInt(startLane + 1))
+            GridProperty(i) = startLane & "-" & (startLane + 1)
 
         Next i
 
@@ -952,7 +952,7 @@ Public Class CustomSkippingCP1L
         'For Left  to right vise versa label the grids.
         For i = 0 To (Lanes - 2)
             startLane = Lanes - i
-            GridProperty(i) = CStr(startLane & "-" & CInt(startLane - 1))
+            GridProperty(i) = startLane & "-" & (startLane - 1)
         Next i
 
         Dim tblSystem As DataTable
@@ -1477,7 +1477,7 @@ Public Class CustomSkippingCP1L
         'For Left  to right vise versa label the grids.
         For i = 0 To (LanesInPattern - 2)
             startLane = i + 1
-            GridProperty(i) = CStr(startLane & "-" & CInt(startLane + 1))
+            GridProperty(i) = startLane & "-" & (startLane + 1)
 
         Next i
 
@@ -1528,7 +1528,7 @@ Public Class CustomSkippingCP1L
         'For Left  to right vise versa label the grids.
         For i = 0 To (LanesInPattern - 2)
             startLane = LanesInPattern - i
-            GridProperty(i) = CStr(startLane & "-" & CInt(startLane - 1))
+            GridProperty(i) = startLane & "-" & (startLane - 1)
 
         Next i
 
@@ -1572,7 +1572,7 @@ Public Class CustomSkippingCP1L
         'For Left  to right vise versa label the grids.
         For i = 0 To CInt(LanesInPattern / 2) - 1
 
-            GridProperty(i) = CStr(FromLane & "-" & CInt(ToLane))
+            GridProperty(i) = FromLane & "-" & ToLane
 
             FromLane += 2
             ToLane += 2
@@ -1634,7 +1634,7 @@ Public Class CustomSkippingCP1L
         'For Left  to right vise versa label the grids.
         For i = 0 To CInt(LanesInPattern / 2) - 1
 
-            GridProperty(i) = CStr(FromLane & "-" & CInt(ToLane))
+            GridProperty(i) = FromLane & "-" & ToLane
 
             FromLane -= 2
             ToLane -= 2
