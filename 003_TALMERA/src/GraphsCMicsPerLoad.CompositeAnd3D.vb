@@ -162,9 +162,9 @@ Partial Public Class GraphsCMicsPerLoad
         ' Recoloring a legend label also changes which cells the tooltips match, since they
         ' compare against these label colors.
         Dim myLabel As Label = sender
-        Dim pnlColor As New ColorDialog
-        If pnlColor.ShowDialog <> DialogResult.Cancel Then
-            myLabel.BackColor = pnlColor.Color
+        Dim dlgColor As New ColorDialog
+        If dlgColor.ShowDialog <> DialogResult.Cancel Then
+            myLabel.BackColor = dlgColor.Color
             DoPaint()
         End If
 
@@ -201,15 +201,15 @@ Partial Public Class GraphsCMicsPerLoad
 
     Private Sub lblColors_Click(sender As Object, e As EventArgs) Handles lblRTO.DoubleClick, lblFTO.DoubleClick
         Dim myLabel As Label = sender
-        Dim pnlColor As New ColorDialog
-        If pnlColor.ShowDialog <> DialogResult.Cancel Then
-            myLabel.BackColor = pnlColor.Color
+        Dim dlgColor As New ColorDialog
+        If dlgColor.ShowDialog <> DialogResult.Cancel Then
+            myLabel.BackColor = dlgColor.Color
             ' The FTO label recolors series 0 (forward); any other label reaching here recolors
             ' series 1 (reverse).
             If myLabel.Name = ml_string(1637, "lblFTO") Then
-                Chart.ChartGroups(0).ChartData(0).LineStyle.Color = pnlColor.Color
+                Chart.ChartGroups(0).ChartData(0).LineStyle.Color = dlgColor.Color
             Else
-                Chart.ChartGroups(0).ChartData(1).LineStyle.Color = pnlColor.Color
+                Chart.ChartGroups(0).ChartData(1).LineStyle.Color = dlgColor.Color
             End If
 
             Chart.Refresh()
