@@ -416,7 +416,7 @@ Public Class CustomSkipping
         End If
 
         'Load Form Variables
-        mMachine = Jalmeria.Machines.GetMachine(CInt(My.Settings.MT))
+        mMachine = Jalmeria.Machines.GetMachine(My.Settings.MT)
         Lanes = CInt(My.Settings.Lanes)
         PortNumber = CInt(My.Settings.Comm)
         LevelBar1.Maximum = Lanes + 2

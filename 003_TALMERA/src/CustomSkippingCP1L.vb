@@ -444,7 +444,7 @@ Public Class CustomSkippingCP1L
 
         ' Settings are read before the grids are built, because Lanes sizes both tables and the
         ' progress bar.
-        mMachine = Jalmeria.Machines.GetMachine(CInt(My.Settings.MT))
+        mMachine = Jalmeria.Machines.GetMachine(My.Settings.MT)
         Lanes = CInt(My.Settings.Lanes)
         PortNumber = CInt(My.Settings.Comm)
 

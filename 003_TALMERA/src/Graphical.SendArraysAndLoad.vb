@@ -882,8 +882,8 @@ Partial Public Class Graphical
         End Try
 
         ' Math type, machine and model all come from the same MT setting.
-        mMath = Jalmeria.Machines.GetMathType(CInt(My.Settings.MT))
-        mMachine = Jalmeria.Machines.GetMachine(CInt(My.Settings.MT))
+        mMath = Jalmeria.Machines.GetMathType(My.Settings.MT)
+        mMachine = Jalmeria.Machines.GetMachine(My.Settings.MT)
         mModel = CType(My.Settings.MT, MachineAndModel)
 
         ' The slot count follows the machine family: 4 for the Kustodian machines and 7 for the

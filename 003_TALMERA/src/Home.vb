@@ -43,8 +43,8 @@ Public Class Home
         Dim lModel As MachineAndModel
         Dim lMachine As Machine
 
-        lModel = CType(CInt(My.Settings.MT), MachineAndModel)
-        lMachine = Jalmeria.Machines.GetMachine(CInt(My.Settings.MT))
+        lModel = CType(My.Settings.MT, MachineAndModel)
+        lMachine = Jalmeria.Machines.GetMachine(My.Settings.MT)
         ' Where the browser has no engine (Mono) it throws here; the page then stays blank, and the
         ' browser leaves the form, as it throws again when a modal window disables Home.
         Try
@@ -62,40 +62,40 @@ Public Class Home
                 lblModel.Text = "Walker Touch Screen for KUSTODIAN"
                 btnBatteryCheck.Visible = False
                 MdiMain.DoSystemMenu()
-                MdiMain.Text = "Walker Touch Screen Jalmeria KOSI 2011 - " + Jalmeria.Machines.EnumToMachineAndModelString(CType(CInt(My.Settings.MT), MachineAndModel))
+                MdiMain.Text = "Walker Touch Screen Jalmeria KOSI 2011 - " + Jalmeria.Machines.EnumToMachineAndModelString(CType(My.Settings.MT, MachineAndModel))
             Case Machine.IONTC
                 lblModel.Text = "ION Touch Screen for KUSTODIAN"
                 btnBatteryCheck.Visible = False
                 MdiMain.DoSystemMenu()
-                MdiMain.Text = "ION Touch Screen Jalmeria KOSI 2011 - " + Jalmeria.Machines.EnumToMachineAndModelString(CType(CInt(My.Settings.MT), MachineAndModel))
+                MdiMain.Text = "ION Touch Screen Jalmeria KOSI 2011 - " + Jalmeria.Machines.EnumToMachineAndModelString(CType(My.Settings.MT, MachineAndModel))
             Case Machine.Kustodian
                 lblModel.Text = "for KUSTODIAN"
                 MdiMain.DoSystemMenu()
-                MdiMain.Text = "Jalmeria KOSI 2011 - " + Jalmeria.Machines.EnumToMachineAndModelString(CType(CInt(My.Settings.MT), MachineAndModel))
+                MdiMain.Text = "Jalmeria KOSI 2011 - " + Jalmeria.Machines.EnumToMachineAndModelString(CType(My.Settings.MT, MachineAndModel))
             Case Machine.KustodianPlus
                 lblModel.Text = "for KUSTODIAN PLUS"
                 MdiMain.DoSystemMenu()
-                MdiMain.Text = "Jalmeria KOSI 2011 - " + Jalmeria.Machines.EnumToMachineAndModelString(CType(CInt(My.Settings.MT), MachineAndModel))
+                MdiMain.Text = "Jalmeria KOSI 2011 - " + Jalmeria.Machines.EnumToMachineAndModelString(CType(My.Settings.MT, MachineAndModel))
             Case Machine.KustodianION
                 lblModel.Text = "for KUSTODIAN ION"
                 MdiMain.DoSystemMenu()
-                MdiMain.Text = "Jalmeria KOSI 2011 - " + Jalmeria.Machines.EnumToMachineAndModelString(CType(CInt(My.Settings.MT), MachineAndModel))
+                MdiMain.Text = "Jalmeria KOSI 2011 - " + Jalmeria.Machines.EnumToMachineAndModelString(CType(My.Settings.MT, MachineAndModel))
             Case Machine.KustodianWalker
                 lblModel.Text = "for KUSTODIAN WALKER"
                 MdiMain.DoSystemMenu()
-                MdiMain.Text = "Jalmeria KOSI 2011 - " + Jalmeria.Machines.EnumToMachineAndModelString(CType(CInt(My.Settings.MT), MachineAndModel))
+                MdiMain.Text = "Jalmeria KOSI 2011 - " + Jalmeria.Machines.EnumToMachineAndModelString(CType(My.Settings.MT, MachineAndModel))
             Case Machine.PhoenixSModelB
                 lblModel.Text = "for PHOENIX S MODEL B"
                 MdiMain.DoSystemMenu()
-                MdiMain.Text = "Jalmeria KOSI 2011 - " + Jalmeria.Machines.EnumToMachineAndModelString(CType(CInt(My.Settings.MT), MachineAndModel))
+                MdiMain.Text = "Jalmeria KOSI 2011 - " + Jalmeria.Machines.EnumToMachineAndModelString(CType(My.Settings.MT, MachineAndModel))
             Case Machine.PhoenixSModelC
                 lblModel.Text = "for PHOENIX S MODEL C"
                 MdiMain.DoSystemMenu()
-                MdiMain.Text = "Jalmeria KOSI 2011 - " + Jalmeria.Machines.EnumToMachineAndModelString(CType(CInt(My.Settings.MT), MachineAndModel))
+                MdiMain.Text = "Jalmeria KOSI 2011 - " + Jalmeria.Machines.EnumToMachineAndModelString(CType(My.Settings.MT, MachineAndModel))
             Case Machine.Standard
                 lblModel.Text = "for STANDARD"
                 MdiMain.DoSystemMenu()
-                MdiMain.Text = "Jalmeria KOSI 2011 - " + Jalmeria.Machines.EnumToMachineAndModelString(CType(CInt(My.Settings.MT), MachineAndModel))
+                MdiMain.Text = "Jalmeria KOSI 2011 - " + Jalmeria.Machines.EnumToMachineAndModelString(CType(My.Settings.MT, MachineAndModel))
         End Select
 
         ' These models hide the button whatever the machine case above decided.
