@@ -299,7 +299,7 @@ Partial Public Class GraphsC
                 ' lane is not. From that foot to Travel the column is repainted as a fade, which
                 ' also covers any later oiled cells until the final loop restores them.
                 If (G1 <> 0 And G = 0) Then
-                    For score = counter1 To mPattern.Travel
+                    For foot = counter1 To mPattern.Travel
                         ' The fade starts at (7,62,255) and both channels climb by 7 per foot. l
                         ' reaches the 255 cap after 29 feet and i after 37, ending at white.
                         i = i + 7
@@ -310,7 +310,7 @@ Partial Public Class GraphsC
                         If l > 255 Then
                             l = 255
                         End If
-                        FpLane.ActiveSheet.Cells(60 - score, counter2 - 1).BackColor = Color.FromArgb(i, l, 255)
+                        FpLane.ActiveSheet.Cells(60 - foot, counter2 - 1).BackColor = Color.FromArgb(i, l, 255)
                     Next
                 End If
 
