@@ -162,9 +162,9 @@ Partial Public Class GraphsCMicsPerLoad
         ' Recoloring a legend label also changes which cells the tooltips match, since they
         ' compare against these label colors.
         Dim myLabel As Label = sender
-        Dim pnlColor As New ColorDialog
-        If pnlColor.ShowDialog <> DialogResult.Cancel Then
-            myLabel.BackColor = pnlColor.Color
+        Dim dlgColor As New ColorDialog
+        If dlgColor.ShowDialog <> DialogResult.Cancel Then
+            myLabel.BackColor = dlgColor.Color
             DoPaint()
         End If
 
@@ -201,15 +201,15 @@ Partial Public Class GraphsCMicsPerLoad
 
     Private Sub lblColors_Click(sender As Object, e As EventArgs) Handles lblRTO.DoubleClick, lblFTO.DoubleClick
         Dim myLabel As Label = sender
-        Dim pnlColor As New ColorDialog
-        If pnlColor.ShowDialog <> DialogResult.Cancel Then
-            myLabel.BackColor = pnlColor.Color
+        Dim dlgColor As New ColorDialog
+        If dlgColor.ShowDialog <> DialogResult.Cancel Then
+            myLabel.BackColor = dlgColor.Color
             ' The FTO label recolors series 0 (forward); any other label reaching here recolors
             ' series 1 (reverse).
             If myLabel.Name = ml_string(1637, "lblFTO") Then
-                Chart.ChartGroups(0).ChartData(0).LineStyle.Color = pnlColor.Color
+                Chart.ChartGroups(0).ChartData(0).LineStyle.Color = dlgColor.Color
             Else
-                Chart.ChartGroups(0).ChartData(1).LineStyle.Color = pnlColor.Color
+                Chart.ChartGroups(0).ChartData(1).LineStyle.Color = dlgColor.Color
             End If
 
             Chart.Refresh()
@@ -432,7 +432,7 @@ Partial Public Class GraphsCMicsPerLoad
         Dim ReverseLoads As Integer
         Dim ReverseSpeed As Integer
         Dim EndArmFootage As Integer
-        Dim EndReverseFruitFootage As Integer
+        Dim PrevEndArmFootage As Integer
 
         For g = 0 To (mPattern.Reverses.Count - 1)
             ReverseLoads = mPattern.Reverses(g).Loads
@@ -448,7 +448,7 @@ Partial Public Class GraphsCMicsPerLoad
             End If
             If ReverseLoads = 0 Then
                 If EndArmFootage > 0 Then
-                    EndReverseFruitFootage = mPattern.Travel
+                    PrevEndArmFootage = mPattern.Travel
                 End If
             End If
 
@@ -456,22 +456,22 @@ Partial Public Class GraphsCMicsPerLoad
                 ' Walks down from the upper footage to this entry's EndFootage, and runs zero
                 ' times when the upper footage is already below it. The next entry then starts one
                 ' foot below this one.
-                For d = EndReverseFruitFootage To EndArmFootage Step -1
+                For d = PrevEndArmFootage To EndArmFootage Step -1
                     For t = StartReverse To StopReverse
                         Units(t, d) = Units(t, d) + (Units(t, d) + (339 / ReverseSpeed))
                         Lane3D.ChartGroups.[Group0].ChartData.SetGrid.SetValue(t, d, Units(t, d))
                     Next
                 Next
-                EndReverseFruitFootage = EndArmFootage - 1
+                PrevEndArmFootage = EndArmFootage - 1
             ElseIf EndArmFootage = 0 Then
-                For d = EndReverseFruitFootage To EndArmFootage Step -1
+                For d = PrevEndArmFootage To EndArmFootage Step -1
                     For t = StartReverse To StopReverse
                         Units(t, d) = Units(t, d) + (Units(t, d) + (339 / ReverseSpeed))
                         Lane3D.ChartGroups.[Group0].ChartData.SetGrid.SetValue(t, d, Units(t, d))
                     Next
                 Next
             Else
-                EndReverseFruitFootage = EndArmFootage - 1
+                PrevEndArmFootage = EndArmFootage - 1
             End If
 
         Next
