@@ -12,7 +12,7 @@ Public Class Move
   Private Delegate Sub delDoWrite(ByVal value As Integer)
   Private mDoWrite As New delDoWrite(AddressOf DoWrite)
 
-  Private mReadme As Boolean = False
+  Private mReading As Boolean = False
   Private mQueueValue As Integer = -1
 
   Private mTimer As Timer
@@ -35,7 +35,7 @@ Public Class Move
 
     txtOnOff.Invoke(SetOnOff, New Object() {cnt, Color.Green})
     ' Once the read is done, any command that was queued during it is sent now.
-    mReadme = False
+    mReading = False
     If mQueueValue <> -1 Then
       mDoWrite.Invoke(mQueueValue)
     End If
@@ -63,7 +63,7 @@ Public Class Move
     ' and only the latest queued value is kept. -1 means nothing is queued, so it can't be sent as
     ' a command.
     If Not mWriting Then
-      If mReadme Then
+      If mReading Then
         mQueueValue = value
         Return
       End If
@@ -138,11 +138,11 @@ Public Class Move
 
     ' A tick is skipped while a read or write is outstanding, so the port carries one request at a
     ' time.
-    Dim WasFound As Boolean = mReadme Or mWriting
+    Dim busy As Boolean = mReading Or mWriting
 
-    If WasFound = False Then
+    If busy = False Then
       If mPLC.IsPortOpen Then
-        mReadme = True
+        mReading = True
         mPLC.Read(PLC.MemoryType.DM, "0047", 1)
       Else
         ClosePLC()
