@@ -8,7 +8,7 @@ Public Class MessageBoxEx
                               pDefault As MessageBoxDefaultButton, pLanguage As fMessageBox.enuLanguage, pTimeOut As Integer, pDontShowCode As String) As DialogResult
 
     ' Static keeps the recorded codes for the life of the process, shared by every call.
-    Static redirected As Hashtable = New Hashtable()
+    Static dontShowCodes As Hashtable = New Hashtable()
     Dim YesShow As Boolean
 
     ' A blank code always shows the box; a code already recorded returns None without showing
@@ -16,7 +16,7 @@ Public Class MessageBoxEx
     If pDontShowCode.Trim.Length = 0 Then
       YesShow = True
     Else
-      If redirected.Contains(pDontShowCode) Then
+      If dontShowCodes.Contains(pDontShowCode) Then
         YesShow = False
       Else
         YesShow = True
@@ -41,7 +41,7 @@ Public Class MessageBoxEx
 
     Dim mReturn As DialogResult = oMsg.ShowDialog()
     If oMsg.chkDontShowAgain.Checked = True Then
-      redirected.Add(pDontShowCode, pDontShowCode)
+      dontShowCodes.Add(pDontShowCode, pDontShowCode)
     End If
     Return mReturn
   End Function
