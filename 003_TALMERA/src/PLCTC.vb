@@ -334,10 +334,10 @@ Public Class PLCTC
         length = sRns.Length / 4
         Dim I As Integer = 0
         Dim sRns1(length - 1) As String
-        Dim toKg As Integer = 0
+        Dim wordIndex As Integer = 0
         For i = 0 To sRns.Length - 1 Step 4
-            sRns1(toKg) = sRns.Substring(i, 4)
-            toKg += 1
+            sRns1(wordIndex) = sRns.Substring(i, 4)
+            wordIndex += 1
         Next
         WriteStringInHex(MemoryType.DM, DM, length, sRns1)
 
@@ -753,7 +753,7 @@ mModel = MachineAndModel.IONM33A And thoughtware = "M 3.3A" Then
 
         Dim values(0) As Integer
         Dim j As Integer
-        Dim Ampere As Single
+        Dim placeValue As Single
         Dim total As Single
         Dim i As Integer
         Dim hgIntValue As Single
@@ -774,7 +774,7 @@ mModel = MachineAndModel.IONM33A And thoughtware = "M 3.3A" Then
         response = response.Remove(response.Length - 4, 4)
         For j = 0 To response.Length - 1 Step 4
             hex = response.Substring(j, 4)
-            Ampere = 4096
+            placeValue = 4096
             total = 0
 
             For i = 1 To 4
@@ -802,8 +802,8 @@ mModel = MachineAndModel.IONM33A And thoughtware = "M 3.3A" Then
 
                 End If
                 ' Groups are read as base 16, so "0123" is 1*256 + 2*16 + 3 = 291.
-                total += (hgInt * Ampere)
-                Ampere /= 16
+                total += (hgInt * placeValue)
+                placeValue /= 16
 
                 hgIntValue = total
 
@@ -871,17 +871,17 @@ mModel = MachineAndModel.IONM33A And thoughtware = "M 3.3A" Then
             Return ""
         End If
 
-        Dim Ampere As Single
+        Dim placeValue As Single
         Dim j As Integer
         Dim total As String
 
-        Ampere = 4096
+        placeValue = 4096
         BCDtoHex = ""
         For j = 1 To 4
 
-            total = Int(value / Ampere).ToString
+            total = Int(value / placeValue).ToString
 
-            value -= (Ampere * CInt(total))
+            value -= (placeValue * CInt(total))
             If total = "15" Then total = "F"
             If total = "14" Then total = "E"
             If total = "13" Then total = "D"
@@ -889,7 +889,7 @@ mModel = MachineAndModel.IONM33A And thoughtware = "M 3.3A" Then
             If total = "11" Then total = "B"
             If total = "10" Then total = "A"
             BCDtoHex += total
-            Ampere /= 16
+            placeValue /= 16
         Next
 
 
