@@ -76,7 +76,7 @@ Public Class SpeedKW
     Private Sub SettingCombos(ByVal c As Control, ByVal V As String)
         Dim args(1) As Object
         args(0) = c
-        args(1) = CStr(V)
+        args(1) = V
         Me.Invoke(mSetReadValues, args)
     End Sub
 

@@ -549,7 +549,7 @@ Public Class WalkerTCREadWrite
         ' Only slots up to 12 get a date stamp written; higher slots report PatternSent right
         ' after the footages.
         If Initial = mSFFootageDM.ToString Then
-            Select Case CInt(mSlot)
+            Select Case mSlot
                 Case Is <= 12
                     doWriteDM.Invoke(PLCTC.MemoryType.DM, mDateStampStartDM, 3, DateVals)
                     Exit Select
