@@ -9,9 +9,7 @@ Public Class SKeyboard
         If btn.Name = "BCK" Then
             RaiseEvent DeleteChar(Me, New System.EventArgs)
         ElseIf btn.Name = "SPACE" Then
-            Dim c As String
-            c = " "
-            RaiseEvent WriteChar(Me, CChar(c))
+            RaiseEvent WriteChar(Me, " "c)
         Else
             RaiseEvent WriteChar(Me, CChar(btn.Text))
         End If

@@ -204,11 +204,9 @@ Public Class SpeedKW
         Select Case Initial
             Case ("0681")
                 Dim values(0) As Integer
-                Dim vals() As Integer
 
                 values(0) = mControlsToWrite(0)
-                vals = values
-                mPLC.Write(PLC.MemoryType.DM, "0692", vals)
+                mPLC.Write(PLC.MemoryType.DM, "0692", values)
 
             Case ("0692")
 

@@ -99,8 +99,7 @@ Public Class StandardSkippingCP1L
         End Try
     End Sub
     Private Function MachineTextFromKOSISettings() As String
-        Dim result As String = "Walker for KUSTODIAN ZTR48"
-        Return result
+        Return "Walker for KUSTODIAN ZTR48"
     End Function
 
     Private Sub SaveLeftToRight()

@@ -5,9 +5,8 @@ Public Class Wait
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
-        Dim wrkstr As String = ""
         ' An empty caption with ControlBox off leaves the title bar without text or buttons.
-        Me.Text = wrkstr
+        Me.Text = ""
         lblFocus.Focus()
 
     End Sub
