@@ -76,7 +76,7 @@ Public Class SpeedKW
     Private Sub SettingCombos(ByVal c As Control, ByVal V As String)
         Dim args(1) As Object
         args(0) = c
-        args(1) = CStr(V)
+        args(1) = V
         Me.Invoke(mSetReadValues, args)
     End Sub
 
@@ -204,11 +204,9 @@ Public Class SpeedKW
         Select Case Initial
             Case ("0681")
                 Dim values(0) As Integer
-                Dim vals() As Integer
 
                 values(0) = mControlsToWrite(0)
-                vals = values
-                mPLC.Write(PLC.MemoryType.DM, "0692", vals)
+                mPLC.Write(PLC.MemoryType.DM, "0692", values)
 
             Case ("0692")
 
