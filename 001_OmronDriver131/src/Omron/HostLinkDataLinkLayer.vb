@@ -252,12 +252,12 @@ Class HostLinkDataLinkLayer
                         RaiseEvent ComError(Me, New PlcComErrorEventArgs(0, "Invalid Host Link Packet Received"))
                         Exit Sub
                     End If
-                    Dim Command = bytearray(9)
-                    Dim commandbyte = bytearray(0)
+                    Dim sid = bytearray(9)
+                    Dim icf = bytearray(0)
                     ' Only responses with bit &H40 set in the first decoded byte are reported.
                     ' Others are dropped without an event.
-                    If (commandbyte And &H40) > 0 Then
-                        Dim cfa As PlcComEventArgs = New PlcComEventArgs(bytearray, "", Command)
+                    If (icf And &H40) > 0 Then
+                        Dim cfa As PlcComEventArgs = New PlcComEventArgs(bytearray, "", sid)
                         RaiseEvent DataReceived(Me, cfa)
                     End If
 
