@@ -18,7 +18,7 @@ Public Class BodiesTests
     <Fact>
     Public Sub PatternMicsPerLoadTakesItsMathFromTheMachineSetting()
         WithModel(MachineAndModel.WalkerM29, Sub() Assert.Equal(MathType.New_Math, New PatternMicsPerLoad().MathType))
-        WithModel(86, Sub() Assert.Equal(MathType.Old_Math, New PatternMicsPerLoad().MathType))
+        WithModel(MachineAndModel.HawkII, Sub() Assert.Equal(MathType.Old_Math, New PatternMicsPerLoad().MathType))
     End Sub
 
     <Fact>

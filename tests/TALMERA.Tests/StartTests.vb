@@ -23,7 +23,7 @@ Public Class StartTests
 
     Public Sub New()
         mOld = {mSettings.MT, mSettings.Machine, mSettings.TW, mSettings.Comm, mSettings.Brush, mSettings.Center, mSettings.Lanes, mSettings.CustomLogo}
-        mSettings.MT = 0 : mSettings.Machine = 0 : mSettings.TW = 0 : mSettings.Comm = "1" : mSettings.Brush = "N"
+        mSettings.MT = MachineAndModel.Kustodian7P : mSettings.Machine = 0 : mSettings.TW = 0 : mSettings.Comm = "1" : mSettings.Brush = "N"
         For Each name In {"Reports", "Tapes", "Patterns.xml", "PressReport.rtf", "kazi.wav"}
             If Not File.Exists(mApp & name) AndAlso Not Directory.Exists(mApp & name) Then mMade.Add(mApp & name)
         Next
