@@ -86,7 +86,7 @@ Friend Class HostLinkFrame
             '@ must be the first character in the string
             'The end must be an asterisk
             If (data(0) = Asc("@"c)) And (asteriskLocation > 0) Then
-                m_UnitNumber = HexToByte(Chr(data(1)) & Chr(data(2)))
+                m_UnitNumber = Byte.Parse(Chr(data(1)) & Chr(data(2)), NumberStyles.None, CultureInfo.InvariantCulture)
                 m_HeaderCode = Chr(data(3)) & Chr(data(4))
                 m_EncapsulatedData = New List(Of Byte)
                 ' Stops before the two checksum characters ahead of "*". With "*" at index 13,
@@ -125,9 +125,9 @@ Friend Class HostLinkFrame
         FullPacket.Add(42)
         FullPacket.Add(&HD)
         ByteStream = FullPacket.ToArray
-        ' The setters do not clear RefreshNotNeeded, so changes made after the first GetByteStream
-        ' call are not reflected in the returned bytes.
-        RefreshNotNeeded = True
+        ' RefreshNotNeeded stays False, so the stream is rebuilt on every GetByteStream call and
+        ' changes to the unit number, header code or data are reflected in the returned bytes.
+        RefreshNotNeeded = False
     End Sub
 
     Public Function GetByteStream() As Byte()
