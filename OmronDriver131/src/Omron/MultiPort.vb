@@ -104,8 +104,10 @@ Public Class MultiPort
         ElseIf data IsNot Nothing Then
             ' For TCP, count must not exceed BytesToRead; asking for more than is queued throws
             ' rather than waiting.
-            data.CopyTo(0, buffer, offset, count)
-            data.RemoveRange(0, count)
+            SyncLock data
+                data.CopyTo(0, buffer, offset, count)
+                data.RemoveRange(0, count)
+            End SyncLock
             Return count
         End If
     End Function
@@ -116,9 +118,11 @@ Public Class MultiPort
         ElseIf data IsNot Nothing Then
             ' For TCP an empty queue throws here, while the serial path blocks until a byte
             ' arrives.
-            Dim b = data(0)
-            data.RemoveAt(0)
-            Return b
+            SyncLock data
+                Dim b = data(0)
+                data.RemoveAt(0)
+                Return b
+            End SyncLock
         End If
     End Function
 
@@ -128,7 +132,9 @@ Public Class MultiPort
         End If
 
         If data IsNot Nothing Then
-            data.Clear()
+            SyncLock data
+                data.Clear()
+            End SyncLock
         End If
     End Sub
 
@@ -150,8 +156,13 @@ Public Class MultiPort
             If bytes > 0 Then
                 ' Only the first bytes entries of the shared buffer are new data; the rest is left
                 ' over from earlier receives.
-                data.AddRange(buffer.Take(bytes).ToArray)
+                SyncLock data
+                    data.AddRange(buffer.Take(bytes).ToArray)
+                End SyncLock
                 RaiseEvent DataReceived()
+            Else
+                ' The remote side closed the connection; closing the socket ends the receive loop.
+                tcpClient.Client.Close()
             End If
         Catch ex As ObjectDisposedException
             ' The socket was closed; the Finally block still runs, but it re-arms only if the
@@ -173,11 +184,15 @@ Public Class MultiPort
     End Sub
 
     ''' <summary>
-    ''' Only the serial port is disposed; the TCP client is released only through Close.
+    ''' Disposes the serial port and closes the TCP client.
     ''' </summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         If SerialPort IsNot Nothing Then
             SerialPort.Dispose()
+        End If
+
+        If tcpClient IsNot Nothing Then
+            tcpClient.Close()
         End If
     End Sub
 
@@ -233,16 +248,19 @@ Public Class MultiPort
             For Each ip As IPAddress In localIPs
                 If ip.AddressFamily = System.Net.Sockets.AddressFamily.InterNetwork Then
                     udpClient = New UdpClient(New IPEndPoint(ip, 25120))
-                    ' Listening starts before the first send, so early replies are not missed.
-                    udpClient.BeginReceive(New AsyncCallback(AddressOf Recieve), New Object)
-                    udpClient.EnableBroadcast = True
-                    For count = 1 To 5
-                        udpClient.Send(msg, msg.Length, broadcast)
-                        Thread.Sleep(100)
-                    Next
-                    Thread.Sleep(500)
-                    ' Replies that arrive after this point are not collected.
-                    udpClient.Close()
+                    Try
+                        ' Listening starts before the first send, so early replies are not missed.
+                        udpClient.BeginReceive(New AsyncCallback(AddressOf Recieve), New Object)
+                        udpClient.EnableBroadcast = True
+                        For count = 1 To 5
+                            udpClient.Send(msg, msg.Length, broadcast)
+                            Thread.Sleep(100)
+                        Next
+                        Thread.Sleep(500)
+                    Finally
+                        ' Replies that arrive after this point are not collected.
+                        udpClient.Close()
+                    End Try
                 End If
             Next
         End Sub
