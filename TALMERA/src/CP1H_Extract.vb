@@ -17,9 +17,9 @@ Public Class CP1H_Extract
     '***********************************************************************
     Private Sub SetButtonStates(ByVal C As Control, ByVal Enable As Boolean)
 
-        ' Invoke marshals the call to the UI thread and waits for it. It is needed because this is
+        ' BeginInvoke queues the call on the UI thread without waiting for it. It is needed because this is
         ' also called from DataReceived and from downloader events.
-        Me.Invoke(SetButtonState, C, Enable)
+        Me.BeginInvoke(SetButtonState, C, Enable)
     End Sub
 
     Private Sub HostLink_Abort()
@@ -55,7 +55,7 @@ Public Class CP1H_Extract
         ' If these threads are different, it returns true.
         If txtBlockCounter.InvokeRequired Then
             Dim d As New SetTextCallback(AddressOf SetText)
-            Me.Invoke(d, New Object() {[text]})
+            Me.BeginInvoke(d, New Object() {[text]})
         Else
             txtBlockCounter.Text = [text]
         End If
@@ -151,17 +151,17 @@ Public Class CP1H_Extract
             ' and dropped.
             If ReadingDM Then
                 'Process the results of automatic DM transmission
-                If DMLoopCounter >= 254 Then
-                    ' The counter is checked before the reply is stored. The reply that arrives
-                    ' when the counter is 254 ends the read unsaved, so DMValue holds blocks 0 to
-                    ' 253.
+                If DMLoopCounter >= 255 Then
+                    ' The reply that arrives when the counter is 255 is the last block. It is
+                    ' stored here before the read ends, so DMValue holds blocks 0 to 255.
+                    DMValue(DMLoopCounter) = Mid(ReadBuffer, 36, 512)
                     ReadingDM = False
                     doBalloon(ml_string(1513, "Data Memory Read Finished"), 4)
                     CloseCP1HPort()
-                    ' SaveDMFile sets a label, so it must run on the UI thread. Invoke waits until
-                    ' it finishes. ReadingDM is already False, so late bytes are not treated as
-                    ' data.
-                    Me.Invoke(RunDelSaveDM)
+                    ' SaveDMFile sets a label, so it must run on the UI thread. BeginInvoke queues
+                    ' it there without waiting. ReadingDM is already False, so late bytes are not
+                    ' treated as data.
+                    Me.BeginInvoke(RunDelSaveDM)
                     Return
                 End If
                 ' Each request asks for 128 words (the trailing 0080), and each word is four hex
@@ -172,7 +172,7 @@ Public Class CP1H_Extract
                 DMLoopCounter = DMLoopCounter + 1
                 ' The block's start address is counter times 128, padded to four hex digits. For
                 ' example, block 3 gives 384 = &H180, which becomes "0180". The largest value
-                ' sent, 254 * 128 = &H7F00, still fits in four digits.
+                ' sent, 255 * 128 = &H7F80, still fits in four digits.
                 Command2 = Hex(DMLoopCounter * 128)
                 Select Case Len(Command2)
                     Case 0
@@ -395,16 +395,19 @@ Public Class CP1H_Extract
 
         Dim sw As System.IO.StreamWriter
         sw = New System.IO.StreamWriter(filePath)
-        If cProgram.Count > 0 Then
-            For X As Integer = 0 To cProgram.Count - 1
-                sw.WriteLine(cProgram(X))
-            Next
+        Try
+            If cProgram.Count > 0 Then
+                For X As Integer = 0 To cProgram.Count - 1
+                    sw.WriteLine(cProgram(X))
+                Next
 
+                Return True
+            Else
+                Return False
+            End If
+        Finally
             sw.Close()
-            Return True
-        Else
-            Return False
-        End If
+        End Try
 
     End Function
 

@@ -168,9 +168,10 @@ Public Class SaveWrtePLCData
                 x = x & Chr(SerialPort1.ReadByte)
             Loop
             If ReadingDM Then
-                ' The reply that arrives with the counter at 254 ends the read and is not stored,
-                ' so blocks 0 through 253 are kept.
-                If DMLoopCounter >= 254 Then
+                ' The reply that arrives with the counter at 255 is the last block. It is stored
+                ' before the read ends, so blocks 0 through 255 are kept.
+                If DMLoopCounter >= 255 Then
+                    DMValue(DMLoopCounter) = Mid(x, 36, 512)
                     ReadingDM = False
                     ' Runs SaveFile on the UI thread so the dialog has an owner thread. This
                     ' handler waits until the user closes it.
