@@ -17,11 +17,12 @@ Public Class CPM2AKeypad
         mPLC = Nothing
         mPLC = New PLC(PortNumber, 65000)
         Try
-            ' If the open fails, only a balloon is shown, and mPLC stays assigned.
+            ' If the open fails, a balloon is shown and mPLC is released.
             mPLC.Open()
 
         Catch ex As Exception
             common.doBalloon(ml_string(1490, "Connection Failed, Check Settings and Try Again"), 5)
+            ClosePLC()
         End Try
     End Sub
     Private Sub ClosePLC()
@@ -43,6 +44,10 @@ Public Class CPM2AKeypad
     End Sub
     Private Sub CPM2AKeypad_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         LoadPLC()
+        If mPLC Is Nothing Then
+            Me.Close()
+            Return
+        End If
         Me.Invoke(DoDisplayLCD)
     End Sub
 #End Region
