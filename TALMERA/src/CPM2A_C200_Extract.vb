@@ -50,6 +50,7 @@ Public Class CPM2A_C200_Extract
 
 
     Private Sub CPM2A_C200_Extract_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+        CloseDownloader()
         ClosePLC()
     End Sub
 
@@ -348,6 +349,7 @@ Public Class CPM2A_C200_Extract
     ''' </summary>
     Private Sub btnExtractData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExtractData.Click
         LoadPLC()
+        If Not mPLC.IsPortOpen Then Exit Sub
         Thread.Sleep(500)
         messageCnt = 0
         cMemmory.Clear()
