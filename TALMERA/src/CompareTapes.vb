@@ -54,6 +54,7 @@ Public Class CompareTapes
     Private Sub OpenXMLFile()
         Dim doc As New OpenFileDialog
         IsXML = True
+        IsMDB = False
         doc.Filter = "XML Files|*.xml|All Files|*.*"
         doc.InitialDirectory = My.Settings.InitialDirectory
         doc.ShowDialog()
@@ -139,6 +140,7 @@ Public Class CompareTapes
             End If
             SetToNanoliters(0)
         Catch ex As Exception
+            MsgBox(ex.Message)
             Return False
         End Try
 
@@ -350,14 +352,19 @@ CloseMDB:
                 End If
                 ' Both sums are averaged over columns 27 to 31. For example, a user average of 20
                 ' and a pattern average of 40 give a factor Sum2 / Sum1 of 2. If no matching row
-                ' is found, or the user average is zero, the factor is NaN or infinite, and the
-                ' CInt below throws an OverflowException.
+                ' is found, or the user average is zero, no factor can be worked out, so the
+                ' comparison stops with a message.
                 Sum1 = Sum1 / 5
                 Sum2 = Sum2 / 5
                 Exit For
             End If
 
         Next
+
+        If Sum1 = 0 Then
+            MessageBox.Show("The selected pattern has no usable tape at the distance of your lowest tape.")
+            Exit Sub
+        End If
 
         For i = 0 To j2
             For k = 11 To 47
@@ -418,6 +425,8 @@ CloseMDB:
 
     Private Sub ClearGrid()
         ds.Tables.Clear()
+        dtTapeTable = Nothing
+        TapesToCompareDistance.Clear()
         lblFileName.Text = ""
         lblYourTape.Text = ""
 
@@ -456,24 +465,24 @@ CloseMDB:
                 grdCompare.Sheets(0).Rows.Add(i, 1)
             End If
             vti = CInt(grd.Sheets(0).Cells(i, 7).Value)
+            Sum4(0) = 0
+            Sum5(0) = 0
+            Sum6(0) = 0
+            Sum7(0) = 0
+            Sum1(0) = 0
+            Sum2(0) = 0
+            Sum3(0) = 0
+            Sum8(0) = 0
+            Sum4(1) = 0
+            Sum5(1) = 0
+            Sum6(1) = 0
+            Sum7(1) = 0
+            Sum1(1) = 0
+            Sum2(1) = 0
+            Sum3(1) = 0
+            Sum8(1) = 0
             For k As Integer = j2 + 1 To grd.Sheets(0).RowCount - 1
                 If CInt(grd.Sheets(0).Cells(k, 7).Value) = vti Then
-                    Sum4(0) = 0
-                    Sum5(0) = 0
-                    Sum6(0) = 0
-                    Sum7(0) = 0
-                    Sum1(0) = 0
-                    Sum2(0) = 0
-                    Sum3(0) = 0
-                    Sum8(0) = 0
-                    Sum4(1) = 0
-                    Sum5(1) = 0
-                    Sum6(1) = 0
-                    Sum7(1) = 0
-                    Sum1(1) = 0
-                    Sum2(1) = 0
-                    Sum3(1) = 0
-                    Sum8(1) = 0
                     For j As Integer = 10 To 48
                         ' A column is skipped for both rows when either reading is below zero, so
                         ' the two sums always cover the same boards.
@@ -492,8 +501,12 @@ CloseMDB:
                                 Case 25 To 29
                                     Sum1(0) = Sum1(0) + CDbl(grd.Sheets(0).Cells(i, j).Value)
                                     Sum1(1) = Sum1(1) + CDbl(grd.Sheets(0).Cells(k, j).Value)
-                                ' Column 29 already matched the case above, so it counts only in
-                                ' Sum1, and this zone covers just columns 30 to 33.
+                                    If j = 29 Then
+                                        Sum7(0) = Sum7(0) + CDbl(grd.Sheets(0).Cells(i, j).Value)
+                                        Sum7(1) = Sum7(1) + CDbl(grd.Sheets(0).Cells(k, j).Value)
+                                    End If
+                                ' Column 29 matches the case above, which also adds it to Sum7, so
+                                ' this zone covers columns 29 to 33.
                                 Case 29 To 33
                                     Sum7(0) = Sum7(0) + CDbl(grd.Sheets(0).Cells(i, j).Value)
                                     Sum7(1) = Sum7(1) + CDbl(grd.Sheets(0).Cells(k, j).Value)
@@ -1020,7 +1033,7 @@ CloseMDB:
         ' The pattern file is appended below the user's tapes before TestJalmeriaDistance looks for
         ' the matching pattern row. The Patterns index lines up with the combo index because both
         ' are filled together.
-        OpenXMLFile(Patterns(cboPelreLia.SelectedIndex))
+        If Not OpenXMLFile(Patterns(cboPelreLia.SelectedIndex)) Then Exit Sub
         TestJalmeriaDistance()
         btnCompare.Enabled = True
 
@@ -1049,8 +1062,8 @@ CloseMDB:
 
         Next
 
-        ' Any failure, such as text that CDec cannot read, ends the loop silently. The chart keeps
-        ' the series added so far.
+        ' Any failure, such as text that CDec cannot read, ends the loop and shows a message. The
+        ' chart keeps the series added so far.
         Try
             ' This loop runs once and sets c to CompareChart, whatever chart was passed in.
             For p As Integer = 2 To 2
@@ -1081,6 +1094,7 @@ CloseMDB:
                 Next 'i
             Next 'p
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
 
