@@ -394,6 +394,7 @@ Partial Public Class Designer
         Catch ex As Exception
             doBalloon(MLString.ml_string(1478, "Please go to Center information and RE-Apply Machine Type and Thoughtware"), 3)
             Me.Close()
+            Exit Sub
 
         End Try
 
@@ -495,10 +496,10 @@ Partial Public Class Designer
         ' "None" marks that no pattern has been opened yet.
         Dim LastPattern As String = My.Settings.LastPatternOpened
         If mPatternPath <> "" Then
-            OpenPatternFromDropDown(mPatternPath)
-            ' After an explicit path is opened, mPatternPath is set to the remembered last
-            ' pattern, not to the path just opened.
-            mPatternPath = LastPattern
+            Dim OpenedPath As String = mPatternPath
+            OpenPatternFromDropDown(OpenedPath)
+            ' After an explicit path is opened, mPatternPath is set to the path just opened.
+            mPatternPath = OpenedPath
         Else
             If LastPattern <> "None" Then
                 OpenPatternFromDropDown(LastPattern)
