@@ -113,7 +113,9 @@ Public Class DMCheckerC
         ' one-word reads.
         val = values(0)
         Invoke(Sub()
-                   txtReadValue.Text = CStr(values(0))
+                   If type <> PLC.MemoryType.HR Then
+                       txtReadValue.Text = CStr(values(0))
+                   End If
                End Sub)
 
     End Sub
@@ -122,6 +124,7 @@ Public Class DMCheckerC
         Dim Array(0) As String
 
         Try
+            Dim WriteNumber As Integer = CType(txtValue.Text, Integer)
             Array(0) = txtValue.Text
         Catch ex As Exception
             common.doBalloon(MLString.ml_string(1580, "Write Value must be a number"), 4)
