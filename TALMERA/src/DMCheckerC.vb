@@ -8,6 +8,8 @@ Public Class DMCheckerC
     ''' If the setting does not convert to an Integer, creating the form throws.
     ''' </summary>
     Private PortNumber As Integer = CType(My.Settings.Comm, Integer)
+    Private mWriteValueText As String
+    Private mWriteAddressText As String
 
 #End Region
 
@@ -76,9 +78,8 @@ Public Class DMCheckerC
     End Sub
 
     Private Sub mPLC_AfterWriteDone(ByVal type As PLC.MemoryType, ByVal Initial As String) Handles mPLC.AfterWriteDone
-        ' The notice uses the current text box contents, so it shows the new text if they were
-        ' edited after the write was sent.
-        common.doBalloon(MLString.ml_string(1578, "Value of ") & txtValue.Text & MLString.ml_string(1579, " was written  to Data Memory ") & txtWriteAddress.Text, 3)
+        ' The value and address shown are those captured when Write was clicked.
+        common.doBalloon(MLString.ml_string(1578, "Value of ") & mWriteValueText & MLString.ml_string(1579, " was written  to Data Memory ") & mWriteAddressText, 3)
     End Sub
 
     Public Delegate Sub delSetHRState(ByVal val As Integer)
@@ -138,7 +139,9 @@ Public Class DMCheckerC
             Exit Sub
         End Try
 
-        mPLC.WriteStringInHex(PLC.MemoryType.DM, txtWriteAddress.Text, 1, Array)
+        mWriteValueText = txtValue.Text
+        mWriteAddressText = txtWriteAddress.Text
+        mPLC.WriteStringInHex(PLC.MemoryType.DM, mWriteAddressText, 1, Array)
 
     End Sub
 

@@ -3,6 +3,8 @@ Imports OmronDriver131
 Public Class DMCheckerT
     Private WithEvents mPLC As PLCTC
     Private PortNumber As Integer
+    Private mWriteValueText As String
+    Private mWriteAddressText As String
 
     Public Sub New()
         PortNumber = CInt(My.Settings.Comm)
@@ -59,9 +61,8 @@ Public Class DMCheckerT
     End Sub
 
     Private Sub mPLC_AfterWriteDone(type As PLCTC.MemoryType, Initial As String) Handles mPLC.AfterWriteDone
-        ' The text boxes are read when this event fires, so edits made after clicking Write appear
-        ' here.
-        doBalloon(MLString.ml_string(1578, "Value of ") & txtValue.Text & MLString.ml_string(1579, " was written  to Data Memory ") & txtWriteAddress.Text, 3)
+        ' The value and address shown are those captured when Write was clicked.
+        doBalloon(MLString.ml_string(1578, "Value of ") & mWriteValueText & MLString.ml_string(1579, " was written  to Data Memory ") & mWriteAddressText, 3)
 
     End Sub
 
@@ -95,7 +96,9 @@ Public Class DMCheckerT
 
         End Try
 
-        mPLC.Write(PLCTC.MemoryType.DM, txtWriteAddress.Text, 1, mDataValues)
+        mWriteValueText = txtValue.Text
+        mWriteAddressText = txtWriteAddress.Text
+        mPLC.Write(PLCTC.MemoryType.DM, mWriteAddressText, 1, mDataValues)
 
     End Sub
 End Class
