@@ -560,7 +560,7 @@ Partial Public Class Designer
             PopulateCompositeGraph()
             Ratios()
         Catch ex As Exception
-
+            doBalloon(ex.Message, 3)
         End Try
     End Sub
 
