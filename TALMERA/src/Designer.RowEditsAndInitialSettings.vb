@@ -568,8 +568,8 @@ Partial Public Class Designer
     Private Sub LaunchIntialSettingSelectionForm(ByVal rIndex As Integer)
         If rIndex < 0 Then Exit Sub
         Dim f As SetIntialPattern
-        Dim sName As String = grdInitialSettings.Item(0, rIndex).Value.ToString
-        Dim mSetting As String = grdInitialSettings.Item(3, rIndex).Value.ToString
+        Dim sName As String = Convert.ToString(grdInitialSettings.Item(0, rIndex).Value)
+        Dim mSetting As String = Convert.ToString(grdInitialSettings.Item(3, rIndex).Value)
         ' In every layout of SetGridDataOnOpenPattern, rows 1 and 2 hold Travel and RTravel. They
         ' are read before the name check and converted to Integer.
         Dim travel As Integer = grdInitialSettings.Item(3, 1).Value
