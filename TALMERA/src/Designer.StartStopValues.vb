@@ -28,10 +28,10 @@ Partial Public Class Designer
         Dim lCount As Integer = 0
 
         'Initialize the array
-        Array.Clear(CommonData.FStartStop, 0, 29)
+        Array.Clear(CommonData.FStartStop, 0, 30)
 
         ' Every read of mPattern.Forwards sits inside this Try, so a Nothing mPattern or any
-        ' failing read ends in the empty Catch instead of reaching the caller.
+        ' failing read is passed on to the caller by the Catch.
         Try
             'Forward Start is Start of Pattern -2 
             'Forward Stop Is End of Pattern - 1
@@ -211,13 +211,11 @@ Partial Public Class Designer
             End If
 
         Catch ex As Exception
-
+            Throw
         End Try
 
         ' Reached when ScreensUsed is 0, negative or above 15, because lCount then never matches
-        ' it, and also after any exception is swallowed. Nothing becomes 0 for an Integer. After
-        ' an exception, the pairs written before the failure keep their new values and the rest
-        ' keep what they held before.
+        ' it; exceptions are passed on to the caller. Nothing becomes 0 for an Integer.
         Return Nothing
 
     End Function
@@ -234,10 +232,10 @@ Partial Public Class Designer
         Dim lCount As Integer = 0
 
         'Initialize the array
-        Array.Clear(CommonData.RStartStop, 0, 29)
+        Array.Clear(CommonData.RStartStop, 0, 30)
 
-        ' A Nothing mPattern or any failing read of Reverses is swallowed by the empty Catch
-        ' below.
+        ' A Nothing mPattern or any failing read of Reverses is passed on to the caller by the
+        ' Catch below.
         Try
 
             'Reverse Start is Start of Pattern -2
@@ -414,11 +412,11 @@ Partial Public Class Designer
             End If
 
         Catch ex As Exception
-
+            Throw
         End Try
 
-        ' Returns 0 for a ScreensUsed outside 1 to 15 and after any swallowed exception. The table
-        ' is then left partly written.
+        ' Returns 0 for a ScreensUsed outside 1 to 15. An exception is passed on to the caller,
+        ' and the table is then left partly written.
         Return Nothing
 
     End Function
