@@ -9,14 +9,15 @@ Partial Public Class Designer
 
         grdInitialSettings.Enabled = True
         mIsLoading = True
-        mPattern = New Jalmeria.Pattern(mMath)
         Dim sNewPatternName As String
 
         sNewPatternName = Trim(SetPatternName)
         If sNewPatternName = "" Then
+            mIsLoading = False
             Exit Sub
 
         Else
+            mPattern = New Jalmeria.Pattern(mMath)
             txtName.Text = sNewPatternName
             mPattern.Pattern = sNewPatternName
             If txtName.Text = "" Then
