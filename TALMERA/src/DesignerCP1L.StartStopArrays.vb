@@ -32,10 +32,9 @@ Partial Public Class DesignerCP1L
 
         ' This call sits outside the Try, so an exception here is not caught and reaches the
         ' caller.
-        Array.Clear(FStartStop, 0, 29)
+        Array.Clear(FStartStop, 0, 30)
 
-        ' Any exception raised while reading a pass is caught and dropped. The function then
-        ' returns 0, and the slots written before the failure keep their values.
+        ' Any exception raised while reading a pass is caught and passed on to the caller.
         Try
             'Forward Displacements
             '===========================================================
@@ -51,7 +50,7 @@ Partial Public Class DesignerCP1L
                 Next
                 ' The fill has just set slot 29 to 2, so every early return gives 2. The result is
                 ' 2 for ScreensUsed 1 to 14 and the last stop for 15. It is 0 when ScreensUsed is
-                ' outside 1 to 15 or when a step throws.
+                ' outside 1 to 15.
                 Return FStartStop(29)
             End If
             FStartStop(2) = mPattern.Forwards(1).Start - 2
@@ -194,6 +193,7 @@ Partial Public Class DesignerCP1L
             ' 15. All 15 passes have then been written, no slot is set to 2, and 0 is returned.
             Exit Try
         Catch ex As Exception
+            Throw
         End Try
 
 
@@ -214,9 +214,8 @@ Partial Public Class DesignerCP1L
         Dim X As Integer = 0
 
         ' This call is outside the Try, so an exception here is not caught and reaches the caller.
-        Array.Clear(RStartStop, 0, 29)
-        ' An exception while reading a reverse pass gives a return of 0. The pairs written before
-        ' it stay in RStartStop, and the later slots are not set to 2.
+        Array.Clear(RStartStop, 0, 30)
+        ' An exception while reading a reverse pass is caught and passed on to the caller.
         Try
             'Reverse Displacements
             '===========================================================
@@ -369,6 +368,7 @@ Partial Public Class DesignerCP1L
 
             Exit Try
         Catch ex As Exception
+            Throw
         End Try
 
 
