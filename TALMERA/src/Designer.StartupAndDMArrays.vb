@@ -496,10 +496,7 @@ Partial Public Class Designer
         ' "None" marks that no pattern has been opened yet.
         Dim LastPattern As String = My.Settings.LastPatternOpened
         If mPatternPath <> "" Then
-            Dim OpenedPath As String = mPatternPath
-            OpenPatternFromDropDown(OpenedPath)
-            ' After an explicit path is opened, mPatternPath is set to the path just opened.
-            mPatternPath = OpenedPath
+            OpenPatternFromDropDown(mPatternPath)
         Else
             If LastPattern <> "None" Then
                 OpenPatternFromDropDown(LastPattern)

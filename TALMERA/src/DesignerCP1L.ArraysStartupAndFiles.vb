@@ -299,6 +299,7 @@ Partial Public Class DesignerCP1L
         Catch Exception As Exception
             doBalloon(ml_string(1478, "Please go to Center information and RE-Apply Machine Type and Thoughtware"), 3)
             Me.Close()
+            Exit Sub
         End Try
         'WE should only care about the MachineType...not the elaborate codeing
         'of Kustodian IONI...Shown as CPM2A is IONI and CPM1L is KP.
@@ -387,7 +388,6 @@ Partial Public Class DesignerCP1L
         ' the value NewPattern writes when no saved file is current.
         If Not mPatternPath = "" Then
             OpenPatternFromDropDown(mPatternPath)
-            mPatternPath = LastPattern
         Else
             If Not LastPattern = "None" Then
                 OpenPatternFromDropDown(LastPattern)
@@ -475,13 +475,13 @@ Partial Public Class DesignerCP1L
         If CheckChanged() = False Then Exit Sub
         grdInitialSettings.Enabled = True
         Dim p As String
-        mIsLoading = True
-        mPattern = New Pattern(mMath)
         p = Trim(SetPatternName())
         ' An empty or blank name ends the new pattern before any defaults are applied.
         If p = "" Then
             Exit Sub
         Else
+            mIsLoading = True
+            mPattern = New Pattern(mMath)
             txtName.Text = p
             mPattern.Pattern = p
         End If
@@ -582,7 +582,7 @@ Partial Public Class DesignerCP1L
                         My.Settings.InitialDirectory = AppPath() & "Patterns"
                         My.Settings.Save()
                 End Select
-                sfd.Filter = "Pattern Files (*.txt)|*.*|All Files|*.*"
+                sfd.Filter = "Pattern Files (*.txt)|*.txt|All Files|*.*"
                 sfd.DefaultExt = "txt"
                 sfd.AddExtension = True
                 ' Set fileName to Pattern Name(txtName)
@@ -647,7 +647,7 @@ Partial Public Class DesignerCP1L
 
         Dim validated As String = mPattern.Validate()
         Dim sfd As New SaveFileDialog
-        sfd.Filter = "Pattern Files (*.txt)|*.*|All Files|*.*"
+        sfd.Filter = "Pattern Files (*.txt)|*.txt|All Files|*.*"
         sfd.DefaultExt = "txt"
         sfd.InitialDirectory = My.Settings.InitialDirectory
         Select Case sfd.InitialDirectory
