@@ -12,7 +12,7 @@ Partial Public Class Designer
   'Handles  Designer Menus
 
   Private Sub OpenPattern()
-    Dim openFileDialog As OpenFileDialog = New OpenFileDialog()
+    Using openFileDialog As OpenFileDialog = New OpenFileDialog()
     Dim result As DialogResult
     Dim lastDelimiter As Integer
 
@@ -116,6 +116,7 @@ Partial Public Class Designer
       If Not fname.Contains("Patterns") And Not fname.Contains("PatternArchive") Then lblPatternName.Text = "Pattern Name: from user Local Folder"
 
     End If
+    End Using
   End Sub
 
   Private Sub ReadPattern(ByVal slot As Integer)

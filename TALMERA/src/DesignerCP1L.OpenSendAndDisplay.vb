@@ -354,7 +354,7 @@ Partial Public Class DesignerCP1L
     End Sub
     Private Sub OpenPattern()
 
-        Dim openFileDialog1 As New OpenFileDialog
+        Using openFileDialog1 As New OpenFileDialog
         If CheckChanged() = True Or OpenNextPattern = True Then
             grdInitialSettings.Enabled = True
             ' Read the txt file in the Patterns folder
@@ -477,6 +477,7 @@ Partial Public Class DesignerCP1L
             End If
 
         End If
+        End Using
 
     End Sub
 
@@ -864,6 +865,7 @@ Partial Public Class DesignerCP1L
 
                     mItemNumber = CInt(mItemSent.Substring(i))
                     common.DownloadSlot = mItemNumber.ToString
+                    Exit For
 
                 End If
 
