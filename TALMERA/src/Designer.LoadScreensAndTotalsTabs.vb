@@ -331,7 +331,7 @@ Partial Class Designer
         'mnuGridReverse
         '
         Me.mnuGridReverse.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.EditRowToolStripMenuItem1, Me.InsertRowToolStripMenuItem2, Me.DeleteRowToolStripMenuItem2, Me.DeleteRowsToTheEndToolStripMenuItem2})
-        Me.mnuGridReverse.Name = "mnuGridForward"
+        Me.mnuGridReverse.Name = "mnuGridReverse"
         resources.ApplyResources(Me.mnuGridReverse, "mnuGridReverse")
         '
         'EditRowToolStripMenuItem1

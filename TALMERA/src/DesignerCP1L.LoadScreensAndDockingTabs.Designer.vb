@@ -256,7 +256,7 @@ Partial Class DesignerCP1L
         Me.FpReverse.VerticalScrollBarPolicy = FarPoint.Win.Spread.ScrollBarPolicy.Never
         Me.FpReverse.SetActiveViewport(0, -1, -1)
         Me.mnuGridReverse.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.EditRowToolStripMenuItem1, Me.InsertRowToolStripMenuItem2, Me.DeleteRowToolStripMenuItem2, Me.DeleteRowsToTheEndToolStripMenuItem2})
-        Me.mnuGridReverse.Name = "mnuGridForward"
+        Me.mnuGridReverse.Name = "mnuGridReverse"
         resources.ApplyResources(Me.mnuGridReverse, "mnuGridReverse")
         Me.EditRowToolStripMenuItem1.Name = "EditRowToolStripMenuItem1"
         resources.ApplyResources(Me.EditRowToolStripMenuItem1, "EditRowToolStripMenuItem1")
