@@ -260,7 +260,7 @@ Partial Public Class Designer
         ' The pattern is saved only when Validate returns an empty string. Otherwise its message
         ' is shown.
         If m = "" Then
-            frm.Filter = "Pattern Files (*.txt)|*.*|All Files|*.*"
+            frm.Filter = "Pattern Files (*.txt)|*.txt|All Files|*.*"
             Result = frm.ShowDialog()
             If (frm.FileName <> "") And (Result = Windows.Forms.DialogResult.OK) Then
                 Try

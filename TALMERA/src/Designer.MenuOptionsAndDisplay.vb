@@ -530,11 +530,11 @@ Partial Public Class Designer
     ErrorMessage = mPattern.Validate()
     If ErrorMessage = "" Then
       Try
+        mMessage = MLString.ml_string(865, "Calculating Graphs...")
         mWait = New Thread(AddressOf DoWait)
         mWait.Start()
         ' The wait dialog is already showing while GraphsC is built, and mWait is passed to it.
         Graphs = New GraphsC(mPattern, overhead, mWait, txtNotes.Text, mMachine)
-        mMessage = MLString.ml_string(865, "Calculating Graphs...")
         'Load the Overhead Graph from the start
         If overhead Then
           ' Tab 0 is the overhead graph and tab 1 the other view. A Boolean argument selects this
@@ -575,6 +575,7 @@ Partial Public Class Designer
         Graphs = New GraphsC(mPattern, index, mWait, txtNotes.Text)
         Graphs.C1DockingTab.SelectedIndex = Jalmeria.Pattern.GraphType.LoadDistribution
         Graphs.ShowDialog()
+        Graphs.Dispose()
       Catch ex As Exception
         msg = ex.Message
         MessageBoxEx.Show(msg, "", MessageBoxButtons.OK, MessageBoxIcon.Error, _

@@ -202,7 +202,7 @@ Partial Public Class Designer
                 End Select
 
 
-                fDialog.Filter = "Pattern Files (*.txt)|*.*|All Files|*.*"
+                fDialog.Filter = "Pattern Files (*.txt)|*.txt|All Files|*.*"
                 fDialog.DefaultExt = "txt"
                 fDialog.AddExtension = True
                 fDialog.FileName = Trim(txtName.Text)
@@ -303,7 +303,7 @@ Partial Public Class Designer
         msg = mPattern.Validate
 
         Dim fDialog As New SaveFileDialog
-        fDialog.Filter = "Pattern Files (*.txt)|*.*|All Files|*.*"
+        fDialog.Filter = "Pattern Files (*.txt)|*.txt|All Files|*.*"
         fDialog.DefaultExt = "txt"
 
         Dim result As DialogResult

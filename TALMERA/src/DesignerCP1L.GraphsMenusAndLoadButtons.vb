@@ -13,6 +13,7 @@ Partial Public Class DesignerCP1L
             For i As Integer = 0 To temp.Length() - 1
                 If [Char].IsDigit(temp(i)) Then
                     slot = CInt(temp.Substring(i))
+                    Exit For
                 End If
             Next
 
@@ -80,10 +81,10 @@ Partial Public Class DesignerCP1L
             Try
                 ' The wait dialog runs on its own thread so it can show while GraphsC is built on
                 ' this one. The thread is handed to GraphsC.
+                mMessage = MLString.ml_string(865, "Calculating Graphs...")
                 mWait = New Threading.Thread(AddressOf DoWait)
                 mWait.Start()
                 frm = New GraphsC(mPattern, overhead, mWait, txtNotes.Text, mMachine)
-                mMessage = MLString.ml_string(865, "Calculating Graphs...")
                 ' Tab 0 is the overhead graph and tab 1 the composite; the Integer overload opens
                 ' tab 2.
                 If overhead Then
@@ -122,6 +123,7 @@ Partial Public Class DesignerCP1L
                 frm.C1DockingTab.SelectedIndex = 2
                 'Pass the comments to the graphs' FORM
                 frm.ShowDialog()
+                frm.Dispose()
             Catch ex As Exception
                 msg = ex.Message
                 MessageBoxEx.Show(msg, "", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, _
@@ -436,7 +438,7 @@ Partial Public Class DesignerCP1L
         Dim dlg As New SaveFileDialog
         Dim dr As DialogResult
         If sMessage = "" Then
-            dlg.Filter = "Pattern Files (*.txt)|*.*|All Files|*.*"
+            dlg.Filter = "Pattern Files (*.txt)|*.txt|All Files|*.*"
             dr = dlg.ShowDialog()
 
             If Not dlg.FileName = "" And dr = DialogResult.OK Then
