@@ -28,7 +28,7 @@ Partial Public Class Designer
             DoPaint()
             PopulateCompositeGraph()
         Catch ex As Exception
-
+            common.doBalloon(ex.Message, 3)
         End Try
     End Sub
 

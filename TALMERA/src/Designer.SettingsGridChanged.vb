@@ -66,7 +66,11 @@ Partial Public Class Designer
             DoPaint()
             PopulateCompositeGraph()
             Ratios()
-            CreateInitialPatternSettings()
+            Try
+                CreateInitialPatternSettings()
+            Catch ex As Exception
+                common.doBalloon("You may not have permissions to access this Initial Patterns file. Check with your administrator.", 4)
+            End Try
             mChanged = True
         End If
     End Sub

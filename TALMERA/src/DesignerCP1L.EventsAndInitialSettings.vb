@@ -178,7 +178,7 @@ Partial Public Class DesignerCP1L
             PopulateCompositeGraph()
             Ratios()
         Catch ex As Exception
-
+            doBalloon(ex.Message, 3)
         End Try
     End Sub
     Private Sub DeleteRowToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteRowToolStripMenuItem2.Click
@@ -195,7 +195,7 @@ Partial Public Class DesignerCP1L
             DoPaint()
             PopulateCompositeGraph()
         Catch ex As Exception
-
+            doBalloon(ex.Message, 3)
         End Try
 
     End Sub
@@ -429,7 +429,11 @@ Partial Public Class DesignerCP1L
             Case Machine.KustodianPlus
                 Select Case mModel
                     Case MachineAndModel.KustodianIONI23, MachineAndModel.KustodianIONI24 'New Method for Kustodian Plus
-                        PatternInitialSettings.WriteXml(AppPath() & "InitialPatternSettingsKUSTNew.xml")
+                        Try
+                            PatternInitialSettings.WriteXml(AppPath() & "InitialPatternSettingsKUSTNew.xml")
+                        Catch ex As Exception
+                            doBalloon("You may not have permissions to access this Initial Patterns file. Check with your administrator.", 4)
+                        End Try
                 End Select
         End Select
 
@@ -526,6 +530,7 @@ Partial Public Class DesignerCP1L
     Private Sub LaunchIntialSettingSelectionForm(ByVal rIndex As Integer)
         ' Header clicks give a row index of -1.
         If rIndex < 0 Then Exit Sub
+        If grdInitialSettings.Rows(rIndex).IsNewRow Then Exit Sub
         ' travel and rTravel always come from rows 1 and 2, whichever row was clicked, and are
         ' passed to the selection form.
         Dim id As String = grdInitialSettings(0, rIndex).Value.ToString

@@ -21,6 +21,7 @@ Partial Public Class DesignerTC
         'if you get focus on the textbox, a click will detect the change
         'the problem is that it doesn't work if clicking right on the textbox the first time you click on it from a different window
 
+        If grdTCSettings.Rows(e.RowIndex).IsNewRow Then Exit Sub
         Dim caption As String = grdTCSettings.Item(0, e.RowIndex).Value.ToString
         Dim curValue As String = grdTCSettings.Item(3, e.RowIndex).Value.ToString
         Dim travel As Integer = grdTCSettings.Item(3, 1).Value
@@ -236,7 +237,11 @@ Partial Public Class DesignerTC
         ' settings are rebuilt.
         Application.DoEvents()
 
-        CreateInitialPatternSettings()
+        Try
+            CreateInitialPatternSettings()
+        Catch ex As Exception
+            doBalloon("You may not have permissions to access this Initial Patterns file. Check with your administrator.", 4)
+        End Try
         ' Any handled cell change marks the pattern as edited.
         mChanged = True
 

@@ -167,6 +167,7 @@ Partial Public Class OmronDriverDesignerTC
         Dim rTravel, travel As Integer
         Dim settingForm As SetIntialPattern
 
+        If grdTCSettings.Rows(e.RowIndex).IsNewRow Then Exit Sub
         settingName = grdTCSettings(0, e.RowIndex).Value.ToString
         curValue = grdTCSettings(3, e.RowIndex).Value.ToString
         travel = CInt(grdTCSettings(3, 1).Value)
@@ -323,7 +324,11 @@ Partial Public Class OmronDriverDesignerTC
         ' Every row that reaches this point rebuilds the initial settings and marks the pattern
         ' changed.
         Application.DoEvents()
-        CreateInitialPatternSettings()
+        Try
+            CreateInitialPatternSettings()
+        Catch ex As Exception
+            doBalloon("You may not have permissions to access this Initial Patterns file. Check with your administrator.", 4)
+        End Try
         mChanged = True
     End Sub
 
