@@ -90,10 +90,10 @@ Partial Public Class DesignerCP1L
                 If grdInitialSettings.Item(3, index).Value Is Nothing Or CStr(grdInitialSettings.Item(3, index).Value) = mPattern.RTravel.ToString Or mIsLoading Then
                 Else
                     ' A reverse distance needs a forward distance. Without one, the operator gets
-                    ' a balloon and the cell is cleared.
+                    ' a balloon and the cell is reset to the -1 marker.
                     If CInt(grdInitialSettings.Item(3, 1).Value) = -1 Then
                         common.doBalloon(MLString.ml_string(1485, "You need to set a pattern distance first!"), 3)
-                        grdInitialSettings.Item(3, index).Value = ""
+                        grdInitialSettings.Item(3, index).Value = -1
                     Else
                         ' The reverse distance may not exceed the forward distance. For example,
                         ' forward 40 with reverse 45 turns row 2 into 40. This clamp runs before

@@ -149,11 +149,11 @@ Partial Public Class DesignerTC
 
 
                 ' -1 in column 3 marks a setting not yet chosen. A reverse distance without a
-                ' travel distance is cleared to "" and the user is warned.
+                ' travel distance is reset to -1 and the user is warned.
                 If CInt(grdTCSettings.Item(3, 1).Value) = -1 Then
                     MessageText = MLString.ml_string(1485, "You need to set a pattern distance first!")
                     doBalloon(MessageText, 3)
-                    grdTCSettings.Item(3, e.RowIndex).Value = ""
+                    grdTCSettings.Item(3, e.RowIndex).Value = "-1"
                     Exit Sub
                 Else
                     ' The reverse distance may not exceed the travel distance in row 1. For

@@ -258,7 +258,7 @@ Partial Public Class OmronDriverDesignerTC
                 If grdTCSettings(3, e.RowIndex).Value Is Nothing Or CStr(grdTCSettings(3, e.RowIndex).Value) = mPattern.RTravel.ToString Or mIsLoading Then Exit Sub
                 If CInt(grdTCSettings(3, 1).Value) = -1 Then
                     doBalloon(ml_string(1485, "You need to set a pattern distance first!"), 3)
-                    grdTCSettings(3, e.RowIndex).Value = ""
+                    grdTCSettings(3, e.RowIndex).Value = "-1"
                     Exit Sub
                 End If
                 ' The reverse distance is clamped to the pattern distance. This write raises this
