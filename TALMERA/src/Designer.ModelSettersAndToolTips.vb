@@ -76,7 +76,7 @@ Partial Public Class Designer
                 If grdInitialSettings.Item(3, index).Value Is Nothing Or CStr(grdInitialSettings.Item(3, index).Value) = mPattern.RTravel.ToString Or mIsLoading Then Exit Select
                 If CInt(grdInitialSettings.Item(3, 1).Value) = -1 Then
                     common.doBalloon(MLString.ml_string(1485, "You need to set a pattern distance first!"), 3)
-                    grdInitialSettings.Item(3, index).Value = ""
+                    grdInitialSettings.Item(3, index).Value = "-1"
                     Exit Select
                 ElseIf CInt(grdInitialSettings.Item(3, index).Value) > CInt(grdInitialSettings.Item(3, 1).Value) Then
                     grdInitialSettings.Item(3, index).Value = grdInitialSettings.Item(3, 1).Value
@@ -140,7 +140,7 @@ Partial Public Class Designer
                 If grdInitialSettings.Item(3, index).Value Is Nothing Or CStr(grdInitialSettings.Item(3, index).Value) = mPattern.RTravel.ToString Or mIsLoading Then Exit Select
                 If CInt(grdInitialSettings.Item(3, 1).Value) = -1 Then
                     common.doBalloon(MLString.ml_string(1485, "You need to set a pattern distance first!"), 3)
-                    grdInitialSettings.Item(3, index).Value = ""
+                    grdInitialSettings.Item(3, index).Value = "-1"
                     Exit Select
                 ElseIf CInt(grdInitialSettings.Item(3, index).Value) > CInt(grdInitialSettings.Item(3, 1).Value) Then
                     grdInitialSettings.Item(3, index).Value = grdInitialSettings.Item(3, 1).Value
@@ -222,7 +222,7 @@ Partial Public Class Designer
                 If grdInitialSettings.Item(3, index).Value Is Nothing Or CStr(grdInitialSettings.Item(3, index).Value) = mPattern.RTravel.ToString Or mIsLoading Then Exit Select
                 If CInt(grdInitialSettings.Item(3, 1).Value) = -1 Then
                     common.doBalloon(MLString.ml_string(1485, "You need to set a pattern distance first!"), 3)
-                    grdInitialSettings.Item(3, index).Value = ""
+                    grdInitialSettings.Item(3, index).Value = "-1"
                     Exit Select
                 ElseIf CInt(grdInitialSettings.Item(3, index).Value) > CInt(grdInitialSettings.Item(3, 1).Value) Then
                     grdInitialSettings.Item(3, index).Value = grdInitialSettings.Item(3, 1).Value

@@ -139,11 +139,11 @@ Partial Public Class Designer
                 If grdInitialSettings.Item(3, index).Value Is Nothing Or CStr(grdInitialSettings.Item(3, index).Value) = mPattern.RTravel.ToString Or mIsLoading Then
                     Return
                 Else
-                    ' Reverse needs a forward distance first. The cell is blanked and the pattern
+                    ' Reverse needs a forward distance first. The cell is reset to -1 and the pattern
                     ' is left unchanged.
                     If CInt(grdInitialSettings.Item(3, 1).Value) = -1 Then
                         common.doBalloon(MLString.ml_string(1485, "You need to set a pattern distance first!"), 3)
-                        grdInitialSettings.Item(3, index).Value = ""
+                        grdInitialSettings.Item(3, index).Value = "-1"
                         Return
                     Else
                         ' Clamp reverse to the forward distance. Writing the cell raises
@@ -224,7 +224,7 @@ Partial Public Class Designer
                 Else
                     If CInt(grdInitialSettings.Item(3, 1).Value) = -1 Then
                         common.doBalloon(MLString.ml_string(1485, "You need to set a pattern distance first!"), 3)
-                        grdInitialSettings.Item(3, index).Value = ""
+                        grdInitialSettings.Item(3, index).Value = "-1"
                         Return
                     Else
                         If CInt(grdInitialSettings.Item(3, index).Value) > CInt(grdInitialSettings.Item(3, 1).Value) Then
@@ -296,7 +296,7 @@ Partial Public Class Designer
                 Else
                     If CInt(grdInitialSettings.Item(3, 1).Value) = -1 Then
                         common.doBalloon(MLString.ml_string(1485, "You need to set a pattern distance first!"), 3)
-                        grdInitialSettings.Item(3, index).Value = ""
+                        grdInitialSettings.Item(3, index).Value = "-1"
                         Return
                     Else
                         If CInt(grdInitialSettings.Item(3, index).Value) > CInt(grdInitialSettings.Item(3, 1).Value) Then
@@ -369,7 +369,7 @@ Partial Public Class Designer
                 Else
                     If CInt(grdInitialSettings.Item(3, 1).Value) = -1 Then
                         common.doBalloon(MLString.ml_string(1485, "You need to set a pattern distance first!"), 3)
-                        grdInitialSettings.Item(3, index).Value = ""
+                        grdInitialSettings.Item(3, index).Value = "-1"
                         Return
                     Else
                         If CInt(grdInitialSettings.Item(3, index).Value) > CInt(grdInitialSettings.Item(3, 1).Value) Then
@@ -438,7 +438,7 @@ Partial Public Class Designer
                 Else
                     If CInt(grdInitialSettings.Item(3, 1).Value) = -1 Then
                         common.doBalloon(MLString.ml_string(1485, "You need to set a pattern distance first!"), 3)
-                        grdInitialSettings.Item(3, index).Value = ""
+                        grdInitialSettings.Item(3, index).Value = "-1"
                         Return
                     Else
                         If CInt(grdInitialSettings.Item(3, index).Value) > CInt(grdInitialSettings.Item(3, 1).Value) Then

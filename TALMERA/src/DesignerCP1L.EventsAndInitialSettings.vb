@@ -661,7 +661,7 @@ Partial Public Class DesignerCP1L
                 ElseIf CInt(grdInitialSettings(3, 1).Value) = -1 Then
                     doBalloon(MLString.ml_string(1485, "You need to set a pattern distance first!"), 3)
 
-                    grdInitialSettings(3, index).Value = ""
+                    grdInitialSettings(3, index).Value = "-1"
                     Exit Sub
                 ElseIf CInt(grdInitialSettings(3, index).Value) > CInt(grdInitialSettings(3, 1).Value) Then
                     grdInitialSettings(3, index).Value = grdInitialSettings(3, 1).Value

@@ -31,17 +31,19 @@ Partial Public Class DesignerCP1L
             Case 0
                 'Default Lubrication
                 mPattern.FVPB = CInt(grdInitialSettings.Item(3, index).Value)
-                ' Stored in user settings and saved at once, so the value survives a restart.
-                My.Settings.DefaultMicroliters = CStr(grdInitialSettings.Item(3, index).Value)
-                My.Settings.Save()
+                If CInt(grdInitialSettings.Item(3, index).Value) <> -1 Then
+                    ' Stored in user settings and saved at once, so the value survives a restart.
+                    My.Settings.DefaultMicroliters = CStr(grdInitialSettings.Item(3, index).Value)
+                    My.Settings.Save()
 
-                ' Load screen combos are enabled only when lubrication and the matching distance
-                ' are both set, so rows 0, 1 and 2 each repeat this check.
-                If CInt(grdInitialSettings.Item(3, 1).Value) <> -1 Then
-                    EnableLoadScreenCombos(LoadScreenSelection.Forward)
-                End If
-                If CInt(grdInitialSettings.Item(3, 2).Value) <> -1 Then
-                    EnableLoadScreenCombos(LoadScreenSelection.Reverse)
+                    ' Load screen combos are enabled only when lubrication and the matching distance
+                    ' are both set, so rows 0, 1 and 2 each repeat this check.
+                    If CInt(grdInitialSettings.Item(3, 1).Value) <> -1 Then
+                        EnableLoadScreenCombos(LoadScreenSelection.Forward)
+                    End If
+                    If CInt(grdInitialSettings.Item(3, 2).Value) <> -1 Then
+                        EnableLoadScreenCombos(LoadScreenSelection.Reverse)
+                    End If
                 End If
 
                 ' Unlike rows 1 and 2, this refresh also runs while loading.
@@ -95,9 +97,9 @@ Partial Public Class DesignerCP1L
                     If CInt(grdInitialSettings.Item(3, 1).Value) = -1 Then
                         'Forward Pattern Distance first!
                         common.doBalloon(MLString.ml_string(1485, "You need to set a pattern distance first!"), 3)
-                        ' With no forward distance set, the entry is cleared and mPattern.RTravel
+                        ' With no forward distance set, the entry is reset to -1 and mPattern.RTravel
                         ' keeps its old value.
-                        grdInitialSettings.Item(3, index).Value = ""
+                        grdInitialSettings.Item(3, index).Value = "-1"
                         Exit Sub
                     Else
                         ' Reverse may not run past the forward distance: forward 40 with reverse

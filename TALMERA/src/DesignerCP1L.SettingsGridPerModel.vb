@@ -93,7 +93,7 @@ Partial Public Class DesignerCP1L
                     ' a balloon and the cell is reset to the -1 marker.
                     If CInt(grdInitialSettings.Item(3, 1).Value) = -1 Then
                         common.doBalloon(MLString.ml_string(1485, "You need to set a pattern distance first!"), 3)
-                        grdInitialSettings.Item(3, index).Value = -1
+                        grdInitialSettings.Item(3, index).Value = "-1"
                     Else
                         ' The reverse distance may not exceed the forward distance. For example,
                         ' forward 40 with reverse 45 turns row 2 into 40. This clamp runs before
@@ -189,7 +189,7 @@ Partial Public Class DesignerCP1L
                 Else
                     If CInt(grdInitialSettings.Item(3, 1).Value) = -1 Then
                         common.doBalloon(MLString.ml_string(1485, "You need to set a pattern distance first!"), 3)
-                        grdInitialSettings.Item(3, index).Value = ""
+                        grdInitialSettings.Item(3, index).Value = "-1"
                     Else
                         ' The reverse distance is clamped to the forward distance before the -1
                         ' test.
@@ -277,7 +277,7 @@ Partial Public Class DesignerCP1L
                 Else
                     If CInt(grdInitialSettings.Item(3, 1).Value) = -1 Then
                         common.doBalloon(MLString.ml_string(1485, "You need to set a pattern distance first!"), 3)
-                        grdInitialSettings.Item(3, index).Value = ""
+                        grdInitialSettings.Item(3, index).Value = "-1"
                     Else
                         ' The reverse distance is clamped to the forward distance before the -1
                         ' test.
@@ -364,7 +364,7 @@ Partial Public Class DesignerCP1L
                 Else
                     If CInt(grdInitialSettings.Item(3, 1).Value) = -1 Then
                         common.doBalloon(MLString.ml_string(1485, "You need to set a pattern distance first!"), 3)
-                        grdInitialSettings.Item(3, index).Value = ""
+                        grdInitialSettings.Item(3, index).Value = "-1"
                     Else
                         ' The reverse distance is clamped to the forward distance before the -1
                         ' test.
@@ -452,7 +452,7 @@ Partial Public Class DesignerCP1L
                 Else
                     If CInt(grdInitialSettings.Item(3, 1).Value) = -1 Then
                         common.doBalloon(MLString.ml_string(1485, "You need to set a pattern distance first!"), 3)
-                        grdInitialSettings.Item(3, index).Value = ""
+                        grdInitialSettings.Item(3, index).Value = "-1"
                     Else
                         ' The reverse distance is clamped to the forward distance before the -1
                         ' test.
@@ -543,7 +543,7 @@ Partial Public Class DesignerCP1L
                 Else
                     If CInt(grdInitialSettings.Item(3, 1).Value) = -1 Then
                         common.doBalloon(MLString.ml_string(1485, "You need to set a pattern distance first!"), 3)
-                        grdInitialSettings.Item(3, index).Value = ""
+                        grdInitialSettings.Item(3, index).Value = "-1"
                     Else
                         ' The reverse distance is clamped to the forward distance before the -1
                         ' test.
