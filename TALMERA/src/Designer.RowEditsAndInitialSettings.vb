@@ -113,7 +113,10 @@ Partial Public Class Designer
             End If
 
         Catch ex As Exception
-
+            SetLoadScreenCombos(LoadScreenSelection.Forward)
+            cmdFAdd.Text = "Add"
+            cmdFCancel.Enabled = False
+            common.doBalloon(MLString.ml_string(1484, "Invalid row selection"), 3)
         End Try
     End Sub
 
@@ -137,7 +140,10 @@ Partial Public Class Designer
                 drpREnd.Text = mPattern.Reverses(row).EndFootage.ToString
             End If
         Catch ex As Exception
-
+            SetLoadScreenCombos(LoadScreenSelection.Reverse)
+            cmdRAdd.Text = "Add"
+            cmdRCancel.Enabled = False
+            common.doBalloon(MLString.ml_string(1484, "Invalid row selection"), 3)
         End Try
     End Sub
 

@@ -288,7 +288,10 @@ Partial Public Class DesignerCP1L
             End If
 
         Catch ex As Exception
-
+            SetLoadScreenCombos(0)
+            cmdFAdd.Text = "Add"
+            cmdFCancel.Enabled = False
+            doBalloon(MLString.ml_string(1484, "Invalid row selection"), 3)
         End Try
 
     End Sub
@@ -317,7 +320,10 @@ Partial Public Class DesignerCP1L
             End If
 
         Catch ex As Exception
-
+            SetLoadScreenCombos(1)
+            cmdRAdd.Text = "Add"
+            cmdRCancel.Enabled = False
+            doBalloon(MLString.ml_string(1484, "Invalid row selection"), 3)
         End Try
 
     End Sub

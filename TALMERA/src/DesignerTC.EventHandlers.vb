@@ -713,7 +713,7 @@ Partial Public Class DesignerTC
             PopulateCompositeGraph()
             Ratios()
         Catch ex As Exception
-
+            doBalloon(MLString.ml_string(1484, "Invalid row selection"), 3)
         End Try
     End Sub
 

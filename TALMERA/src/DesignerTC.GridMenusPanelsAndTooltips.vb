@@ -20,7 +20,7 @@ Partial Public Class DesignerTC
             PopulateCompositeGraph()
             Ratios()
         Catch ex As Exception
-
+            common.doBalloon(MLString.ml_string(1484, "Invalid row selection"), 3)
         End Try
     End Sub
     Private Sub DeleteRowsToTheEndToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DeleteRowsToTheEndToolStripMenuItem.Click
@@ -103,7 +103,10 @@ Partial Public Class DesignerTC
                 drpFEnd.Text = mPattern.Forwards.Item(row).EndFootage.ToString
             End If
         Catch ex As Exception
-
+            SetLoadScreenCombos(0)
+            cmdFAdd.Text = "Add"
+            cmdFCancel.Enabled = False
+            common.doBalloon(MLString.ml_string(1484, "Invalid row selection"), 3)
         End Try
     End Sub
     Private Sub EditRowToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles EditRowToolStripMenuItem1.Click
@@ -125,7 +128,13 @@ Partial Public Class DesignerTC
                 drpREnd.Text = mPattern.Reverses.Item(row).EndFootage.ToString
             End If
         Catch ex As Exception
-
+            drpRStart.SelectedIndex = 0
+            drpRStop.SelectedIndex = 0
+            drpRLoads.SelectedIndex = 1
+            drpRSpeed.SelectedIndex = 0
+            cmdRAdd.Text = "Add"
+            cmdRCancel.Enabled = False
+            common.doBalloon(MLString.ml_string(1484, "Invalid row selection"), 3)
         End Try
     End Sub
 

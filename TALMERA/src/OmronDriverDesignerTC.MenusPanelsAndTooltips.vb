@@ -216,7 +216,7 @@ Partial Public Class OmronDriverDesignerTC
 
 
         Catch ex As Exception
-
+            doBalloon(ml_string(1484, "Invalid row selection"), 3)
         End Try
 
     End Sub
@@ -240,7 +240,7 @@ Partial Public Class OmronDriverDesignerTC
 
 
         Catch ex As Exception
-
+            doBalloon(ml_string(1484, "Invalid row selection"), 3)
         End Try
 
     End Sub
@@ -349,7 +349,10 @@ Partial Public Class OmronDriverDesignerTC
 
 
         Catch ex As Exception
-
+            SetLoadScreenCombos(0)
+            Me.cmdFAdd.Text = "Add"
+            Me.cmdFCancel.Enabled = False
+            doBalloon(ml_string(1484, "Invalid row selection"), 3)
         End Try
 
 
@@ -378,7 +381,13 @@ Partial Public Class OmronDriverDesignerTC
             If Me.drpRLoads.Text = "0" Then Me.drpREnd.Text = Me.mPattern.Reverses.Item(row).EndFootage.ToString
 
         Catch ex As Exception
-
+            Me.drpRStart.SelectedIndex = 0
+            Me.drpRStop.SelectedIndex = 0
+            Me.drpRLoads.SelectedIndex = 1
+            Me.drpRSpeed.SelectedIndex = 0
+            Me.cmdRAdd.Text = "Add"
+            Me.cmdRCancel.Enabled = False
+            doBalloon(ml_string(1484, "Invalid row selection"), 3)
         End Try
 
 
