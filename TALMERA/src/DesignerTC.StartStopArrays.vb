@@ -50,7 +50,7 @@ Partial Public Class DesignerTC
 		' Screen k fills slots 2k (start) and 2k+1 (stop), so the 15 screens use slots 0 to 29.
 		' ScreensUsed counts screens from the first, and only 1 to 15 stops the run early.
 		dim i As Integer = 0
-		 Array.Clear(FStartStop, 0, 29)
+		 Array.Clear(FStartStop, 0, 30)
 
 		Try
             ' Start goes into the table as it is; only the stop value is changed before it is
@@ -214,11 +214,11 @@ Partial Public Class DesignerTC
 			End If
 
         Catch ex As Exception
+            Throw
         End Try
 
         ' This is reached when ScreensUsed is 0, negative or above 15, after all 15 screens have
-        ' been written. It is also reached when reading a screen throws. In that case the catch
-        ' leaves earlier slots written and later ones as Clear left them.
+        ' been written. An error while reading a screen is passed on to the caller.
         Return 0
 
 	End Function
@@ -234,7 +234,7 @@ Partial Public Class DesignerTC
 		' This mirrors the forward method slot for slot, reading Reverses instead of Forwards and
 		' writing RStartStop. Keep both methods in step when changing either one.
 		dim i As Integer = 0
-		 Array.Clear(RStartStop, 0, 29)
+		 Array.Clear(RStartStop, 0, 30)
 		 
         Try
             RStartStop(0) = mPattern.Reverses(0).Start
@@ -390,10 +390,11 @@ Partial Public Class DesignerTC
 			End If
 
         Catch ex As Exception
+            Throw
         End Try
 
-        ' The result is 0 for a ScreensUsed outside 1 to 15, or when a reverse screen cannot be
-        ' read. Callers cannot tell these cases apart by the return value alone.
+        ' The result is 0 for a ScreensUsed outside 1 to 15. An error while reading a reverse
+        ' screen is passed on to the caller.
         Return 0
 
 	End Function
