@@ -422,7 +422,7 @@ Partial Public Class Designer
         ' The close is cancelled when CheckChanged returns False. The PLC connection is closed
         ' only when the form actually closes.
         e.Cancel = Not CheckChanged()
-        If Not e.Cancel Then mSender.PLC.Close()
+        If Not e.Cancel AndAlso mSender IsNot Nothing Then mSender.PLC.Close()
     End Sub
 
 #End Region

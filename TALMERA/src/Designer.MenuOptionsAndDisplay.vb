@@ -24,6 +24,8 @@ Partial Public Class Designer
     ' saved.
     If My.MySettings.Default.InitialDirectory = "" Then
       openFileDialog.InitialDirectory = AppPath() & "Patterns"
+    Else
+      openFileDialog.InitialDirectory = My.MySettings.Default.InitialDirectory
     End If
     openFileDialog.Filter = MLString.ml_string(874, "Pattern Files (*.txt) |*.txt|Transfer Brush Files (*.bru) |*.bru|Transfer Roller Files (*.rol) |*.rol|All Files|*.*")
     openFileDialog.DefaultExt = "*.*"

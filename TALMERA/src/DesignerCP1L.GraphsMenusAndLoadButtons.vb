@@ -601,7 +601,7 @@ Partial Public Class DesignerCP1L
         'If ins been saved, prompt the user for instructions
 
         e.Cancel = Not CheckChanged()
-        If Not e.Cancel Then 'user wants to keep instructions
+        If Not e.Cancel AndAlso mSenderCP1L IsNot Nothing Then 'user wants to keep instructions
             mSenderCP1L.PLC.Close()
 
         End If

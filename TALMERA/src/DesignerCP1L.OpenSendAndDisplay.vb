@@ -363,6 +363,8 @@ Partial Public Class DesignerCP1L
                 ' Applies only when no folder has been saved. RestoreDirectory puts the process
                 ' working folder back after the dialog closes.
                 openFileDialog1.InitialDirectory = common.AppPath() + "Patterns"
+            Else
+                openFileDialog1.InitialDirectory = My.Settings.InitialDirectory
             End If
 
             openFileDialog1.Filter = MLString.ml_string(874, "Pattern Files (*.txt) |*.txt|Transfer Brush Files (*.bru) |*.bru|Transfer Roller Files (*.rol) |*.rol|All Files|*.*")

@@ -294,8 +294,10 @@ Partial Public Class DesignerTC
 
     Private Sub Designer_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
-        mSender.PLC.Close()
-        mSender = Nothing
+        If mSender IsNot Nothing Then
+            mSender.PLC.Close()
+            mSender = Nothing
+        End If
         Thread.Sleep(250)
 
     End Sub
@@ -398,6 +400,7 @@ Partial Public Class DesignerTC
         Catch ex As Exception
             doBalloon(ml_string(1478, "Please go to Center information and RE-Apply Machine Type and Thoughtware"), 3)
             Me.Close()
+            Exit Sub
         End Try
         mMachine = Jalmeria.Machines.GetMachine(CInt(My.Settings.Item("MT")))
         mModel = CType(CInt(My.Settings.Item("MT")), MachineAndModel)
@@ -564,6 +567,8 @@ Partial Public Class DesignerTC
 
         If My.Settings.InitialDirectory = "" Then
             openDialog.InitialDirectory = AppPath() & "Patterns"
+        Else
+            openDialog.InitialDirectory = My.Settings.InitialDirectory
         End If
 
         openDialog.Filter = ml_string(874, "Pattern Files (*.txt) |*.txt|Transfer Brush Files (*.bru) |*.bru|Transfer Roller Files (*.rol) |*.rol|All Files|*.*")
@@ -595,7 +600,7 @@ Partial Public Class DesignerTC
 
             Catch ex As Exception
 
-                If mIsLoading = False Then doBalloon(ml_string(1482, "Invalid Pattern File"), 3)
+                doBalloon(ml_string(1482, "Invalid Pattern File"), 3)
                 mIsLoading = False
 
                 Exit Sub

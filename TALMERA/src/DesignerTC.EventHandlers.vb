@@ -308,7 +308,7 @@ Partial Public Class DesignerTC
         ' Closing is cancelled when CheckChanged returns False. The PLC link is closed only when
         ' the form really closes.
         e.Cancel = Not CheckChanged()
-        If Not e.Cancel Then
+        If Not e.Cancel AndAlso mSender IsNot Nothing Then
             mSender.PLC.Close()
         End If
     End Sub

@@ -463,9 +463,10 @@ Partial Public Class OmronDriverDesignerTC
 		Catch ex As Exception
 			doBalloon(MLString.ml_string(1478, "Please go to Center information and RE-Apply Machine Type and Thoughtware"), 3)
 			Me.Close()
+			Exit Sub
 		End Try
 		' mSender is created only for WalkerTC and IONTC. For any other model it stays Nothing,
-		' yet rdON_Click, rdOFF_Click and FormClosing call it.
+		' yet rdON_Click and rdOFF_Click call it.
 		mMachine = Machines.GetMachine(My.Settings.MT)
 		mModel = My.Settings.MT
 		Try
@@ -539,8 +540,10 @@ Partial Public Class OmronDriverDesignerTC
     Private Sub Designer_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Disposing the reader/writer ends communication with the machine before the form goes
         ' away.
-        mSender.Dispose()
-        mSender = Nothing
+        If mSender IsNot Nothing Then
+            mSender.Dispose()
+            mSender = Nothing
+        End If
         Thread.Sleep(250)
     End Sub
 
