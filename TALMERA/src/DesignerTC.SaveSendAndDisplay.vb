@@ -24,7 +24,7 @@ Partial Public Class DesignerTC
                     Case Else
                         fileSaver.InitialDirectory = My.Settings.InitialDirectory
                 End Select
-                fileSaver.Filter = "Pattern Files (*.txt)|*.*|All Files|*.*"
+                fileSaver.Filter = "Pattern Files (*.txt)|*.txt|All Files|*.*"
                 fileSaver.DefaultExt = "txt"
                 fileSaver.AddExtension = True
                 fileSaver.FileName = Trim(txtName.Text)
@@ -159,14 +159,14 @@ Partial Public Class DesignerTC
         If CheckChanged() Then
             EditDropBrush = True
             grdTCSettings.Enabled = True
-            mIsLoading = True
-            'clear the pattern variable to prepare for storing new data.
-            mPattern = New TALMERA.Jalmeria.Pattern(mMath)
 
             Dim name As String = Trim(SetPatternName())
 
 
             If name <> "" Then
+                mIsLoading = True
+                'clear the pattern variable to prepare for storing new data.
+                mPattern = New TALMERA.Jalmeria.Pattern(mMath)
                 txtName.Text = name
                 mPattern.Pattern = name
 
@@ -203,7 +203,7 @@ Partial Public Class DesignerTC
                     .AdvanceBufferDrop = grdTCSettings.Item(3, 16).Value
                     .DropBrushInReverse = grdTCSettings.Item(3, 16).Value
                     .VacuumOnLocation = grdTCSettings.Item(3, 17).Value
-                    .BackEndStripSpeedAdjustment = grdTCSettings.Item(3, 1).Value
+                    .BackEndStripSpeedAdjustment = grdTCSettings.Item(3, 18).Value
                 End With
                 SetGrid(FpForward, mPattern.Forwards)
                 SetGrid(FpReverse, mPattern.Reverses)
