@@ -123,8 +123,9 @@ Public Class EmailPattern
             Dim enUS As CultureInfo
             enUS = New CultureInfo("en-US")
 
-            ' zz is the signed hour offset and 00 is literal, so UTC+2 gives +0200.
-            Dim _NOW As String = DateTime.Now.ToString("ddd, dd MMM yyyy HH:mm:ss zz00", enUS)
+            ' zzz is the signed offset with a colon, which is removed, so UTC+5:30 gives +0530.
+            Dim _NOW As String = DateTime.Now.ToString("ddd, dd MMM yyyy HH:mm:ss zzz", enUS)
+            _NOW = _NOW.Remove(_NOW.LastIndexOf(":"c), 1)
             Dim TimestampVal As String = String.Format("from {0} ([127.0.0.1]) by {0} ([127.0.0.1]) with SMTPSVC;" & Chr(13) & Chr(10) & vbTab & " {1}", oServer.HeloDomain, _NOW)
             oMail.Headers.Insert(0, New HeaderItem("Received", TimestampVal))
 
