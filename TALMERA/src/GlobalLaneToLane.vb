@@ -590,7 +590,7 @@ Public Class GlobalLaneToLane
             Case "L"
                 ' ReadXml adds rows to the existing System table, so the table is cleared first to
                 ' avoid appending to old rows.
-                dsLeftToRight.Tables("System").Clear()
+                If dsLeftToRight.Tables.Contains("System") Then dsLeftToRight.Tables("System").Clear()
                 dsLeftToRight.ReadXml(Path)
                 grdLeftToRight.DataSource = dsLeftToRight.Tables("System")
                 SetGridSettings(grdLeftToRight.Sheets(0))
@@ -613,7 +613,7 @@ Public Class GlobalLaneToLane
                 btnPlus1_111.Enabled = False
                 btnPlus10_111.Enabled = False
             Case "R"
-                dsRightToLeft.Tables("System").Clear()
+                If dsRightToLeft.Tables.Contains("System") Then dsRightToLeft.Tables("System").Clear()
                 dsRightToLeft.ReadXml(Path)
                 grdRightToLeft.DataSource = dsRightToLeft.Tables("System")
                 SetGridSettings(grdRightToLeft.Sheets(0))
