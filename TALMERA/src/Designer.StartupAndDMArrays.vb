@@ -120,7 +120,7 @@ Partial Public Class Designer
         'First we need to let the array be empty before we start to put numbers into it.
         'not sure if we are ever going to clear this array as we want to have it filled for every new pattern copied.  
         'we'll clear it here for now.
-        Array.Clear(FLoads, 0, 14)
+        Array.Clear(FLoads, 0, 15)
         Try
             'Now we put in the numbers for the actual screens we have
             While screens <> ScreensUsed
@@ -152,7 +152,7 @@ Partial Public Class Designer
         'First we need to let the array be empty before we start to put numbers into it.
         'not sure if we are ever going to clear this array as we want to have it filled for every new pattern copied.  
         'we'll clear it here for now.
-        Array.Clear(RLoads, 0, 14)
+        Array.Clear(RLoads, 0, 15)
         Try
             'Now we put in the numbers for the actual screens we have
             While screens <> ScreensUsed
@@ -181,7 +181,7 @@ Partial Public Class Designer
         'First we need to let the array be empty before we start to put numbers into it.
         'not sure if we are ever going to clear this array as we want to have it filled for every new pattern copied.  
         'we'll clear it here for now.
-        Array.Clear(FSpeeds, 0, 14)
+        Array.Clear(FSpeeds, 0, 15)
 
         Try
             'Now we put in the numbers for the actual screens we have
@@ -212,7 +212,7 @@ Partial Public Class Designer
         'First we need to let the array be empty before we start to put numbers into it.
         'not sure if we are ever going to clear this array as we want to have it filled for every new pattern copied.  
         'we'll clear it here for now.
-        Array.Clear(RSpeeds, 0, 14)
+        Array.Clear(RSpeeds, 0, 15)
 
         Try
             'Now we put in the numbers for the actual screens we have
@@ -247,7 +247,7 @@ Partial Public Class Designer
         'First we need to let the array be empty before we start to put numbers into it.
         'not sure if we are ever going to clear this array as we want to have it filled for every new pattern copied.  
         'we'll clear it here for now.
-        Array.Clear(FEndFootage, 0, 14)
+        Array.Clear(FEndFootage, 0, 15)
 
 
         Try
@@ -285,7 +285,7 @@ Partial Public Class Designer
         'First we need to let the array be empty before we start to put numbers into it.
         'not sure if we are ever going to clear this array as we want to have it filled for every new pattern copied.  
         'we'll clear it here for now.
-        Array.Clear(REndFootage, 0, 14)
+        Array.Clear(REndFootage, 0, 15)
         Try
             'Now we put in the numbers for the actual screens we have
             While screens <> ScreensUsed

@@ -17,9 +17,7 @@ Partial Public Class DesignerCP1L
 #Region "Array Conversion Functions"
     Private Function ForwardLoadDMValueArray(ByVal ScreensUsed As Integer) As Integer
         Dim Current As Integer = 0
-        ' Array.Clear covers indices 0 to 13 only. Index 14 is always set by the fill loop below,
-        ' so all 15 slots end up written.
-        Array.Clear(FLoads, 0, 14)
+        Array.Clear(FLoads, 0, 15)
         Try
             ' Copies one value per step. A ScreensUsed of more than 15, or more than the step
             ' count, raises an index error that the Catch absorbs, leaving the array partly filled
@@ -42,7 +40,7 @@ Partial Public Class DesignerCP1L
 
     Private Function ReverseLoadDMValueArray(ByVal ScreensUsed As Integer) As Integer
         Dim Current As Integer = 0
-        Array.Clear(RLoads, 0, 14)
+        Array.Clear(RLoads, 0, 15)
         Try
             Do Until Current = ScreensUsed
                 RLoads(Current) = mPattern.Reverses(Current).Loads
@@ -60,7 +58,7 @@ Partial Public Class DesignerCP1L
 
     Private Function ForwardSpeedDMValueArray(ByVal ScreensUsed As Integer) As Integer
         Dim Current As Integer = 0
-        Array.Clear(FSpeeds, 0, 14)
+        Array.Clear(FSpeeds, 0, 15)
         Try
             Do Until Current = ScreensUsed
                 FSpeeds(Current) = mPattern.Forwards(Current).Speed
@@ -79,7 +77,7 @@ Partial Public Class DesignerCP1L
 
     Private Function ReverseSpeedDMValueArray(ByVal ScreensUsed As Integer) As Integer
         Dim Current As Integer = 0
-        Array.Clear(RSpeeds, 0, 14)
+        Array.Clear(RSpeeds, 0, 15)
         Try
             Do Until Current = ScreensUsed
                 RSpeeds(Current) = mPattern.Reverses(Current).Speed
@@ -97,7 +95,7 @@ Partial Public Class DesignerCP1L
 
     Private Function ForwardEndFootageDMValueArray(ByVal ScreensUsed As Integer) As Integer
         Dim Current As Integer = 0
-        Array.Clear(FEndFootage, 0, 14)
+        Array.Clear(FEndFootage, 0, 15)
         Try
             Do Until Current = ScreensUsed
                 If mMath = MathType.Inch Then
@@ -129,7 +127,7 @@ Partial Public Class DesignerCP1L
 
     Private Function ReverseEndFootageDMValueArray(ByVal ScreensUsed As Integer) As Integer
         Dim Current As Integer = 0
-        Array.Clear(REndFootage, 0, 14)
+        Array.Clear(REndFootage, 0, 15)
         Try
             Do Until Current = ScreensUsed
                 If mMath = MathType.Inch Then

@@ -22,7 +22,7 @@ Partial Public Class Graphical
         Dim cnt As Integer = 0
         Dim x As Integer
 
-        System.Array.Clear(CommonData.FStartStop, 0, 29)
+        System.Array.Clear(CommonData.FStartStop, 0, 30)
 
         Try
             CommonData.FStartStop(0) = mPattern.Forwards(0).Start - 2
@@ -265,7 +265,7 @@ Partial Public Class Graphical
         Dim cnt As Integer = 0
         Dim x As Integer
 
-        System.Array.Clear(CommonData.RStartStop, 0, 29)
+        System.Array.Clear(CommonData.RStartStop, 0, 30)
 
         'Start stop has to be this way because of the start stop memory in the 
         'equipment, they are generally not close together, so a neat array will not work
@@ -507,7 +507,7 @@ Partial Public Class Graphical
         Dim x As Integer
 
         'clear out the array before sending
-        System.Array.Clear(CommonData.RLoads, 0, 14)
+        System.Array.Clear(CommonData.RLoads, 0, 15)
 
         Try
             'These arrays may not always total to 7, it will be the same for both front
@@ -550,7 +550,7 @@ Partial Public Class Graphical
         Dim x As Integer
 
         'clear out the array before sending
-        System.Array.Clear(CommonData.FLoads, 0, 14)
+        System.Array.Clear(CommonData.FLoads, 0, 15)
 
         Try
             'These arrays may not always total to 7, it will be the same for both front
@@ -590,7 +590,7 @@ Partial Public Class Graphical
         'Lets just build the screens that the user send over
         Dim x As Integer
         'clear out the array before sending
-        System.Array.Clear(CommonData.RSpeeds, 0, 14)
+        System.Array.Clear(CommonData.RSpeeds, 0, 15)
 
         Try
             'These arrays may not always total to 7, it will be the same for both front
@@ -630,7 +630,7 @@ Partial Public Class Graphical
         Dim x As Integer
 
         'clear out the array before sending
-        System.Array.Clear(CommonData.FSpeeds, 0, 14)
+        System.Array.Clear(CommonData.FSpeeds, 0, 15)
 
         Try
             'These arrays may not always total to 7, it will be the same for both front
@@ -668,7 +668,7 @@ Partial Public Class Graphical
         Dim x As Integer
 
         'clear the array before sending
-        System.Array.Clear(CommonData.REndFootage, 0, 14)
+        System.Array.Clear(CommonData.REndFootage, 0, 15)
 
         Try
             'These arrays may not always total to 7, it will be the same for both front
@@ -713,7 +713,7 @@ Partial Public Class Graphical
         Dim x As Integer
 
         'clear the array before sending
-        System.Array.Clear(CommonData.FEndFootage, 0, 14)
+        System.Array.Clear(CommonData.FEndFootage, 0, 15)
 
         Try
             'These arrays may not always total to 7, it will be the same for both front
@@ -879,6 +879,7 @@ Partial Public Class Graphical
         Catch ex As Exception
             common.doBalloon(MLString.ml_string(1478, "Please go to Center information and RE-Apply Machine Type and Thoughtware"), 3)
             Me.Close()
+            Return
         End Try
 
         ' Math type, machine and model all come from the same MT setting.

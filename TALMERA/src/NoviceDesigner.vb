@@ -368,7 +368,7 @@ Public Class NoviceDesigner
     ''' </summary>
     Private Function ForwardLoadDMValueArray(ByVal ScreensUsed As Integer) As Integer
         Dim Index As Integer = 0
-        Array.Clear(FLoads, 0, 14)
+        Array.Clear(FLoads, 0, 15)
         Try
             Do Until Index = ScreensUsed
                 FLoads(Index) = mPattern.Forwards(Index).Loads
@@ -385,7 +385,7 @@ Public Class NoviceDesigner
 
     Private Function ReverseLoadDMValueArray(ByVal ScreensUsed As Integer) As Integer
         Dim Index As Integer = 0
-        Array.Clear(RLoads, 0, 14)
+        Array.Clear(RLoads, 0, 15)
         Try
             Do Until Index = ScreensUsed
                 RLoads(Index) = mPattern.Reverses(Index).Loads
@@ -405,7 +405,7 @@ Public Class NoviceDesigner
     ''' </summary>
     Private Function ForwardSpeedDMValueArray(ByVal ScreensUsed As Integer) As Integer
         Dim Index As Integer = 0
-        Array.Clear(FSpeeds, 0, 14)
+        Array.Clear(FSpeeds, 0, 15)
         Try
             Do Until Index = ScreensUsed
                 FSpeeds(Index) = mPattern.Forwards(Index).Speed
@@ -422,7 +422,7 @@ Public Class NoviceDesigner
 
     Private Function ReverseSpeedDMValueArray(ByVal ScreensUsed As Integer) As Integer
         Dim Index As Integer = 0
-        Array.Clear(RSpeeds, 0, 14)
+        Array.Clear(RSpeeds, 0, 15)
         Try
             Do Until Index = ScreensUsed
                 RSpeeds(Index) = mPattern.Reverses(Index).Speed
@@ -444,7 +444,7 @@ Public Class NoviceDesigner
     ''' </summary>
     Private Function ForwardEndFootageDMValueArray(ByVal ScreensUsed As Integer) As Integer
         Dim ScreenCounter As Integer = 0
-        Array.Clear(FEndFootage, 0, 14)
+        Array.Clear(FEndFootage, 0, 15)
         Try
             Do Until ScreenCounter = ScreensUsed
                 If mMath = MathType.Old_Math Then
@@ -473,7 +473,7 @@ Public Class NoviceDesigner
     ''' </summary>
     Private Function ReverseEndFootageDMValueArray(ByVal ScreensUsed As Integer) As Integer
         Dim ScreenCounter As Integer = 0
-        Array.Clear(REndFootage, 0, 14)
+        Array.Clear(REndFootage, 0, 15)
         Try
             Do Until ScreenCounter = ScreensUsed
                 If mMath = MathType.Old_Math Then
