@@ -23,7 +23,7 @@ Partial Public Class Graphical
 
     Private Sub cboPreLoadedFolder_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboPreLoadedFolder.SelectedIndexChanged
         ' An empty Text skips the event raised while the selection is cleared.
-        If cboPreLoadedFolder.Text <> "" Then
+        If cboPreLoadedFolder.Text <> "" AndAlso CheckChanged() Then
             OpenPatternFromDropDown(Patterns(cboPreLoadedFolder.SelectedIndex))
             Threading.Thread.Sleep(100)
         End If
@@ -134,8 +134,8 @@ Partial Public Class Graphical
                 mPattern(9) = AreaPoints(1).Y
                 mPattern(10) = BuffPoints(1).Y
                 mPattern.SaveAs(fd.FileName, CurrentMachine)
-                ' mPath is not updated here, so a later plain Save still writes to the earlier
-                ' path.
+                ' mPath is updated here too, so a later plain Save writes to this path.
+                mPath = fd.FileName
                 mPatternPath = fd.FileName
                 ListPatterns("PreLoaded", "bru")
                 doBalloon(ml_string(1476, "Pattern Saved"), 3)
@@ -314,36 +314,40 @@ Partial Public Class Graphical
         ' 39 boards, each 5 px tall on a 6 px pitch from y = 5. Board i starts at 5 + (i - 1) * 6.
         Do While i <= 39
             bounds = New Rectangle(20, 5 + (i - 1) * 6, 700, 5)
-            g.DrawRectangle(New Pen(Color.Black), bounds)
-            g.FillRectangle(New SolidBrush(Color.Tan), bounds)
+            g.DrawRectangle(Pens.Black, bounds)
+            g.FillRectangle(Brushes.Tan, bounds)
             i = i + 1
         Loop
         i = 1
         Do While i <= 39
             bounds = New Rectangle(20, 5 + (i - 1) * 6, mLength * 11.66, 5)
-            g.FillRectangle(New SolidBrush(Color.LightBlue), bounds)
+            g.FillRectangle(Brushes.LightBlue, bounds)
             i = i + 1
         Loop
-        g.DrawLine(New Pen(Brushes.BlueViolet, 4), CInt(mLength * 11.66) + 20, 5, CInt(mLength * 11.66) + 20, 238)
+        Using p As New Pen(Brushes.BlueViolet, 4)
+            g.DrawLine(p, CInt(mLength * 11.66) + 20, 5, CInt(mLength * 11.66) + 20, 238)
+        End Using
         i = 2
         ' Boards 1 and 39 are left out, so the inner-limit area spans y 11 to 232. The hit test
         ' and the limit line use the same range.
         Do While i <= 38
             bounds = New Rectangle(20, 5 + (i - 1) * 6, mTwoToTwo * 11.66, 5)
-            g.FillRectangle(New SolidBrush(Color.Salmon), bounds)
+            g.FillRectangle(Brushes.Salmon, bounds)
             i = i + 1
         Loop
-        g.DrawLine(New Pen(Brushes.BlueViolet, 4), CInt(mTwoToTwo * 11.66) + 20, 11, CInt(mTwoToTwo * 11.66) + 20, 232)
+        Using p As New Pen(Brushes.BlueViolet, 4)
+            g.DrawLine(p, CInt(mTwoToTwo * 11.66) + 20, 11, CInt(mTwoToTwo * 11.66) + 20, 232)
+        End Using
         g.DrawPolygon(Pens.Yellow, points)
         g.FillPolygon(Brushes.Crimson, points)
         For i = 1 To 39
             bounds = New Rectangle(20, 5 + (i - 1) * 6, 700, 5)
-            g.DrawRectangle(New Pen(Color.Black), bounds)
+            g.DrawRectangle(Pens.Black, bounds)
         Next
         ' Solid bar at x 16 to 19, just left of where the lane starts at x = 20.
         point = New Rectangle(16, 4, 3, 234)
-        g.DrawRectangle(New Pen(Color.Black), point)
-        g.FillRectangle(New SolidBrush(Color.Black), point)
+        g.DrawRectangle(Pens.Black, point)
+        g.FillRectangle(Brushes.Black, point)
         ' Distance markers at about 5, 15, 25, 35, 45 and 55 ft, e.g. (195 - 20) / 11.66 = 15.0.
         g.DrawLine(Pens.Black, 78, 5, 78, 238)
         g.DrawLine(Pens.Black, 195, 5, 195, 238)
