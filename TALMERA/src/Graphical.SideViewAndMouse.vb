@@ -90,24 +90,28 @@ Partial Public Class Graphical
         g.FillRectangle(Brushes.Green, New RectangleF(AreaPoints(1).X - 3, AreaPoints(1).Y - 3, 7, 7))
         g.FillRectangle(Brushes.Green, New RectangleF(BuffPoints(1).X - 3, BuffPoints(1).Y - 3, 7, 7))
         g.FillRectangle(Brushes.Black, New Rectangle(16, 170, 5, 11))
-        g.DrawLine(New Pen(Color.Black, 2), 19, 10, 19, 170)
-        g.DrawLine(New Pen(Color.Black, 2), 14, 170, 19, 170)
-        g.DrawLine(New Pen(Color.Black, 2), 14, 150, 19, 150)
-        g.DrawLine(New Pen(Color.Black, 2), 14, 130, 19, 130)
-        g.DrawLine(New Pen(Color.Black, 2), 14, 110, 19, 110)
-        g.DrawLine(New Pen(Color.Black, 2), 14, 90, 19, 90)
-        g.DrawLine(New Pen(Color.Black, 2), 14, 70, 19, 70)
-        g.DrawLine(New Pen(Color.Black, 2), 14, 50, 19, 50)
-        g.DrawLine(New Pen(Color.Black, 2), 14, 30, 19, 30)
-        g.DrawLine(New Pen(Color.Black, 2), 14, 10, 19, 10)
+        Using p As New Pen(Color.Black, 2)
+            g.DrawLine(p, 19, 10, 19, 170)
+            g.DrawLine(p, 14, 170, 19, 170)
+            g.DrawLine(p, 14, 150, 19, 150)
+            g.DrawLine(p, 14, 130, 19, 130)
+            g.DrawLine(p, 14, 110, 19, 110)
+            g.DrawLine(p, 14, 90, 19, 90)
+            g.DrawLine(p, 14, 70, 19, 70)
+            g.DrawLine(p, 14, 50, 19, 50)
+            g.DrawLine(p, 14, 30, 19, 30)
+            g.DrawLine(p, 14, 10, 19, 10)
+        End Using
         g.DrawLine(Pens.Black, 20, 170, 720, 170)
         g.DrawLine(Pens.Black, 20, 176, 715, 176)
         g.DrawLine(Pens.Black, 20, 176, 20, 182)
         ' Two pixels make one unit of height, so a marker top of 110 is shown as (170 - 110) / 2 =
         ' 30.
-        g.DrawString(Math.Round((170 - mTwoVolume.Top) / 2, 0).ToString, New Font("Arial", 8, FontStyle.Bold), Brushes.Blue, mTwoVolume.X - 3, mTwoVolume.Y - 12)
-        g.DrawString(Math.Round((172 - AreaPoints(1).Y) / 2, 0).ToString, New Font("Arial", 8, FontStyle.Bold), Brushes.Blue, AreaPoints(1).X - 5, AreaPoints(1).Y - 15)
-        g.DrawString(Math.Round((172 - BuffPoints(1).Y) / 2, 0).ToString, New Font("Arial", 8, FontStyle.Bold), Brushes.Blue, BuffPoints(1).X - 5, BuffPoints(1).Y - 15)
+        Using f As New Font("Arial", 8, FontStyle.Bold)
+            g.DrawString(Math.Round((170 - mTwoVolume.Top) / 2, 0).ToString, f, Brushes.Blue, mTwoVolume.X - 3, mTwoVolume.Y - 12)
+            g.DrawString(Math.Round((172 - AreaPoints(1).Y) / 2, 0).ToString, f, Brushes.Blue, AreaPoints(1).X - 5, AreaPoints(1).Y - 15)
+            g.DrawString(Math.Round((172 - BuffPoints(1).Y) / 2, 0).ToString, f, Brushes.Blue, BuffPoints(1).X - 5, BuffPoints(1).Y - 15)
+        End Using
 
         ' The marker is filled again last because the earlier fill is covered by r1 and r2.
         g.FillRectangle(Brushes.Green, mTwoVolume)
@@ -158,7 +162,7 @@ Partial Public Class Graphical
             If mTwoVolume.Y > AreaPoints(1).Y Then AreaPoints(1).Y = mTwoVolume.Y + 3
             If AreaPoints(1).Y > BuffPoints(0).Y Then
                 BuffPoints(0).Y = AreaPoints(1).Y
-                AreaPoints(1).Y = AreaPoints(0).Y
+                BuffPoints(0).X = AreaPoints(1).X
             End If
             ' BuffPoints(1) and BuffPoints(2) may never sit above BuffPoints(0).
             If BuffPoints(0).Y > BuffPoints(1).Y Then
