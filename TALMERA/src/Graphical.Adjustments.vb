@@ -193,7 +193,8 @@ Partial Public Class Graphical
         If mStack.Count <> 0 Then
             ' The stack stores Object, so the code is converted back to Integer before it is
             ' matched.
-            Select Case CInt(mStack.Pop)
+            Dim iCode As Integer = CInt(mStack.Pop)
+            Select Case iCode
                 Case 0
                     PB_MouseDown("Do", New System.Windows.Forms.MouseEventArgs(System.Windows.Forms.MouseButtons.Left, 1, CInt(mLength * 11.66) + 20, 75, 0))
                     PB_MouseMove("Do", New System.Windows.Forms.MouseEventArgs(System.Windows.Forms.MouseButtons.Left, 1, CInt((mLength + 1) * 11.66) + 20, 75, 0))
@@ -243,8 +244,8 @@ Partial Public Class Graphical
                     ' cmdDo_Click raised the count after its move, so an odd count here means the
                     ' last application took the points 0 and 1 branch.
                     If mClickCount(5) Mod 2 = 1 Then
-                        PointHigh = Decimal.Truncate(((points(0).Y - 5) / 6) + 1)
-                        PointLow = Decimal.Truncate(((points(1).Y - 5) / 6) - 1)
+                        PointHigh = Decimal.Truncate(((points(0).Y - 5) / 6) - 1)
+                        PointLow = Decimal.Truncate(((points(1).Y - 5) / 6) + 1)
 
                         PB_MouseDown("Do", New System.Windows.Forms.MouseEventArgs(System.Windows.Forms.MouseButtons.Left, 1, points(0).X, points(0).Y, 0))
                         PB_MouseMove("Do", New System.Windows.Forms.MouseEventArgs(System.Windows.Forms.MouseButtons.Left, 1, points(0).X, 5 + (PointHigh * 6), 0))
@@ -305,7 +306,7 @@ Partial Public Class Graphical
 
             End Select
 
-            mClickCount(drpAdjustments.SelectedIndex) -= 1
+            mClickCount(iCode) -= 1
 
             ' The button is disabled only once the stack is empty, so it stays enabled while
             ' earlier steps can still be undone.
