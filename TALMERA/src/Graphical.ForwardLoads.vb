@@ -370,12 +370,13 @@ Partial Public Class Graphical
             Return Message
 
         Catch ex As Exception
-            ' Only an out-of-range index with exactly this message text becomes the slope warning.
-            ' Any other exception returns "" below, with the step arrays only partly written.
-            If ex.Message = MLString.ml_string(944, "Index was outside the bounds of the array.") Then
+            ' An out-of-range index becomes the slope warning.
+            ' Any other exception returns its own message as the warning.
+            If TypeOf ex Is IndexOutOfRangeException Then
                 Message = MLString.ml_string(945, "Too much side-to-side slope. Please reduce.")
                 Return Message
             End If
+            Message = ex.Message
 
         End Try
 
