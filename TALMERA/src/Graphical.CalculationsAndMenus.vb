@@ -167,9 +167,6 @@ Partial Public Class Graphical
             'If same numbers were present in left and right we have to make sure both have the same # of loads
 
             If ScreenCount <> MaxScreenCount Then           'Make sure both left and right arrays are in shape
-                Dim Mover As Boolean = False
-                Dim Mover2 As Boolean = False
-
                 If ScreenCount > MaxScreenCount Then MaxScreenCount = ScreenCount
                 ' The For limit is evaluated once, so raising MaxScreenCount inside the loop does
                 ' not extend it. Screens added by a split are only re-checked if they fall below
@@ -190,13 +187,10 @@ Partial Public Class Graphical
                             LeftLoadScreenBoard(NumLoad + 1) = LeftLoadScreenBoard(NumLoad)
                             LeftLoadsPerBoard(NumLoad + 1) = LeftLoadsPerBoard(NumLoad) - RightLoadsPerBoard(NumLoad)
                             LeftLoadsPerBoard(NumLoad) = RightLoadsPerBoard(NumLoad)
-                            ' MaxScreenCount grows only once both sides have split since the last
-                            ' growth. The other side's flag is then cleared.
-                            If (Mover2 And Mover) Then
+                            ' MaxScreenCount grows when the shift carries a screen past it.
+                            If LeftLoadsPerBoard(MaxScreenCount + 1) <> 0 Then
                                 MaxScreenCount += 1
-                                Mover2 = False
                             End If
-                            Mover = True
                         End If
 
                         If RightLoadsPerBoard(NumLoad) > LeftLoadsPerBoard(NumLoad) Then  'Left needs move
@@ -208,11 +202,9 @@ Partial Public Class Graphical
                             RightLoadScreenBoard(NumLoad + 1) = RightLoadScreenBoard(NumLoad)
                             RightLoadsPerBoard(NumLoad + 1) = RightLoadsPerBoard(NumLoad) - LeftLoadsPerBoard(NumLoad)
                             RightLoadsPerBoard(NumLoad) = LeftLoadsPerBoard(NumLoad)
-                            If (Mover And Mover2) Then
+                            If RightLoadsPerBoard(MaxScreenCount + 1) <> 0 Then
                                 MaxScreenCount += 1
-                                Mover = False
                             End If
-                            Mover2 = True
                         End If
                     Loop
                 Next
@@ -390,13 +382,13 @@ Partial Public Class Graphical
             Distance(MaxScreenCount + 1) = 0
 
         Catch ex As Exception
-            ' Only an exception whose message equals this localized text becomes the slope
-            ' warning. Any other exception is swallowed, and the message gathered so far is
-            ' returned.
-            If ex.Message = ml_string(944, "Index was outside the bounds of the array.") Then
+            ' An index error becomes the slope warning. Any other exception returns its own
+            ' message.
+            If TypeOf ex Is IndexOutOfRangeException OrElse ex.Message = ml_string(944, "Index was outside the bounds of the array.") Then
                 msg = ml_string(945, "Too much side-to-side slope. Please reduce.")
                 Return msg
             End If
+            msg = ex.Message
         End Try
         Return msg
     End Function

@@ -159,9 +159,6 @@ Partial Public Class Graphical
             ' shifts write up to MaxScreenCount + 1, so a large imbalance can run past the arrays
             ' and land in the slope warning.
             If ScreenCount <> MaxScreenCount Then
-                Dim splitdone, combodone As Boolean
-                splitdone = False
-                combodone = False
                 If ScreenCount > MaxScreenCount Then
                     MaxScreenCount = ScreenCount
                 End If
@@ -176,13 +173,10 @@ Partial Public Class Graphical
                             LeftLoadScreenBoard(i + 1) = LeftLoadScreenBoard(i)
                             LeftLoadsPerBoard(i + 1) = LeftLoadsPerBoard(i) - RightLoadsPerBoard(i)
                             LeftLoadsPerBoard(i) = RightLoadsPerBoard(i)
-                            ' MaxScreenCount grows only when a side splits while both flags are
-                            ' already set.
-                            If combodone And splitdone Then
+                            ' MaxScreenCount grows when the shift carries a step past it.
+                            If LeftLoadsPerBoard(MaxScreenCount + 1) <> 0 Then
                                 MaxScreenCount += 1
-                                combodone = False
                             End If
-                            splitdone = True
                         End If
                         If RightLoadsPerBoard(i) > LeftLoadsPerBoard(i) Then
                             For j = MaxScreenCount + 1 To i + 2 Step -1
@@ -192,11 +186,9 @@ Partial Public Class Graphical
                             RightLoadScreenBoard(i + 1) = RightLoadScreenBoard(i)
                             RightLoadsPerBoard(i + 1) = RightLoadsPerBoard(i) - LeftLoadsPerBoard(i)
                             RightLoadsPerBoard(i) = LeftLoadsPerBoard(i)
-                            If splitdone And combodone Then
+                            If RightLoadsPerBoard(MaxScreenCount + 1) <> 0 Then
                                 MaxScreenCount += 1
-                                splitdone = False
                             End If
-                            combodone = True
                         End If
                     Loop
                 Next
