@@ -41,7 +41,7 @@ Partial Public Class GraphsC
     Dim Boards As Integer = 18
 
     For x As Integer = 0 To 39
-      For y As Integer = 0 To Travel Step 1
+      For y As Integer = 0 To Travel - 1 Step 1
         ' Tapers each board linearly to 0 at y = Travel - 1 and scales by 339 / 18. Example:
         ' Combined 300, Travel 40, y 19 gives (300 - 150) / 18.83 = 7.96.
         Lane3D.ChartGroups.Group0.ChartData.SetGrid(x, y) = (Combined(x) - ((y + 1) / Travel * Combined(x))) / CSng(339 / Boards)
@@ -264,6 +264,7 @@ Private Sub lblColors_Click(sender As Object, e As EventArgs) Handles lblRTO.Dou
     Dim g As New Wait
     g.CustomText = ml_string(960, "Generating Report...")
     g.ShowDialog()
+    g.Dispose()
   End Sub
   Private Sub Custom3DV2()
 
@@ -434,9 +435,9 @@ Private Sub lblColors_Click(sender As Object, e As EventArgs) Handles lblRTO.Dou
       If load > 0 Then
         For Y As Integer = oldendingfootage To newendingfootage Step -1
           For X As Integer = startingboard To endingboard
-            ' The existing value counts twice plus 339 / speed. Example: 10 at speed 20 becomes 10
-            ' + 10 + 16.95 = 36.95.
-            Units(X, Y) = Units(X, Y) + (Units(X, Y) + 339 / speed)
+            ' The existing value gains 339 / speed. Example: 10 at speed 20 becomes 10
+            ' + 16.95 = 26.95.
+            Units(X, Y) = Units(X, Y) + 339 / speed
             Lane3D.ChartGroups.Group0.ChartData.SetGrid.SetValue(X, Y, Units(X, Y))
           Next
         Next
@@ -448,7 +449,7 @@ Private Sub lblColors_Click(sender As Object, e As EventArgs) Handles lblRTO.Dou
         If newendingfootage = 0 Then
           For Y As Integer = oldendingfootage To newendingfootage Step -1
             For X As Integer = startingboard To endingboard
-              Units(X, Y) = Units(X, Y) + (Units(X, Y) + 339 / speed)
+              Units(X, Y) = Units(X, Y) + 339 / speed
               Lane3D.ChartGroups.Group0.ChartData.SetGrid.SetValue(X, Y, Units(X, Y))
             Next
           Next

@@ -458,7 +458,7 @@ Partial Public Class GraphsCMicsPerLoad
                 ' foot below this one.
                 For d = PrevEndArmFootage To EndArmFootage Step -1
                     For t = StartReverse To StopReverse
-                        Units(t, d) = Units(t, d) + (Units(t, d) + (339 / ReverseSpeed))
+                        Units(t, d) = Units(t, d) + (339 / ReverseSpeed)
                         Lane3D.ChartGroups.[Group0].ChartData.SetGrid.SetValue(t, d, Units(t, d))
                     Next
                 Next
@@ -466,7 +466,7 @@ Partial Public Class GraphsCMicsPerLoad
             ElseIf EndArmFootage = 0 Then
                 For d = PrevEndArmFootage To EndArmFootage Step -1
                     For t = StartReverse To StopReverse
-                        Units(t, d) = Units(t, d) + (Units(t, d) + (339 / ReverseSpeed))
+                        Units(t, d) = Units(t, d) + (339 / ReverseSpeed)
                         Lane3D.ChartGroups.[Group0].ChartData.SetGrid.SetValue(t, d, Units(t, d))
                     Next
                 Next
