@@ -388,12 +388,14 @@ Partial Public Class GraphsCMicsPerLoad
         ' Each capture is written to a fixed name under AppPath and read back below, so every
         ' report run overwrites the previous files.
         fpbitmap.Save(common.AppPath & "lane.jpg")
+        fpbitmap.Dispose()
 
         Threading.Thread.Sleep(100)
 
         'Get Foward Data
         fpbitmap = Hardcopy.CreateBitmap(fpData)
         fpbitmap.Save(common.AppPath & "forward.bmp")
+        fpbitmap.Dispose()
 
         Threading.Thread.Sleep(100)
 
@@ -403,6 +405,7 @@ Partial Public Class GraphsCMicsPerLoad
         fpbitmap = Hardcopy.CreateBitmap(fpData)
 
         fpbitmap.Save(common.AppPath & "reverse.bmp")
+        fpbitmap.Dispose()
 
         Application.DoEvents()
 
@@ -422,6 +425,7 @@ Partial Public Class GraphsCMicsPerLoad
         'Get Chart 
         fpbitmap = Hardcopy.CreateBitmap(Chart)
         fpbitmap.Save(common.AppPath & "comp.jpg")
+        fpbitmap.Dispose()
 
         Threading.Thread.Sleep(100)
 
@@ -429,6 +433,7 @@ Partial Public Class GraphsCMicsPerLoad
         'Get Arrow Zone
         fpbitmap = Hardcopy.CreateBitmap(grdArrowZone)
         fpbitmap.Save(common.AppPath & "arrowzone.jpg")
+        fpbitmap.Dispose()
 
         Threading.Thread.Sleep(100)
 
@@ -437,6 +442,7 @@ Partial Public Class GraphsCMicsPerLoad
 
         fpbitmap = Hardcopy.CreateBitmap(grdTrackZone)
         fpbitmap.Save(common.AppPath & "trackzone.jpg")
+        fpbitmap.Dispose()
 
         Dim drLane As DataRow
         Dim moImage As IO.FileStream
@@ -559,6 +565,7 @@ Partial Public Class GraphsCMicsPerLoad
         'Get Foward Data
         fpbitmap = Hardcopy.CreateBitmap(fpData)
         fpbitmap.Save(common.AppPath & "forward.jpg")
+        fpbitmap.Dispose()
 
         Threading.Thread.Sleep(250)
 
@@ -568,6 +575,7 @@ Partial Public Class GraphsCMicsPerLoad
         fpbitmap = Hardcopy.CreateBitmap(fpData)
 
         fpbitmap.Save(common.AppPath & "reverse.jpg")
+        fpbitmap.Dispose()
         Threading.Thread.Sleep(250)
         Application.DoEvents()
 
@@ -577,6 +585,7 @@ Partial Public Class GraphsCMicsPerLoad
         Threading.Thread.Sleep(250)
         fpbitmap = Hardcopy.CreateBitmap(Lane3D)
         fpbitmap.Save(common.AppPath & "lane.jpg")
+        fpbitmap.Dispose()
 
         Threading.Thread.Sleep(250)
 
@@ -612,7 +621,7 @@ Partial Public Class GraphsCMicsPerLoad
 
         Dim drLane As DataRow
 
-        If C1DockingTab.SelectedIndex = 1 Then
+        If C1DockingTab.SelectedIndex = 2 Then
             C1DockingTab.SelectedIndex = 0
         End If
 
@@ -699,11 +708,11 @@ Partial Public Class GraphsCMicsPerLoad
 
         'make a feet color grid
         For i As Integer = 0 To 39
-            For j As Integer = 0 To travel
+            For j As Integer = 0 To travel - 1
                 ' Each board's total tapers linearly to zero at Travel and is scaled down by
                 ' 339/18 (about 18.83). For example, total 100 with travel 40 gives 97.5 / 18.83 ≈
-                ' 5.18 at j = 0 and 0 at j = 39. At j = travel the value goes negative. Travel
-                ' must be above zero and no more than 59 to fit the 40 x 60 grid.
+                ' 5.18 at j = 0 and 0 at j = 39, the last row as the loop ends at travel - 1. Travel
+                ' must be above zero and no more than 60 to fit the 40 x 60 grid.
                 Lane3D.ChartGroups.Group0.ChartData.SetGrid(i, j) = (total(i) - (j + 1) / travel * total(i)) / CSng(339 / total_feet)
             Next
         Next
