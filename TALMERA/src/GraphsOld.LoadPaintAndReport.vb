@@ -359,14 +359,17 @@ Partial Public Class GraphsOld
         ' Images go to fixed names under AppPath and are overwritten on every report. They are
         ' then read back as bytes for the Pic table.
         b.Save(common.AppPath & "lane.jpg")
+        b.Dispose()
         System.Threading.Thread.Sleep(100)
         b = Hardcopy.CreateBitmap(Me.fpData)
         b.Save(common.AppPath & "forward.jpg")
+        b.Dispose()
         System.Threading.Thread.Sleep(100)
         Me.fpData.ActiveSheetIndex = 1
         Application.DoEvents()
         b = Hardcopy.CreateBitmap(Me.fpData)
         b.Save(common.AppPath & "reverse.jpg")
+        b.Dispose()
         Application.DoEvents()
         Me.TabControl1.SelectedIndex = 1
         Me.Chart.BringToFront()
@@ -381,14 +384,17 @@ Partial Public Class GraphsOld
         Me.Chart.SendToBack()
         b = Hardcopy.CreateBitmap(Me.Chart)
         b.Save(common.AppPath & "comp.jpg")
+        b.Dispose()
         System.Threading.Thread.Sleep(100)
 
         b = Hardcopy.CreateBitmap(Me.grdArrowZone)
         b.Save(common.AppPath & "arrowzone.jpg")
+        b.Dispose()
         System.Threading.Thread.Sleep(100)
         Application.DoEvents()
         b = Hardcopy.CreateBitmap(Me.grdTrackZone)
         b.Save(common.AppPath & "trackzone.jpg")
+        b.Dispose()
 
         Dim FS1 As New System.IO.FileStream(common.AppPath & "lane.jpg", System.IO.FileMode.Open, System.IO.FileAccess.Read)
         Dim bLane() As Byte
@@ -437,8 +443,8 @@ Partial Public Class GraphsOld
         R("ArrowZone") = bArrowZone
         R("TrackZone") = bTrackZone
 
-        ' The report takes its notes from the pattern, not from txtNotes.
-        R("Notes") = mPattern.Notes
+        ' The report takes its notes from txtNotes.
+        R("Notes") = Me.txtNotes.Text
 
         R("Conditioner") = "Conditioner: " & Me.cboConditioner.Text
         R("TransferType") = "TransferType: " & Me.cboTransferType.Text
