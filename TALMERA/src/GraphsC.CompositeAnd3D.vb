@@ -264,7 +264,6 @@ Private Sub lblColors_Click(sender As Object, e As EventArgs) Handles lblRTO.Dou
     Dim g As New Wait
     g.CustomText = ml_string(960, "Generating Report...")
     g.ShowDialog()
-    g.Dispose()
   End Sub
   Private Sub Custom3DV2()
 

@@ -396,17 +396,23 @@ Partial Public Class GraphsC
         ' control is captured. Without them, the image can show the previous state.
         Application.DoEvents()
         Thread.Sleep(250)
-        Hardcopy.CreateBitmap(FpLane).Save(IO.Path.GetFullPath(AppPath & "lane.jpg"))
+        Using b As Bitmap = Hardcopy.CreateBitmap(FpLane)
+            b.Save(IO.Path.GetFullPath(AppPath & "lane.jpg"))
+        End Using
         Thread.Sleep(100)
 
 
-        Hardcopy.CreateBitmap(fpData).Save(IO.Path.GetFullPath(AppPath & "forward.bmp"))
+        Using b As Bitmap = Hardcopy.CreateBitmap(fpData)
+            b.Save(IO.Path.GetFullPath(AppPath & "forward.bmp"))
+        End Using
         Thread.Sleep(100)
         ' The grid is captured once per sheet, with sheet 0 for forward and sheet 1 for reverse,
         ' so the sheet is switched between the two saves.
         fpData.ActiveSheetIndex = 1
         Application.DoEvents()
-        Hardcopy.CreateBitmap(fpData).Save(IO.Path.GetFullPath(AppPath & "reverse.bmp"))
+        Using b As Bitmap = Hardcopy.CreateBitmap(fpData)
+            b.Save(IO.Path.GetFullPath(AppPath & "reverse.bmp"))
+        End Using
         Application.DoEvents()
         C1DockingTab.SelectedIndex = 1
         ' The chart is brought to the front on tab 1 and the message loop is pumped 50 times so
@@ -418,13 +424,19 @@ Partial Public Class GraphsC
         Next i
         Chart.SendToBack()
 
-        Hardcopy.CreateBitmap(Chart).Save(IO.Path.GetFullPath(AppPath & "comp.jpg"))
+        Using b As Bitmap = Hardcopy.CreateBitmap(Chart)
+            b.Save(IO.Path.GetFullPath(AppPath & "comp.jpg"))
+        End Using
         Thread.Sleep(100)
-        Hardcopy.CreateBitmap(grdArrowZone).Save(IO.Path.GetFullPath(AppPath & "arrowzone.jpg"))
+        Using b As Bitmap = Hardcopy.CreateBitmap(grdArrowZone)
+            b.Save(IO.Path.GetFullPath(AppPath & "arrowzone.jpg"))
+        End Using
         Thread.Sleep(100)
         Application.DoEvents()
 
-        Hardcopy.CreateBitmap(grdTrackZone).Save(IO.Path.GetFullPath(AppPath & "trackzone.jpg"))
+        Using b As Bitmap = Hardcopy.CreateBitmap(grdTrackZone)
+            b.Save(IO.Path.GetFullPath(AppPath & "trackzone.jpg"))
+        End Using
 
         fTmp = New IO.FileStream(AppPath & "lane.jpg", IO.FileMode.Open, IO.FileAccess.Read)
         ReDim fileByteArray(fTmp.Length - 3)
@@ -532,6 +544,8 @@ Partial Public Class GraphsC
         f = New C1ReportPreview(rpt, lblForward.BackColor, lblReverse.BackColor, lblCombined.BackColor, lblBuff.BackColor, "Standard")
 
         f.ShowDialog()
+        f.Dispose()
+        rpt.Dispose()
     End Sub
 
     Private Sub DoReport3D()
@@ -548,18 +562,24 @@ Partial Public Class GraphsC
         rpt = New StandardReport
         Application.DoEvents()
         Thread.Sleep(250)
-        Hardcopy.CreateBitmap(fpData).Save(IO.Path.GetFullPath(AppPath & "forward.jpg"))
+        Using b As Bitmap = Hardcopy.CreateBitmap(fpData)
+            b.Save(IO.Path.GetFullPath(AppPath & "forward.jpg"))
+        End Using
         Thread.Sleep(250)
         fpData.ActiveSheetIndex = 1
         Application.DoEvents()
-        Hardcopy.CreateBitmap(fpData).Save(IO.Path.GetFullPath(AppPath & "reverse.jpg"))
+        Using b As Bitmap = Hardcopy.CreateBitmap(fpData)
+            b.Save(IO.Path.GetFullPath(AppPath & "reverse.jpg"))
+        End Using
         Thread.Sleep(250)
         Application.DoEvents()
         ' Tab 2 holds the 3D chart and must be shown before Lane3D is captured.
         C1DockingTab.SelectedIndex = 2
         Application.DoEvents()
         Thread.Sleep(250)
-        Hardcopy.CreateBitmap(Lane3D).Save(IO.Path.GetFullPath(AppPath & "lane.jpg"))
+        Using b As Bitmap = Hardcopy.CreateBitmap(Lane3D)
+            b.Save(IO.Path.GetFullPath(AppPath & "lane.jpg"))
+        End Using
         Thread.Sleep(250)
 
         fTmp = New IO.FileStream(AppPath & "lane.jpg", IO.FileMode.Open, IO.FileAccess.Read)
@@ -577,9 +597,7 @@ Partial Public Class GraphsC
         Dim fileByteArray3(fTmp.Length - 1) As Byte
         fTmp.Read(fileByteArray3, 0, fileByteArray3.Length)
         fTmp.Close()
-        ' The tab is 2 at this point, so this test does not switch back and the 3D tab stays
-        ' shown.
-        If C1DockingTab.SelectedIndex = 1 Then C1DockingTab.SelectedIndex = 0
+        If C1DockingTab.SelectedIndex = 2 Then C1DockingTab.SelectedIndex = 0
         row = rpt.Tables("Pic").NewRow
 
         row("Overhead") = fileByteArray
@@ -612,5 +630,7 @@ Partial Public Class GraphsC
         f = New C1ReportPreview(rpt, lblForward.BackColor, lblReverse.BackColor, lblCombined.BackColor, lblBuff.BackColor, "3D")
 
         f.ShowDialog()
+        f.Dispose()
+        rpt.Dispose()
     End Sub
 End Class

@@ -546,6 +546,8 @@ Partial Public Class GraphsCMicsPerLoad
         Dim f As New C1ReportPreview(report, Me.lblForward.BackColor, Me.lblReverse.BackColor, Me.lblCombined.BackColor, Me.lblBuff.BackColor, "Standard")
 
         f.ShowDialog()
+        f.Dispose()
+        report.Dispose()
 
     End Sub
 
@@ -658,6 +660,8 @@ Partial Public Class GraphsCMicsPerLoad
         Dim f As New C1ReportPreview(report, Me.lblForward.BackColor, Me.lblReverse.BackColor, Me.lblCombined.BackColor, Me.lblBuff.BackColor, "3D")
 
         f.ShowDialog()
+        f.Dispose()
+        report.Dispose()
 
     End Sub
 

@@ -478,6 +478,8 @@ Partial Public Class GraphsOld
         Dim PrevForm As New C1ReportPreview(rpt, Me.lblForward.BackColor, Me.lblReverse.BackColor, Me.lblCombined.BackColor, Me.lblBuff.BackColor, "Standard")
         ' The preview is modal, so DoReport returns only after it closes.
         PrevForm.ShowDialog()
+        PrevForm.Dispose()
+        rpt.Dispose()
 
     End Sub
 

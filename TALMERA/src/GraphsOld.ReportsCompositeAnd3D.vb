@@ -22,18 +22,24 @@ Partial Public Class GraphsOld
         System.Threading.Thread.Sleep(250)
         ' Images are saved under fixed names in AppPath and overwritten on every report. Both
         ' report methods use the same names and read the files straight back.
-        Hardcopy.CreateBitmap(fpData).Save(AppPath() & "forward.jpg")
+        Using b As Bitmap = Hardcopy.CreateBitmap(fpData)
+            b.Save(AppPath() & "forward.jpg")
+        End Using
 
         System.Threading.Thread.Sleep(250)
         fpData.ActiveSheetIndex = 1
         Application.DoEvents()
-        Hardcopy.CreateBitmap(fpData).Save(AppPath() & "reverse.jpg")
+        Using b As Bitmap = Hardcopy.CreateBitmap(fpData)
+            b.Save(AppPath() & "reverse.jpg")
+        End Using
         System.Threading.Thread.Sleep(250)
         Application.DoEvents()
         TabControl1.SelectedIndex = 2
         Application.DoEvents()
         System.Threading.Thread.Sleep(250)
-        Hardcopy.CreateBitmap(Lane3D).Save(AppPath() & "lane.jpg")
+        Using b As Bitmap = Hardcopy.CreateBitmap(Lane3D)
+            b.Save(AppPath() & "lane.jpg")
+        End Using
         System.Threading.Thread.Sleep(250)
         Dim f As New FileStream(AppPath() & "lane.jpg", FileMode.Open, FileAccess.Read)
         Dim r As DataRow
@@ -49,8 +55,7 @@ Partial Public Class GraphsOld
         Dim reverse(f3.Length - 1) As Byte
         f3.Read(reverse, 0, reverse.Length)
         f3.Close()
-        ' Only tab 1 is switched back, so after the 3D capture tab 2 stays selected.
-        If TabControl1.SelectedIndex = 1 Then
+        If TabControl1.SelectedIndex = 2 Then
             TabControl1.SelectedIndex = 0
         End If
         r = fp.Tables("Pic").NewRow()
@@ -82,6 +87,8 @@ Partial Public Class GraphsOld
         fp.Tables("Pic").Rows.Add(r)
         Dim a As New C1ReportPreview(fp, lblForward.BackColor, lblReverse.BackColor, lblCombined.BackColor, lblBuff.BackColor, "3D")
         a.ShowDialog()
+        a.Dispose()
+        fp.Dispose()
     End Sub
     Private Sub DoReportWithPressReport()
         Dim fp As New StandardReport
@@ -90,13 +97,19 @@ Partial Public Class GraphsOld
         TabControl1.SelectedIndex = 0
         Application.DoEvents()
         System.Threading.Thread.Sleep(250)
-        Hardcopy.CreateBitmap(FpLane).Save(AppPath() & "lane.jpg")
+        Using b As Bitmap = Hardcopy.CreateBitmap(FpLane)
+            b.Save(AppPath() & "lane.jpg")
+        End Using
         System.Threading.Thread.Sleep(100)
-        Hardcopy.CreateBitmap(fpData).Save(AppPath() & "forward.jpg")
+        Using b As Bitmap = Hardcopy.CreateBitmap(fpData)
+            b.Save(AppPath() & "forward.jpg")
+        End Using
         System.Threading.Thread.Sleep(100)
         fpData.ActiveSheetIndex = 1
         Application.DoEvents()
-        Hardcopy.CreateBitmap(fpData).Save(AppPath() & "reverse.jpg")
+        Using b As Bitmap = Hardcopy.CreateBitmap(fpData)
+            b.Save(AppPath() & "reverse.jpg")
+        End Using
         Application.DoEvents()
         TabControl1.SelectedIndex = 1
         Chart.BringToFront()
@@ -107,12 +120,18 @@ Partial Public Class GraphsOld
             Application.DoEvents()
         Next
         Chart.SendToBack()
-        Hardcopy.CreateBitmap(Chart).Save(AppPath() & "comp.jpg")
+        Using b As Bitmap = Hardcopy.CreateBitmap(Chart)
+            b.Save(AppPath() & "comp.jpg")
+        End Using
         System.Threading.Thread.Sleep(100)
-        Hardcopy.CreateBitmap(grdArrowZone).Save(AppPath() & "arrowzone.jpg")
+        Using b As Bitmap = Hardcopy.CreateBitmap(grdArrowZone)
+            b.Save(AppPath() & "arrowzone.jpg")
+        End Using
         System.Threading.Thread.Sleep(100)
         Application.DoEvents()
-        Hardcopy.CreateBitmap(grdTrackZone).Save(AppPath() & "trackzone.jpg")
+        Using b As Bitmap = Hardcopy.CreateBitmap(grdTrackZone)
+            b.Save(AppPath() & "trackzone.jpg")
+        End Using
         Dim f As New FileStream(AppPath() & "lane.jpg", FileMode.Open, FileAccess.Read)
         Dim r As DataRow
         Dim lane(f.Length - 1) As Byte
@@ -172,6 +191,8 @@ Partial Public Class GraphsOld
         fp.Tables("Pic").Rows.Add(r)
         Dim a As New C1ReportPreview(fp, lblForward.BackColor, lblReverse.BackColor, lblCombined.BackColor, lblBuff.BackColor, "Standard")
         a.ShowDialog()
+        a.Dispose()
+        fp.Dispose()
     End Sub
     Public Sub PopulateCompositeGraph()
 
@@ -518,7 +539,7 @@ Partial Public Class GraphsOld
             If bar3 > 0 Then
                 For i = endft To bar5 Step -1
                     For l = start To stop2
-                        Units(l, i) += (Units(l, i) + 339 / bar4)
+                        Units(l, i) += 339 / bar4
                         Lane3D.ChartGroups.Group0.ChartData.SetGrid.SetValue(l, i, Units(l, i))
                     Next
                 Next
@@ -529,7 +550,7 @@ Partial Public Class GraphsOld
                 If bar5 = 0 Then
                     For i = endft To bar5 Step -1
                         For l = start To stop2
-                            Units(l, i) += (Units(l, i) + 339 / bar4)
+                            Units(l, i) += 339 / bar4
                             Lane3D.ChartGroups.Group0.ChartData.SetGrid.SetValue(l, i, Units(l, i))
                         Next
                     Next
