@@ -77,6 +77,8 @@ Public Class HRC
                         End If
                     Next
 
+                Else
+                    Return False
                 End If
             Case 5
                 For i = 0 To 4
@@ -94,6 +96,8 @@ Public Class HRC
                 Next
 
 
+            Case Else
+                Return False
         End Select
         'we got here, is ok
         Return True
@@ -145,6 +149,7 @@ Public Class HRC
         Else
             doBalloon("No value set", 3)
         End If
+        dlgHR.Dispose()
     End Sub
 
 End Class
