@@ -86,6 +86,8 @@ Public Class HRCP1H
                         If Not val.Substring(2, 1).Contains(".") Then Return False
                         If Not IsNumeric(val.Substring(3, 1)) Then Return False
                     Next
+                Else
+                    Return False
                 End If
             Case 5
                 For i As Integer = 0 To 4
@@ -96,6 +98,8 @@ Public Class HRCP1H
                     If Not IsNumeric(val.Substring(3, 1)) Then Return False
                     If Not IsNumeric(val.Substring(4, 1)) Then Return False
                 Next
+            Case Else
+                Return False
         End Select
         Return True
     End Function
@@ -143,6 +147,7 @@ Public Class HRCP1H
         Else
             doBalloon("No value set", 4)
         End If
+        Changehr.Dispose()
 
     End Sub
 #End Region
