@@ -218,6 +218,8 @@ Public Module Machines
                 returnValue = "Standard SE918 ( New Math )"
             Case MachineAndModel.StandardSE919
                 returnValue = "Standard SE919 ( Old Math )"
+            Case MachineAndModel.StandardE1001
+                returnValue = "Standard E1001 ( Old Math )"
             Case MachineAndModel.StandardE1002
                 returnValue = "Standard E1002 ( Old Math )"
             Case MachineAndModel.StandardS3002
