@@ -965,7 +965,7 @@ Public Class Pattern
                 Case Machine.Phoenix To Machine.Phoenix_SModelB
                     Select Case mModel
                         Case MachineAndModel.HawkII To MachineAndModel.HawkIILT, MachineAndModel.HawkPR To MachineAndModel.Challenger, MachineAndModel.Diamond To MachineAndModel.KustomerSelectiveBuffing
-                            If mStuff(255) = "" Or mStuff(255) = "0" Then mStuff(255) = CStr(mTravel)
+                            If mStuff(255) = "" Or mStuff(255) = "0" Then mStuff(255) = CStr(CInt(mStuff(12)))
                             mDropBrushInReverse = mStuff(255)
                         Case Else
                             mStartCleaning = mStuff(5)
@@ -1266,7 +1266,7 @@ Public Class Pattern
             mBackEndStripSpeedAdjustment = fileValues.BackEndStripSpeedAdjustment
             mOpen4 = fileValues.Open4
             mOpen5 = fileValues.Open5
-            mDropBrushInReverse = fileValues.AdvanceBufferDrop
+            mDropBrushInReverse = fileValues.DropBrushInReverse
         Catch ex As Exception
             MsgBox(ex.Message)
             mOpening = False
