@@ -113,10 +113,10 @@ Public Class KustIONPatternSR
 		' Throws when the port is closed or busy. When it starts, the machine check at 0073
 		' begins, and the rest of the write follows from the completion events.
 		If Not mPLC.IsPortOpen Then Throw New Exception(ml_string(964, "Cannot use port, please use correct COM"))
+		If mPLC.IsBusy Then Throw New Exception(ml_string(834, "Cannot use port,it is already in use"))
 		mSlot = slot
 		mOldMath = oldMath
 		mPattern = pattern
-		If mPLC.IsBusy Then Throw New Exception(ml_string(834, "Cannot use port,it is already in use"))
 
 		mAction = CurrentAction.Writing
 
@@ -168,6 +168,7 @@ Public Class KustIONPatternSR
 	''' </summary>
 	Public Sub ReadPattern(ByVal slot As Integer, ByVal oldMath As Boolean) Implements MachinePatternConnection.ReadPattern
 		If Not mPLC.IsPortOpen Then Throw New Exception(ml_string(964, "Cannot use port, please use correct COM"))
+		If mPLC.IsBusy Then Throw New Exception(ml_string(834, "Cannot use port,it is already in use"))
 		mSlot = slot
 		mOldMath = oldMath
 		If mOldMath Then
