@@ -80,12 +80,12 @@ Public Class KustPatternSR
             Throw New System.Exception(MLString.ml_string(964, "Cannot use port, please use correct COM"))
         End If
 
-        mSlot = slot
-        mOldMath = oldMath
-        mPattern = pattern
         If mPLC.IsBusy Then
             Throw New System.Exception(MLString.ml_string(834, "Cannot use port,it is already in use"))
         End If
+        mSlot = slot
+        mOldMath = oldMath
+        mPattern = pattern
         ' After both ID checks pass, this decides whether the three start words are read or
         ' written.
         mAction = CurrentAction.Writing
@@ -135,6 +135,9 @@ Public Class KustPatternSR
             Throw New System.Exception(MLString.ml_string(964, "Cannot use port, please use correct COM"))
         End If
 
+        If mPLC.IsBusy Then
+            Throw New System.Exception(MLString.ml_string(834, "Cannot use port,it is already in use"))
+        End If
         mSlot = slot
         mOldMath = oldMath
         If mOldMath Then
@@ -143,9 +146,6 @@ Public Class KustPatternSR
             mPattern = New Pattern(MathType.New_Math)
         End If
         mPattern.Loading = True 'Kosi2803 'let machine know not to adj.consec travel per material
-        If mPLC.IsBusy Then
-            Throw New System.Exception(MLString.ml_string(834, "Cannot use port,it is already in use"))
-        End If
         mAction = CurrentAction.Reading
         mCheckRTravel = False
 
@@ -188,6 +188,8 @@ Public Class KustPatternSR
             ' Any of these three IDs at DM 0073 lets the sequence go on to the model check.
             If (stringValue = "KU" Or stringValue = "ST" Or stringValue = " K") Then  'P8088-both Kosi and Kosi-CT read "ST" from DM0073 
                 mCheckMachine = True
+            Else
+                mCheckMachine = False
             End If
 
         ElseIf Initial = "0585" Then
