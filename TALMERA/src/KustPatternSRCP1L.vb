@@ -148,6 +148,8 @@ Public Class KustPatternSRCP1L
             ' 0585.
             If stringValue(0) = "KU" Or stringValue(0) = "ST" Or stringValue(0) = " K" Then
                 mCheckMachine = True
+            Else
+                mCheckMachine = False
             End If
         ElseIf Initial = "0585" Then
             ' The reply must match the model given to the constructor, so a 9K reply on a 9L
@@ -219,7 +221,7 @@ Public Class KustPatternSRCP1L
             If mOldMath = False Then
                 mPattern.Reverses(mPattern.Reverses.Count - 1).EndFootage = values(0) / 10
             Else
-                mPattern.Reverses(mPattern.Reverses.Count - 1).EndFootage = values(0) / 10
+                mPattern.Reverses(mPattern.Reverses.Count - 1).EndFootage = values(0)
             End If
             mSRFootage += 1
         End If
