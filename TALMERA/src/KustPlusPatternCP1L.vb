@@ -69,12 +69,11 @@ Public Class KustPlusPatternCP1L
         If mPLC.IsPortOpen = False Then
             Throw New Exception(MLString.ml_string(964, "Cannot use port, please use correct COM"))
         Else
-            mSlot = slot
-            mPattern = pattern
-
             If mPLC.IsBusy Then
                 Throw New Exception(MLString.ml_string(834, "Cannot use port,it is already in use"))
             Else
+                mSlot = slot
+                mPattern = pattern
 
                 mAction = CurrentAction.Writing
                 mWriteIndex = 0
@@ -118,12 +117,12 @@ Public Class KustPlusPatternCP1L
         If mPLC.IsPortOpen = False Then
             Throw New Exception(MLString.ml_string(964, "Cannot use port, please use correct COM"))
         Else
-            mSlot = slot
-            mPattern = New Jalmeria.Pattern(MathType.New_Math)
-            mPattern.Loading = True
             If mPLC.IsBusy Then
                 Throw New Exception(MLString.ml_string(834, "Cannot use port,it is already in use"))
             Else
+                mSlot = slot
+                mPattern = New Jalmeria.Pattern(MathType.New_Math)
+                mPattern.Loading = True
                 mAction = CurrentAction.Reading
                 mCheckRTravel = False
                 mSFLeft = 1250 + ((mSlot - 1) * 60)
