@@ -81,6 +81,9 @@ Public Class KustPlusPatternSR
         If Not Me.mPLC.IsPortOpen Then
             Throw New Exception(ml_string(964, "Cannot use port, please use correct COM"))
         End If
+        If mPLC.IsBusy Then
+            Throw New Exception(ml_string(834, "Cannot use port,it is already in use"))
+        End If
         mSlot = slot
         mOldMath = oldMath
         If mOldMath Then
@@ -90,9 +93,6 @@ Public Class KustPlusPatternSR
         End If
         ' Loading stays True for the whole upload and is cleared only just before GotPattern.
         mPattern.Loading = True
-        If mPLC.IsBusy Then
-            Throw New Exception(ml_string(834, "Cannot use port,it is already in use"))
-        End If
         mAction = CurrentAction.Reading
         mCheckRTravel = False
         ' Start/stop words use 60 per slot (30 forward, then 30 reverse). Loads, speeds and
@@ -140,12 +140,12 @@ Public Class KustPlusPatternSR
         If Not Me.mPLC.IsPortOpen Then
             Throw New Exception(ml_string(964, "Cannot use port, please use correct COM"))
         End If
-        mSlot = slot
-        mOldMath = oldMath
-        mPattern = pattern
         If Me.mPLC.IsBusy Then
             Throw New Exception(ml_string(834, "Cannot use port,it is already in use"))
         End If
+        mSlot = slot
+        mOldMath = oldMath
+        mPattern = pattern
         mAction = CurrentAction.Writing
         mWriteIndex = 0
         mCheckRTravel = False
@@ -282,7 +282,7 @@ Public Class KustPlusPatternSR
             If Not mOldMath Then
                 mPattern.Reverses(mPattern.Reverses.Count - 1).EndFootage = CSng(values(0) / 10)
             Else
-                mPattern.Reverses(mPattern.Reverses.Count - 1).EndFootage = CSng(values(0) / 10)
+                mPattern.Reverses(mPattern.Reverses.Count - 1).EndFootage = CInt(values(0))
             End If
             mSRFootage += 1
         End If
