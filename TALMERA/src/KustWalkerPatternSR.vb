@@ -71,12 +71,12 @@ Public Class KustWalkerPatternSR
         If Not mPLC.IsPortOpen Then
             Throw New System.Exception(MLString.ml_string(964, "Cannot use port, please use correct COM"))
         End If
-        mSlot = slot
-        mOldMath = oldMath
-        mPattern = pattern
         If mPLC.IsBusy Then
             Throw New System.Exception(MLString.ml_string(834, "Cannot use port,it is already in use"))
         Else
+            mSlot = slot
+            mOldMath = oldMath
+            mPattern = pattern
             mAction = CurrentAction.Writing
             mWriteIndex = 0
             mCheckRTravel = False
@@ -132,18 +132,18 @@ Public Class KustWalkerPatternSR
         If Not mPLC.IsPortOpen Then
             Throw New System.Exception(MLString.ml_string(964, "Cannot use port, please use correct COM"))
         End If
-        mSlot = slot
-        mOldMath = oldMath
-        If mOldMath Then
-            mPattern = New Jalmeria.Pattern(MathType.Old_Math)
-        Else
-            mPattern = New Jalmeria.Pattern(MathType.New_Math)
-        End If
-        ' Loading stays True until the last reverse screen is read and GotPattern is raised.
-        mPattern.Loading = True
         If mPLC.IsBusy Then
             Throw New System.Exception(MLString.ml_string(834, "Cannot use port,it is already in use"))
         Else
+            mSlot = slot
+            mOldMath = oldMath
+            If mOldMath Then
+                mPattern = New Jalmeria.Pattern(MathType.Old_Math)
+            Else
+                mPattern = New Jalmeria.Pattern(MathType.New_Math)
+            End If
+            ' Loading stays True until the last reverse screen is read and GotPattern is raised.
+            mPattern.Loading = True
             mAction = CurrentAction.Reading
             mCheckRTravel = False
             'Setting Each DM to Write To
