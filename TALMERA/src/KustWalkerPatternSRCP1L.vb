@@ -161,8 +161,8 @@ Public Class KustWalkerPatternSRCP1L
         If dblInitial = mInitialSettingsToReadWrite Then
             microliters = CInt(My.Settings.DefaultMicroliters)
             Select Case mModel
-                Case MachineAndModel.KustodianWalkerSRCP1L, MachineAndModel.SparkCleanerSRCP1L
-                    ' Only these two models have their settings block copied into the pattern. For
+                Case MachineAndModel.KustodianWalkerSRCP1L, MachineAndModel.SparkCleanerSRCP1L, MachineAndModel.KustodianWalkerZTR48, MachineAndModel.KustodianWalkerZTR49
+                    ' Only these models have their settings block copied into the pattern. For
                     ' others, Travel keeps the value the new pattern starts with.
                     mPattern.StartBrush = values(0)
                     mPattern.Travel = values(1)
@@ -249,7 +249,7 @@ Public Class KustWalkerPatternSRCP1L
 
                             ' Only these models write the settings block. The rest of the write
                             ' chain starts when that write completes.
-                            Case MachineAndModel.KustodianWalkerSRCP1L, MachineAndModel.SparkCleanerSRCP1L
+                            Case MachineAndModel.KustodianWalkerSRCP1L, MachineAndModel.SparkCleanerSRCP1L, MachineAndModel.KustodianWalkerZTR48, MachineAndModel.KustodianWalkerZTR49
                                 Dim write(0 To 2) As Integer
                                 write(0) = mPattern.StartBrush
                                 write(1) = mPattern.Travel
