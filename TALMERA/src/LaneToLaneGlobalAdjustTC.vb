@@ -8,7 +8,7 @@ Public Class LaneToLaneGlobalAdjustTC
     Private DMValue_RL(89) As String
 
     ''' <summary>
-    ''' Holds the right-to-left values in controller order, the reverse of the grid order.
+    ''' Holds the right-to-left values in grid order, the reverse of the controller order.
     ''' </summary>
     Private RightLeftArray(89) As String
 
@@ -312,10 +312,11 @@ Public Class LaneToLaneGlobalAdjustTC
 
 
         End If
-        ' This runs on both paths. On the right-to-left path it moves the grid values, filled from
-        ' index 0, to the top of the array, so the last grid row goes out as the first word. On
-        ' the left-to-right path the array is not used afterwards.
-        Array.Reverse(RightLeftArray)
+        ' A reversed copy is sent on the right-to-left path, so the last grid row goes out as the
+        ' first word and RightLeftArray itself keeps grid order. On the left-to-right path the
+        ' copy is not used afterwards.
+        Dim SendRL() As String = CType(RightLeftArray.Clone(), String())
+        Array.Reverse(SendRL)
 
 
         Select Case Len(strDM)
@@ -350,7 +351,7 @@ Public Class LaneToLaneGlobalAdjustTC
         Else
             WritingRLDM = True
             For i As Integer = 0 To 89
-                TempDM(i) = RightLeftArray(i)
+                TempDM(i) = SendRL(i)
 
                 Do Until TempDM(i).Length >= 4
                     TempDM(i) = TempDM(i).Insert(0, "0")
@@ -403,7 +404,13 @@ Public Class LaneToLaneGlobalAdjustTC
             ' Change the values in our settings to these values
             Dim ReceivedString As String = Mid(InputString, 36, 360)
             ' ReceivedString holds characters 36 to 395 of the reply, cut below into 90 words of
-            ' four characters. A shorter reply makes Substring throw inside this handler.
+            ' four characters. A shorter reply ends the read without changing the grid.
+            If Len(ReceivedString) < 360 Then
+                ReadingLRDM = False
+                common.doBalloon("Read Failed", 3)
+                SetControlesVisibleInvisible(LevelBar1, False)
+                Exit Sub
+            End If
             Dim j As Integer = 0
             Dim k As Integer = 0
             For i As Integer = 1 To 90
@@ -417,7 +424,7 @@ Public Class LaneToLaneGlobalAdjustTC
             ' past the table and the Catch in GetGridData drops it. rowIndex and BarIndex carry on
             ' from where the click handler reset them.
             For i As Integer = 0 To Lanes - 1
-                SetGridData(0, DMValue_LR(i), rowIndex)
+                Me.Invoke(SetGridData, New Object() {0, DMValue_LR(i), rowIndex})
                 rowIndex += 1
                 BarIndex += 1
                 Dim objArgs(1) As Object
@@ -441,6 +448,12 @@ Public Class LaneToLaneGlobalAdjustTC
             ' Received DM read Command
             ' Change the values in our settings to these values
             Dim ReceivedString As String = Mid(InputString, 36, 360)
+            If Len(ReceivedString) < 360 Then
+                ReadingRLDM = False
+                common.doBalloon("Read Failed", 3)
+                SetControlesVisibleInvisible(LevelBar1, False)
+                Exit Sub
+            End If
             Dim j As Integer = 0
             Dim k As Integer = 0
             For i As Integer = 1 To 90
@@ -459,7 +472,7 @@ Public Class LaneToLaneGlobalAdjustTC
 
 
             For i As Integer = 0 To Lanes - 1
-                SetGridData(1, RightLeftArray(i), rowIndex)
+                Me.Invoke(SetGridData, New Object() {1, RightLeftArray(i), rowIndex})
                 rowIndex += 1
                 BarIndex += 1
                 Dim objArgs(1) As Object
@@ -503,10 +516,10 @@ Public Class LaneToLaneGlobalAdjustTC
         If System.IO.File.Exists(common.AppPath & "LeftRightWalkTC.xml") Then
             Dim dsLR As New DataSet
             dsLR.ReadXml(common.AppPath & "LeftRightWalkTC.xml")
-            ' The grid is bound to a new DataSet and ds is left as it was, so the next read
-            ' rebinds the grid to ds and the loaded values drop out of view, and Save Defaults
-            ' writes ds, not what was loaded.
-            grdLefttoRight.DataSource = dsLR.Tables(0)
+            ' ds takes the loaded DataSet, so later reads, steps and Save Defaults all work on
+            ' what was loaded.
+            ds = dsLR
+            grdLefttoRight.DataSource = ds.Tables(0)
 
             SetGridSettings(grdLefttoRight.Sheets(0))
         Else
@@ -516,7 +529,8 @@ Public Class LaneToLaneGlobalAdjustTC
         If System.IO.File.Exists(common.AppPath & "RightLeftWalkTC.xml") Then
             Dim dsRL As New DataSet
             dsRL.ReadXml(common.AppPath & "RightLeftWalkTC.xml")
-            grdRightToLeft.DataSource = dsRL.Tables(0)
+            dsR = dsRL
+            grdRightToLeft.DataSource = dsR.Tables(0)
             SetGridSettings(grdRightToLeft.Sheets(0))
         Else
             common.doBalloon(ml_string(1492, "Settings File Does Not Exist"), 3)
@@ -751,13 +765,14 @@ Public Class LaneToLaneGlobalAdjustTC
         Try
 
             LeftValue = grdLefttoRight.Sheets(0).GetText(LeftGridRow, 1)
-            ' The floor is checked before subtracting, so 175 minus 10 still gives 165.
+            ' The floor is checked before and after subtracting, so 175 minus 10 gives 170.
             If LeftValue <= 170 Then
                 LeftValue = 170
                 grdLefttoRight.Sheets(0).SetText(LeftGridRow, 1, "170")
                 Exit Sub
             Else
                 Minus = LeftValue - 10
+                If Minus < 170 Then Minus = 170
             End If
 
 
@@ -939,13 +954,14 @@ Public Class LaneToLaneGlobalAdjustTC
         Try
 
             RightValue = grdRightToLeft.Sheets(0).GetText(RightGridRow, 1)
-            ' The floor is checked before subtracting, so 175 minus 10 still gives 165.
+            ' The floor is checked before and after subtracting, so 175 minus 10 gives 170.
             If RightValue <= 170 Then
                 RightValue = 170
                 grdRightToLeft.Sheets(0).SetText(RightGridRow, 1, "170")
                 Exit Sub
             Else
                 Minus = RightValue - 10
+                If Minus < 170 Then Minus = 170
             End If
 
 
