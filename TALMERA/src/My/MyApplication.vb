@@ -10,6 +10,9 @@ Namespace My
         ''' nothing after this handler runs.
         ''' </summary>
         Private Sub MyApplication_Shutdown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shutdown
+            If Me.SaveMySettingsOnExit Then
+                My.Settings.Save()
+            End If
             End
         End Sub
 
