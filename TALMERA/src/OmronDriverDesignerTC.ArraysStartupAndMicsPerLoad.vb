@@ -32,7 +32,7 @@ Partial Public Class OmronDriverDesignerTC
 	Private Function ReverseStartStopDMValueArray(ByVal ScreensUsed As Integer) As Integer
 
         Dim counter As Integer = 0
-		Array.Clear(RStartStop, 0, 29)
+		Array.Clear(RStartStop, 0, 30)
 		Try
 			RStartStop(0) = mPattern.Reverses(0).Start
 			' Each reverse screen fills two slots: its Start, then 40 minus its Stop. A Stop of 15

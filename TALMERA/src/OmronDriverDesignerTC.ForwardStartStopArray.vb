@@ -21,9 +21,9 @@ Partial Public Class OmronDriverDesignerTC
 
         ' update the global message array
         count = 0
-        ' Slots 0 to 28 are zeroed first, so if writing stops part way, those slots hold zeros
+        ' Slots 0 to 29 are zeroed first, so if writing stops part way, those slots hold zeros
         ' rather than values from an earlier pattern.
-        Array.Clear(CommonData.FStartStop, 0, 29)
+        Array.Clear(CommonData.FStartStop, 0, 30)
 
         ' Any exception, such as Forwards holding fewer screens than are reached here, is
         ' swallowed; the table keeps what was written so far and the function returns 0.
