@@ -573,6 +573,7 @@ Partial Public Class Designer
         Dim ppForm As New myInputBox("Enter Name For Pattern")
         ppForm.ShowDialog()
         SetPatternName = ppForm.InputResult
+        ppForm.Dispose()
     End Function
 
     Private Sub Designer_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

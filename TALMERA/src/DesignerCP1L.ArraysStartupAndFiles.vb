@@ -465,7 +465,9 @@ Partial Public Class DesignerCP1L
     Private Function SetPatternName() As String
         Dim input As New myInputBox("Enter Name For Pattern")
         input.ShowDialog()
-        Return input.InputResult
+        Dim name As String = input.InputResult
+        input.Dispose()
+        Return name
     End Function
 
     Private Sub NewPattern()

@@ -557,7 +557,7 @@ Partial Public Class DesignerTC
 
     Private Sub OpenPattern()
 
-        Dim openDialog As New OpenFileDialog()
+        Using openDialog As New OpenFileDialog()
 
         ' The open goes ahead only when CheckChanged returns True or OpenNextPattern is set.
         If CheckChanged() = False And OpenNextPattern = False Then Exit Sub
@@ -720,6 +720,7 @@ Partial Public Class DesignerTC
             End If
 
         End If
+        End Using
 
     End Sub
 
@@ -733,7 +734,7 @@ Partial Public Class DesignerTC
         Dim dirInfo As IO.FileInfo
         Dim startFolder As String
 
-        SaveDialog1.Filter = "Pattern Files (*.txt)|*.*|All Files|*.*"
+        SaveDialog1.Filter = "Pattern Files (*.txt)|*.txt|All Files|*.*"
         SaveDialog1.DefaultExt = "txt"
 
         startFolder = My.Settings.InitialDirectory

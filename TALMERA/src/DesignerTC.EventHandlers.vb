@@ -448,7 +448,7 @@ Partial Public Class DesignerTC
 
         If sDialogResultErrorMsg = "" Then
 
-            x.Filter = "Pattern Files (*.txt)|*.*|All Files|*.*"
+            x.Filter = "Pattern Files (*.txt)|*.txt|All Files|*.*"
             y = x.ShowDialog()
             If (x.FileName <> "" And y = Windows.Forms.DialogResult.OK) Then
                 Try

@@ -151,8 +151,9 @@ Partial Public Class DesignerTC
         Dim dlg As myInputBox = New myInputBox("Enter Name For Pattern")
 
         dlg.ShowDialog()
-
-        Return dlg.InputResult
+        Dim name As String = dlg.InputResult
+        dlg.Dispose()
+        Return name
     End Function
 
     Private Sub NewPattern()

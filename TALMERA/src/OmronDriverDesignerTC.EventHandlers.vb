@@ -490,7 +490,7 @@ Partial Public Class OmronDriverDesignerTC
         msg = mPattern.Validate
         f = New SaveFileDialog
         If msg = "" Then
-            f.Filter = "Pattern Files (*.txt)|*.*|All Files|*.*"
+            f.Filter = "Pattern Files (*.txt)|*.txt|All Files|*.*"
             res = f.ShowDialog()
             If f.FileName <> "" And res = Windows.Forms.DialogResult.OK Then
                 Try

@@ -76,7 +76,7 @@ Partial Public Class OmronDriverDesignerTC
     Private Sub OpenPattern()
 
         ' declare file system objects
-        Dim dlg As New OpenFileDialog
+        Using dlg As New OpenFileDialog
 
         'If CheckChanged or OpenNextPattern is True then open a pattern.
         If CheckChanged() = True Or OpenNextPattern = True Then
@@ -88,6 +88,8 @@ Partial Public Class OmronDriverDesignerTC
             ' set options for dialog box
             If My.Settings.InitialDirectory = "" Then
                 dlg.InitialDirectory = AppPath() + "Patterns"
+            Else
+                dlg.InitialDirectory = My.Settings.InitialDirectory
             End If
             dlg.Filter = ml_string(874, "Pattern Files (*.txt) |*.txt|Transfer Brush Files (*.bru) |*.bru|Transfer Roller Files (*.rol) |*.rol|All Files|*.*")
             dlg.DefaultExt = "*.*"
@@ -217,6 +219,7 @@ Partial Public Class OmronDriverDesignerTC
                 PopulateCompositeGraph()
             End If
         End If
+        End Using
 
     End Sub
 
@@ -230,12 +233,11 @@ Partial Public Class OmronDriverDesignerTC
 
         ' check for errors
         msg = mPattern.Validate
-        ' The filter lists all files, so DefaultExt and AddExtension are what add ".txt" to a name
-        ' typed without an extension.
+        ' DefaultExt and AddExtension are what add ".txt" to a name typed without an extension.
         Dim saver As New System.Windows.Forms.SaveFileDialog
 
         ' set options
-        saver.Filter = "Pattern Files (*.txt)|*.*|All Files|*.*"
+        saver.Filter = "Pattern Files (*.txt)|*.txt|All Files|*.*"
         saver.DefaultExt = "txt"
 
         ' set to default directory, never to the preloaded directory
@@ -329,7 +331,7 @@ Partial Public Class OmronDriverDesignerTC
                         My.Settings.Save()
                 End Select
 
-                saver.Filter = "Pattern Files (*.txt)|*.*|All Files|*.*"
+                saver.Filter = "Pattern Files (*.txt)|*.txt|All Files|*.*"
                 saver.DefaultExt = "txt"
                 saver.AddExtension = True
                 ' Strips characters that would change the folder or the extension; for example
@@ -492,7 +494,9 @@ Partial Public Class OmronDriverDesignerTC
         Dim newForm As myInputBox
         newForm = New myInputBox("Enter Name For Pattern")
         newForm.ShowDialog()
-        Return newForm.InputResult
+        Dim inputText As String = newForm.InputResult
+        newForm.Dispose()
+        Return inputText
 
     End Function 'SetPatternName
 
@@ -514,10 +518,10 @@ Partial Public Class OmronDriverDesignerTC
             grdTCSettings.Enabled = True
 
             ' create new pattern
-            mIsLoading = True
-            mPattern = New PatternMicsPerLoad
             patternName = Trim(SetPatternName)
             If patternName <> "" Then
+                mIsLoading = True
+                mPattern = New PatternMicsPerLoad
 
                 txtName.Text = patternName
                 mPattern.Pattern = patternName
