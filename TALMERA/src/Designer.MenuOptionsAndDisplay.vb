@@ -383,11 +383,13 @@ Partial Public Class Designer
 
               Return True
             Else
+              OpenNextPattern = False
               Return False
             End If
           Else
             ' Present the error message before closing the application
             doBalloon(MLString.ml_string(844, "Pattern Error"), 3)
+            OpenNextPattern = False
             Return False
           End If
         Case DialogResult.Cancel

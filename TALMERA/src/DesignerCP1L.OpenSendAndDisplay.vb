@@ -792,14 +792,16 @@ Partial Public Class DesignerCP1L
                         OpenNextPattern = True
                         ret = True
                     Else
+                        OpenNextPattern = False
                         ret = False
                     End If
                 Else
                     common.doBalloon(MLString.ml_string(844, "Pattern Error"), 3)
+                    OpenNextPattern = False
                     ret = False
                 End If
             ElseIf resp = DialogResult.Cancel Then
-                ' Only Cancel clears OpenNextPattern here; a successful save sets it.
+                ' Every False result clears OpenNextPattern; a successful save sets it.
                 OpenNextPattern = False
                 ret = False
             Else

@@ -542,10 +542,12 @@ Partial Public Class DesignerTC
                         OpenNextPattern = True
                         Return True
                     Else
+                        OpenNextPattern = False
                         Return False
                     End If
                 Else
                     common.doBalloon(MLString.ml_string(844, "Pattern Error"), 3)
+                    OpenNextPattern = False
                     Return False
                 End If
             ElseIf Result = DialogResult.Cancel Then

@@ -365,11 +365,11 @@ Partial Public Class DesignerTC
 
         If sErrorMessage = "" Then
             Try
+                mMessage = ml_string(865, "Calculating Graphs...")
                 mWait = New Threading.Thread(AddressOf DoWait)
                 mWait.Start()
                 Dim frmGraph As New GraphsC(mPattern, overhead, mWait, txtNotes.Text, mMachine)
 
-                mMessage = ml_string(865, "Calculating Graphs...")
                 If overhead Then
                     frmGraph.C1DockingTab.SelectedIndex = 0
                 Else
@@ -398,6 +398,7 @@ Partial Public Class DesignerTC
                 Dim frmGraph As New GraphsC(mPattern, index, mWait, txtNotes.Text)
                 frmGraph.C1DockingTab.SelectedIndex = 2
                 frmGraph.ShowDialog()
+                frmGraph.Dispose()
             Catch ex As Exception
                 msg = ex.Message
                 MessageBoxEx.Show(msg, "", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, fMessageBox.enuLanguage.English, 5, "")

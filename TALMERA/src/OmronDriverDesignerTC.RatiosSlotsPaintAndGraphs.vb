@@ -124,10 +124,12 @@ Partial Public Class OmronDriverDesignerTC
                         OpenNextPattern = True
                         Return True
                     Else
+                        OpenNextPattern = False
                         Return False
                     End If
                 Else
                     common.doBalloon(MLString.ml_string(844, "Pattern Error"), 3)
+                    OpenNextPattern = False
                     Return False
                 End If
             ElseIf ans = Windows.Forms.DialogResult.Cancel Then
@@ -223,8 +225,7 @@ Partial Public Class OmronDriverDesignerTC
                 End If
             Next
 
-            ' The H26.05 flag is read before the pattern data. A False result still lets the read
-            ' go ahead when the user answered No or saved, since both leave OpenNextPattern True.
+            ' The H26.05 flag is read before the pattern data.
             If CheckChanged() Then
                 Me.Invoke(Sub() Me.mSender.ReadAny("H26.05"))
                 ReadPattern(30)
@@ -452,11 +453,11 @@ Partial Public Class OmronDriverDesignerTC
             Try
                 ' The wait dialog runs on its own thread and is passed to the graphs form along
                 ' with the pattern.
+                mMessage = MLString.ml_string(865, "Calculating Graphs...")
                 mWait = New Thread(AddressOf DoWait)
                 mWait.Start()
 
                 form = New GraphsCMicsPerLoad(mPattern, overhead, mWait, txtNotes.Text, mMachine)
-                mMessage = MLString.ml_string(865, "Calculating Graphs...")
                 ' Tab 0 holds the overhead view and tab 1 the other view; the index overload opens
                 ' tab 2.
                 If overhead Then
@@ -489,6 +490,7 @@ Partial Public Class OmronDriverDesignerTC
                 Dim form As New GraphsCMicsPerLoad(mPattern, index, mWait, txtNotes.Text)
                 form.C1DockingTab.SelectedIndex = 2
                 form.ShowDialog()
+                form.Dispose()
             Catch ex As Exception
                 msg = ex.Message
                 MessageBoxEx.Show(msg, "", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, fMessageBox.enuLanguage.English, 5, "")
