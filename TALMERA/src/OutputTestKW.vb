@@ -31,6 +31,10 @@ Public Class OutputTestKW
     End Sub
     Private Sub OutputTestKW_Closing(sender As Object, e As CancelEventArgs) Handles Me.Closing
         Try
+            If Timer1.Enabled Then
+                Timer1.Enabled = False
+                TurnOffTest()
+            End If
             mPLC.Close()
             mPLC.Dispose()
             mPLC = Nothing
@@ -57,8 +61,8 @@ Public Class OutputTestKW
             mPLC.Write(PLC.MemoryType.IR, "0019", {IRValue})
             lblOnOff.ForeColor = Color.Green
             lblOnOff.Text = "ON"
-            ' Timer1 has a 750 ms interval and disables itself on the first tick, so the output is
-            ' switched off after about 750 ms.
+            ' Timer1 has a 750 ms interval and disables itself on the first tick at which the PLC is
+            ' not busy, so the output is switched off after about 750 ms or soon after.
             Timer1.Enabled = True
         End If
     End Sub
@@ -112,6 +116,7 @@ Public Class OutputTestKW
     End Sub
 
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
+        If mPLC.IsPortOpen AndAlso mPLC.IsBusy Then Exit Sub
         Timer1.Enabled = False
         TurnOffTest()
     End Sub
