@@ -85,8 +85,8 @@ Public Class PLC
         ' We start nothing cause well you know, Nothing Matters
         mAction = CurrentAction.None
 
-        ' Timer Timeout 65 Seconds
-        mTimeOut.Interval = 65000
+        ' Timer Timeout from the TimeOut argument, in milliseconds
+        mTimeOut.Interval = TimeOut
     End Sub
 
     ''' <summary>Return if the port is open or closed</summary> 
@@ -527,7 +527,7 @@ Public Class PLC
             ' We need to copy in the new data first
             mTimeOut.Enabled = False
             ' The timer is stopped while a chunk is appended and started again below if the
-            ' terminator is still missing, so the 65-second limit runs from the last chunk
+            ' terminator is still missing, so the timeout limit runs from the last chunk
             ' received, not from the start of the reply.
             mMessage &= message
 
@@ -536,7 +536,7 @@ Public Class PLC
         End Try
 
         ' If the EOT character is found then the message is done.
-        If InStr(mMessage, "*") And InStr(mMessage, vbCr) Then
+        If InStr(mMessage, "*") > 0 AndAlso InStr(mMessage, vbCr) > 0 Then
             ' ReadDone is raised while mAction is still Reading, so a handler sees IsBusy as True
             ' and a Read started there raises ReadError. New commands belong in AfterReadDone,
             ' which is raised after the state is cleared.
@@ -556,14 +556,14 @@ Public Class PLC
         ' Make sure that we have a correct version of the string
         Try
             ' We need to copy in the new data first
-            mTimeOut.Enabled = True
+            mTimeOut.Enabled = False
             mMessage &= message
         Catch ex As Exception
             Throw ex
         End Try
 
         ' If the EOT character is found then the message is done.
-        If InStr(mMessage, "*") And InStr(mMessage, vbCr) Then
+        If InStr(mMessage, "*") > 0 AndAlso InStr(mMessage, vbCr) > 0 Then
             ' The response code is the two characters at zero-based positions 5 and 6, right after
             ' "@00" and the two-letter command. For example "@00WD00..." gives "00".
             RaiseEvent WriteDone(mMessage, mMessage.Substring(5, 2))
@@ -779,7 +779,7 @@ Public Class PLC
             Next place
 
             ' Check to make sure it is a usabel ASCII Character
-            If temp < 20 Or temp > 126 Then
+            If temp < 32 Or temp > 126 Then
                 Return asciireturn
             End If
 
