@@ -412,8 +412,8 @@ Public Class PLCTC
 
     ''' <summary>
     ''' Synchronous version check. It neither checks nor sets mAction, so IsBusy stays False and the
-    ''' timeout is not armed. It returns the shared flag in common, and after an exception that flag
-    ''' keeps its earlier value.
+    ''' timeout is not armed. It returns the shared flag in common, and an exception clears that flag
+    ''' to False.
     ''' </summary>
     Public Function ReadThoughtware(Initial As String, ByVal length As Integer) As Boolean
         Try
@@ -472,6 +472,7 @@ Public Class PLCTC
             Return common.mThoughtwareMatched
         Catch ex As Exception
             mReadingThoughtware = False
+            common.mThoughtwareMatched = False
             common.doBalloon("No connection check port.", 5)
         End Try
         Return common.mThoughtwareMatched
@@ -707,7 +708,7 @@ mModel = MachineAndModel.IONM33A And thoughtware = "M 3.3A" Then
 
         mEndCode = ""
         Try
-            mTimeOut.Enabled = True
+            mTimeOut.Enabled = False
             mMessage += message
         Catch ex As Exception
             Throw ex
@@ -744,7 +745,6 @@ mModel = MachineAndModel.IONM33A And thoughtware = "M 3.3A" Then
 
         End Select
         RaiseEvent AfterWriteDone(mType, mInitial)
-        mTimeOut.Enabled = True
         Exit Sub
 
     End Sub
@@ -935,7 +935,7 @@ mModel = MachineAndModel.IONM33A And thoughtware = "M 3.3A" Then
             Next
             Return values
         Catch ex As Exception
-            values(currentValue) = ""
+            If currentValue >= 0 Then values(currentValue) = ""
         End Try
         Return values
 
