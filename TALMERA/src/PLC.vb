@@ -827,6 +827,8 @@ Public Class PLC
         ' instance that use the port throw NullReferenceException.
         If Not mDisposed Then
             mDisposed = True
+            mTimeOut.Enabled = False
+            mTimeOut.Dispose()
             If mPort.IsOpen Then
                 mPort.Close()
             End If

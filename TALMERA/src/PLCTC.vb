@@ -611,7 +611,10 @@ mModel = MachineAndModel.IONM33A And thoughtware = "M 3.3A" Then
         Dim header As String = ""
 
         ' 0 reads the clock and 1 writes it, with DateString appended unchanged. Any other value
-        ' leaves mAction as it was and sends just "00*" and CR. IsBusy is not checked first.
+        ' leaves mAction as it was and sends just "00*" and CR. While IsBusy nothing is sent.
+        If mAction <> CurrentAction.None Then
+            Exit Sub
+        End If
         Select Case ClockReadOrWrite
             Case 0 ' read clock
                 header += "@00FA0800002000000000000000701"
@@ -1012,6 +1015,8 @@ mModel = MachineAndModel.IONM33A And thoughtware = "M 3.3A" Then
         ' The flag is set first, so a second Dispose does nothing.
         If Not mDisposed Then
             mDisposed = True
+            mTimeOut.Enabled = False
+            mTimeOut.Dispose()
             If SerialPort.IsOpen Then
                 SerialPort.Close()
             End If

@@ -57,9 +57,9 @@ Public Class PLCX
         mPort.Settings.StopBits = StopBits.two
 
         mAction = CurrentAction.None
-        ' The timeout is a fixed 65 seconds. It is a Windows Forms timer, so Tick runs only while
+        ' The timeout is the TimeOut argument in milliseconds. It is a Windows Forms timer, so Tick runs only while
         ' the UI message loop is pumping.
-        mTimeOut.Interval = 65000
+        mTimeOut.Interval = TimeOut
     End Sub
 
     Public ReadOnly Property IsPortOpen() As Boolean
@@ -97,6 +97,10 @@ Public Class PLCX
     'This func writes BCD Values into PLC
     Public Sub WriteBCD(ByVal type As MemoryType, ByVal Initial As String, ByVal BCDValues() As Int32)
         Dim d As New Text.StringBuilder
+        If mAction <> CurrentAction.None Then
+            RaiseEvent WriteError(type, Initial)
+            Exit Sub
+        End If
         Select Case type
             Case MemoryType.DM
                 d.Append("@00WD")
@@ -311,9 +315,7 @@ Public Class PLCX
 
 
         mPort.Output = output
-        ' AfterWriteDone is raised here as soon as the frame is sent, and again by ProcessWriting
-        ' when the reply completes.
-        RaiseEvent AfterWriteDone(type, mInitial)
+        ' AfterWriteDone is raised by ProcessWriting when the reply completes.
     End Sub
 
     Public Sub Read(ByVal type As MemoryType, ByVal Initial As String, ByVal length As Int32)
@@ -370,6 +372,9 @@ Public Class PLCX
     Public Sub ReadWriteClock(ByVal ClockReadOrWrite As Integer, ByVal DateString As String)
         'This sub reads from the time of the PLC
         Dim Ans As String = ""
+        If mAction <> CurrentAction.None Then
+            Exit Sub
+        End If
 
         Dim d As Byte()
         ' Mode 0 reads the clock and mode 1 appends DateString as given. Any other value sends an
@@ -444,7 +449,7 @@ Public Class PLCX
 
     Private Sub ProcessWriting(ByVal message As String)
         Try
-            mTimeOut.Enabled = True
+            mTimeOut.Enabled = False
             mMessage += message
         Catch e As Exception
             Throw (e)
@@ -699,6 +704,8 @@ Public Class PLCX
         ' The flag makes repeated Dispose calls harmless. The port is closed first if open.
         If Not mDisposed Then
             mDisposed = True
+            mTimeOut.Enabled = False
+            mTimeOut.Dispose()
             If mPort.IsOpen Then
                 mPort.Close()
             End If
