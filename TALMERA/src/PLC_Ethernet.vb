@@ -1,16 +1,17 @@
 ''' <summary>
 ''' Sends one UDP request per call and blocks the calling thread until a reply arrives or the
 ''' receive timeout expires. A reply that arrives after its call has timed out stays queued on the
-''' socket and is read as the reply to the next call.
+''' socket. Reads discard queued datagrams before sending, but a write may take it as its reply.
 ''' </summary>
 Public Class PLC_Ethernet
     Private Remote_IP As Net.IPAddress
     Private Local_IP As Net.IPAddress
     ''' <summary>
-    ''' Every ReceiveFrom takes this field ByRef. Because the parameter type is EndPoint, the sender
-    ''' of each reply is copied back here, and later sends go to that address.
+    ''' Every send goes to this address. Replies are received into Reply_EndPoint, so the sender of
+    ''' a reply does not change where later sends go.
     ''' </summary>
     Private Remote_IPEndPoint As Net.IPEndPoint
+    Private Reply_EndPoint As Net.EndPoint
     Private Local_IPEndPoint As Net.IPEndPoint
     Private Ethernet_Socket As Net.Sockets.Socket
 
@@ -39,6 +40,14 @@ Public Class PLC_Ethernet
         ' The socket is never bound. Local_IPEndPoint only supplies the address family, and the
         ' first SendTo picks the local port.
         Ethernet_Socket = New Net.Sockets.Socket(Local_IPEndPoint.AddressFamily, Net.Sockets.SocketType.Dgram, Net.Sockets.ProtocolType.Udp)
+        Reply_EndPoint = New Net.IPEndPoint(Local_IP, 0)
+    End Sub
+
+    Private Sub Discard_Pending_Replies()
+        Dim Stale_Buffer() As Byte = New Byte(1024) {}
+        While Ethernet_Socket.IsBound AndAlso Ethernet_Socket.Available > 0
+            Ethernet_Socket.ReceiveFrom(Stale_Buffer, Reply_EndPoint)
+        End While
     End Sub
 
     ''' <summary>
@@ -95,7 +104,7 @@ Public Class PLC_Ethernet
             Ethernet_Socket.SendTo(SendBuffer, Remote_IPEndPoint)
             Ethernet_Socket.ReceiveTimeout = 500
             Try
-                Ethernet_Socket.ReceiveFrom(RecvBuffer, Remote_IPEndPoint)
+                Ethernet_Socket.ReceiveFrom(RecvBuffer, Reply_EndPoint)
                 Return True
             Catch ex As Exception
                 Return False
@@ -209,10 +218,11 @@ Public Class PLC_Ethernet
             Dim Count As Integer
             ' SendTo sits outside the Try, so a send failure reaches the caller instead of
             ' GotError. ReceiveTimeout stays set on the socket after this call.
+            Discard_Pending_Replies()
             Ethernet_Socket.SendTo(SendBuffer, Remote_IPEndPoint)
             Ethernet_Socket.ReceiveTimeout = 200
             Try
-                Count = Ethernet_Socket.ReceiveFrom(RecvBuffer, Remote_IPEndPoint)
+                Count = Ethernet_Socket.ReceiveFrom(RecvBuffer, Reply_EndPoint)
                 ' A failure in parsing or in a ReadDone handler also raises GotError, and
                 ' AfterReadDone is then skipped.
                 RaiseEvent ReadDone(Initial, Socket_Received_Data(RecvBuffer, Count))
@@ -292,7 +302,7 @@ Public Class PLC_Ethernet
             Ethernet_Socket.SendTo(SendBuffer, Remote_IPEndPoint)
             Ethernet_Socket.ReceiveTimeout = 200
             Try
-                Count = Ethernet_Socket.ReceiveFrom(RecvBuffer, Remote_IPEndPoint)
+                Count = Ethernet_Socket.ReceiveFrom(RecvBuffer, Reply_EndPoint)
                 ' Any reply within the timeout counts as success. Its content is never inspected.
                 RaiseEvent AfterWriteDone(Initial)
             Catch ex As Exception
@@ -345,10 +355,11 @@ Public Class PLC_Ethernet
 
         If Not Ethernet_Socket Is Nothing Then
             Dim Count As Integer
+            Discard_Pending_Replies()
             Ethernet_Socket.SendTo(SendBuffer, Remote_IPEndPoint)
             Ethernet_Socket.ReceiveTimeout = 200
             Try
-                Count = Ethernet_Socket.ReceiveFrom(RecvBuffer, Remote_IPEndPoint)
+                Count = Ethernet_Socket.ReceiveFrom(RecvBuffer, Reply_EndPoint)
                 RaiseEvent ReadDone(Initial, Socket_Received_Data(RecvBuffer, Count))
                 RaiseEvent AfterReadDone(Initial)
             Catch ex As Exception
@@ -421,7 +432,7 @@ Public Class PLC_Ethernet
             Ethernet_Socket.SendTo(SendBuffer, Remote_IPEndPoint)
             Ethernet_Socket.ReceiveTimeout = 200
             Try
-                Count = Ethernet_Socket.ReceiveFrom(RecvBuffer, Remote_IPEndPoint)
+                Count = Ethernet_Socket.ReceiveFrom(RecvBuffer, Reply_EndPoint)
                 RaiseEvent AfterWriteDone(Initial)
             Catch ex As Exception
                 RaiseEvent GotError(Initial)
@@ -439,7 +450,7 @@ Public Class PLC_Ethernet
         Dim RecvBuffer() As Byte = New Byte(1024) {}
 
         ' DateString must hold an even number of hex digits, because each pair becomes one byte.
-        W_CommandWord = "0702" & DateString
+        W_CommandWord = "80000201C80001030000" & "0702" & DateString
         w_count = Len(W_CommandWord)
 
         ReDim SendBuffer((w_count - 2) / 2)
@@ -451,10 +462,10 @@ Public Class PLC_Ethernet
         Next
 
         Ethernet_Socket.SendTo(SendBuffer, Remote_IPEndPoint)
-        ' No timeout is set and nothing is caught here. This waits with whatever ReceiveTimeout an
-        ' earlier call left, which on a fresh socket means it waits until a reply arrives, and a
-        ' timeout exception goes to the caller.
-        Ethernet_Socket.ReceiveFrom(RecvBuffer, Remote_IPEndPoint)
+        ' Nothing is caught here. This waits up to 200 ms for a reply, and a timeout exception
+        ' goes to the caller.
+        Ethernet_Socket.ReceiveTimeout = 200
+        Ethernet_Socket.ReceiveFrom(RecvBuffer, Reply_EndPoint)
 
         RaiseEvent ClockWriteDone()
 
@@ -505,10 +516,11 @@ Public Class PLC_Ethernet
 
         If Not Ethernet_Socket Is Nothing Then
             Dim Count As Integer
+            Discard_Pending_Replies()
             Ethernet_Socket.SendTo(SendBuffer, Remote_IPEndPoint)
             Ethernet_Socket.ReceiveTimeout = 200
             Try
-                Count = Ethernet_Socket.ReceiveFrom(RecvBuffer, Remote_IPEndPoint)
+                Count = Ethernet_Socket.ReceiveFrom(RecvBuffer, Reply_EndPoint)
                 RaiseEvent ReadDone(Initial, Socket_Received_Data(RecvBuffer, Count))
                 RaiseEvent AfterReadDone(Initial)
             Catch ex As Exception
@@ -581,7 +593,7 @@ Public Class PLC_Ethernet
             Ethernet_Socket.SendTo(SendBuffer, Remote_IPEndPoint)
             Ethernet_Socket.ReceiveTimeout = 200
             Try
-                Count = Ethernet_Socket.ReceiveFrom(RecvBuffer, Remote_IPEndPoint)
+                Count = Ethernet_Socket.ReceiveFrom(RecvBuffer, Reply_EndPoint)
                 RaiseEvent AfterWriteDone(Initial)
             Catch ex As Exception
                 RaiseEvent GotError(Initial)
@@ -611,10 +623,12 @@ Public Class PLC_Ethernet
             w_byte_count = w_byte_count + 1
         Next
 
+        Discard_Pending_Replies()
         Ethernet_Socket.SendTo(SendBuffer, Remote_IPEndPoint)
         ' This has the same timeout and exception behaviour as WriteClock. It returns only the
         ' first four-digit word of the payload.
-        Count = Ethernet_Socket.ReceiveFrom(RecvBuffer, Remote_IPEndPoint)
+        Ethernet_Socket.ReceiveTimeout = 200
+        Count = Ethernet_Socket.ReceiveFrom(RecvBuffer, Reply_EndPoint)
         Return Socket_Received_Data(RecvBuffer, Count)(0)
     End Function
 
@@ -661,12 +675,11 @@ Public Class PLC_Ethernet
         Next
 
         Counter2 = 0
-        ' The upper bound is (length - 1) / 4, rounded to the nearest integer. For 8 hex digits
-        ' that is 7 / 4 = 1.75, which rounds to 2, so there are three slots for two words and the
-        ' last one stays Nothing. An empty payload gives one slot, also Nothing.
-        ReDim RET_String((Hold_String2.Length - 1) / 4)
+        ' The upper bound is (length - 1) \ 4, so there is one slot per word and a shorter last
+        ' word gets its own slot. An empty payload gives one slot, which stays Nothing.
+        ReDim RET_String((Hold_String2.Length - 1) \ 4)
         For Counter = 0 To Hold_String2.Length - 1 Step 4
-            RET_String(Counter2) = Hold_String2.Substring(Counter, 4)
+            RET_String(Counter2) = Hold_String2.Substring(Counter, Math.Min(4, Hold_String2.Length - Counter))
             Counter2 += 1
         Next
 
