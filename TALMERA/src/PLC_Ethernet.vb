@@ -463,9 +463,10 @@ Public Class PLC_Ethernet
 
         Ethernet_Socket.SendTo(SendBuffer, Remote_IPEndPoint)
         ' Nothing is caught here. This waits up to 200 ms for a reply, and a timeout exception
-        ' goes to the caller.
+        ' goes to the caller, as does a reply whose FINS end code (bytes 12 and 13) is not normal completion.
         Ethernet_Socket.ReceiveTimeout = 200
         Ethernet_Socket.ReceiveFrom(RecvBuffer, Reply_EndPoint)
+        If (RecvBuffer(12) And &H7F) <> 0 Or (RecvBuffer(13) And &H3F) <> 0 Then Throw New Exception("Clock write failed, FINS end code " & RecvBuffer(12).ToString("X2") & RecvBuffer(13).ToString("X2"))
 
         RaiseEvent ClockWriteDone()
 

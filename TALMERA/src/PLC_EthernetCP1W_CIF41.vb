@@ -12,6 +12,7 @@ Public Class PLC_EthernetCP1W_CIF41
     Private Remote_IP As System.Net.IPAddress
     Private Local_IP As System.Net.IPAddress
     Private Remote_IPEndPoint As System.Net.IPEndPoint
+    Private Reply_EndPoint As System.Net.EndPoint
     Private Local_IPEndPoint As System.Net.IPEndPoint
     Private Ethernet_Socket As System.Net.Sockets.Socket
 
@@ -47,6 +48,8 @@ Public Class PLC_EthernetCP1W_CIF41
         ' LocalIP only chooses the address family. The socket is not bound here, so the system
         ' picks the local address and port on the first SendTo.
         Ethernet_Socket = New System.Net.Sockets.Socket(Local_IPEndPoint.AddressFamily, Net.Sockets.SocketType.Dgram, Net.Sockets.ProtocolType.Udp)
+        ' Replies are received into Reply_EndPoint, so a reply's sender does not change where later sends go.
+        Reply_EndPoint = New System.Net.IPEndPoint(Local_IP, 0)
 
     End Sub
 
@@ -92,11 +95,12 @@ Public Class PLC_EthernetCP1W_CIF41
 
         Next
         If Ethernet_Socket Is Nothing = False Then
+            DiscardPendingReplies(IncomingByteArray)
             ' A send failure throws to the caller instead of returning False.
             Ethernet_Socket.SendTo(FrameByteArray, Remote_IPEndPoint)
             Ethernet_Socket.ReceiveTimeout = 200
             Try
-                Ethernet_Socket.ReceiveFrom(IncomingByteArray, Remote_IPEndPoint)
+                Ethernet_Socket.ReceiveFrom(IncomingByteArray, Reply_EndPoint)
                 MyResult = True
             Catch ex As Exception
                 MyResult = False
@@ -226,6 +230,7 @@ Public Class PLC_EthernetCP1W_CIF41
         Next
         ' When the socket is Nothing, no event is raised at all.
         If Ethernet_Socket Is Nothing = False Then
+            DiscardPendingReplies(IncomingByteArray)
             ' SendTo is outside the Try, so a send failure reaches the caller instead of GotError.
             Ethernet_Socket.SendTo(FrameByteArray, Remote_IPEndPoint)
             ' ReceiveTimeout stays set on the socket, so the 200 ms also applies to later calls
@@ -235,7 +240,7 @@ Public Class PLC_EthernetCP1W_CIF41
             ' exception thrown by a ReadDone or AfterReadDone handler, because they run inside
             ' this Try.
             Try
-                Dim tmp_length As Integer = Ethernet_Socket.ReceiveFrom(IncomingByteArray, Remote_IPEndPoint)
+                Dim tmp_length As Integer = Ethernet_Socket.ReceiveFrom(IncomingByteArray, Reply_EndPoint)
                 ' AfterReadDone is raised only after every ReadDone handler has returned.
                 RaiseEvent ReadDone(Initial, Socket_Received_Data(IncomingByteArray, tmp_length))
                 RaiseEvent AfterReadDone(Initial)
@@ -303,6 +308,7 @@ Public Class PLC_EthernetCP1W_CIF41
         ' The count field comes from Length alone and the data from every element of Values. The
         ' two are not checked against each other.
         IncomingDataString = FrameEndConstantString + "010282" + DM_Address + "00" + FrameCurrentHexString + text_values
+        DiscardPendingReplies(IncomingByteArray)
 
         i1 = Len(IncomingDataString) 'Frame Data Array  length
         ReDim FrameByteArray(((i1 - 2) / 2))
@@ -318,7 +324,7 @@ Public Class PLC_EthernetCP1W_CIF41
             Ethernet_Socket.SendTo(FrameByteArray, Remote_IPEndPoint)
             Ethernet_Socket.ReceiveTimeout = 200
             Try
-                Dim tmp_length As Integer = Ethernet_Socket.ReceiveFrom(IncomingByteArray, Remote_IPEndPoint)
+                Dim tmp_length As Integer = Ethernet_Socket.ReceiveFrom(IncomingByteArray, Reply_EndPoint)
                 ' Any reply counts as done; its content is not checked.
                 RaiseEvent AfterWriteDone(Initial)
             Catch ex As Exception
@@ -353,6 +359,7 @@ Public Class PLC_EthernetCP1W_CIF41
         End While
         ' Same frame as ReadDM; only the two characters after 0101 differ.
         IncomingDataString = FrameEndConstantString + "0101B2" + DM_Address + "00" + FrameCurrentHexString
+        DiscardPendingReplies(IncomingByteArray)
         i1 = Len(IncomingDataString) 'Frame Data Array  length
         ReDim FrameByteArray(((i1 - 2) / 2))
         For j As Integer = 1 To i1 Step 2
@@ -367,7 +374,7 @@ Public Class PLC_EthernetCP1W_CIF41
             Ethernet_Socket.SendTo(FrameByteArray, Remote_IPEndPoint)
             Ethernet_Socket.ReceiveTimeout = 200
             Try
-                Dim tmp_length As Integer = Ethernet_Socket.ReceiveFrom(IncomingByteArray, Remote_IPEndPoint)
+                Dim tmp_length As Integer = Ethernet_Socket.ReceiveFrom(IncomingByteArray, Reply_EndPoint)
                 RaiseEvent ReadDone(Initial, Socket_Received_Data(IncomingByteArray, tmp_length))
                 RaiseEvent AfterReadDone(Initial)
             Catch ex As Exception
@@ -426,6 +433,7 @@ Public Class PLC_EthernetCP1W_CIF41
         Next
 
         IncomingDataString = FrameEndConstantString + "0102B2" + DM_Address + "00" + FrameCurrentHexString + text_values
+        DiscardPendingReplies(IncomingByteArray)
 
         i1 = Len(IncomingDataString) 'Frame Data Array  length
         ReDim FrameByteArray(((i1 - 2) / 2))
@@ -441,7 +449,7 @@ Public Class PLC_EthernetCP1W_CIF41
             Ethernet_Socket.SendTo(FrameByteArray, Remote_IPEndPoint)
             Ethernet_Socket.ReceiveTimeout = 200
             Try
-                Dim tmp_length As Integer = Ethernet_Socket.ReceiveFrom(IncomingByteArray, Remote_IPEndPoint)
+                Dim tmp_length As Integer = Ethernet_Socket.ReceiveFrom(IncomingByteArray, Reply_EndPoint)
                 RaiseEvent AfterWriteDone(Initial)
             Catch ex As Exception
                 RaiseEvent GotError(Initial)
@@ -464,7 +472,7 @@ Public Class PLC_EthernetCP1W_CIF41
         Dim IncomingDataString As String
         Dim IncomingDataLength As Integer
 
-        IncomingDataString = "0702" + DateString
+        IncomingDataString = "80000300650000FB0004" + "0702" + DateString
 
         IncomingDataLength = Len(IncomingDataString) 'Frame Data Array  length
         ReDim FrameByteArray(((IncomingDataLength - 2) / 2))
@@ -477,9 +485,12 @@ Public Class PLC_EthernetCP1W_CIF41
 
         Next
         ' There is no Nothing check and no Try here, so a send failure or a timeout throws to the
-        ' caller. ClockWriteDone follows any reply, whatever its content.
+        ' caller. A reply whose FINS end code (bytes 12 and 13) is not normal completion also throws.
+        DiscardPendingReplies(IncomingByteArray)
         Ethernet_Socket.SendTo(FrameByteArray, Remote_IPEndPoint)
-        Ethernet_Socket.ReceiveFrom(IncomingByteArray, Remote_IPEndPoint)
+        Ethernet_Socket.ReceiveTimeout = 200
+        Ethernet_Socket.ReceiveFrom(IncomingByteArray, Reply_EndPoint)
+        If (IncomingByteArray(12) And &H7F) <> 0 Or (IncomingByteArray(13) And &H3F) <> 0 Then Throw New Exception("Clock write failed, FINS end code " & IncomingByteArray(12).ToString("X2") & IncomingByteArray(13).ToString("X2"))
 
         'PLC Report: Write successful
         RaiseEvent ClockWriteDone()
@@ -512,6 +523,7 @@ Public Class PLC_EthernetCP1W_CIF41
         End While
         ' Same frame as ReadDM; only the two characters after 0101 differ.
         IncomingDataString = FrameEndConstantString + "0101B0" + DM_Address + "00" + FrameCurrentHexString
+        DiscardPendingReplies(IncomingByteArray)
         i1 = Len(IncomingDataString) 'Frame Data Array  length
         ReDim FrameByteArray(((i1 - 2) / 2))
         For j As Integer = 1 To i1 Step 2
@@ -526,7 +538,7 @@ Public Class PLC_EthernetCP1W_CIF41
             Ethernet_Socket.SendTo(FrameByteArray, Remote_IPEndPoint)
             Ethernet_Socket.ReceiveTimeout = 200
             Try
-                Dim tmp_length As Integer = Ethernet_Socket.ReceiveFrom(IncomingByteArray, Remote_IPEndPoint)
+                Dim tmp_length As Integer = Ethernet_Socket.ReceiveFrom(IncomingByteArray, Reply_EndPoint)
                 RaiseEvent ReadDone(Initial, Socket_Received_Data(IncomingByteArray, tmp_length))
                 RaiseEvent AfterReadDone(Initial)
             Catch ex As Exception
@@ -585,6 +597,7 @@ Public Class PLC_EthernetCP1W_CIF41
         Next
 
         IncomingDataString = FrameEndConstantString + "0102B0" + DM_Address + "00" + FrameCurrentHexString + text_values
+        DiscardPendingReplies(IncomingByteArray)
 
         i1 = Len(IncomingDataString) 'Frame Data Array  length
         ReDim FrameByteArray(((i1 - 2) / 2))
@@ -600,7 +613,7 @@ Public Class PLC_EthernetCP1W_CIF41
             Ethernet_Socket.SendTo(FrameByteArray, Remote_IPEndPoint)
             Ethernet_Socket.ReceiveTimeout = 200
             Try
-                Dim tmp_length As Integer = Ethernet_Socket.ReceiveFrom(IncomingByteArray, Remote_IPEndPoint)
+                Dim tmp_length As Integer = Ethernet_Socket.ReceiveFrom(IncomingByteArray, Reply_EndPoint)
                 RaiseEvent AfterWriteDone(Initial)
             Catch ex As Exception
                 RaiseEvent GotError(Initial)
@@ -635,10 +648,12 @@ Public Class PLC_EthernetCP1W_CIF41
             DataArrayPosition = DataArrayPosition + 1
 
         Next
+        DiscardPendingReplies(IncomingByteArray)
         Ethernet_Socket.SendTo(FrameByteArray, Remote_IPEndPoint)
-        ' No timeout is set here. On a socket whose timeout was never set, ReceiveTimeout is 0, so
-        ' this waits until a reply arrives.
-        Dim incoming_length2 As Integer = Ethernet_Socket.ReceiveFrom(IncomingByteArray, Remote_IPEndPoint)
+        ' The same 200 ms timeout as the other calls is set here, so a missing reply throws to the
+        ' caller.
+        Ethernet_Socket.ReceiveTimeout = 200
+        Dim incoming_length2 As Integer = Ethernet_Socket.ReceiveFrom(IncomingByteArray, Reply_EndPoint)
         Dim tmp_values() As String
         ReDim tmp_values(0)
         tmp_values = Socket_Received_Data(IncomingByteArray, incoming_length2)
@@ -647,6 +662,14 @@ Public Class PLC_EthernetCP1W_CIF41
 
     End Function
 
+
+    Private Sub DiscardPendingReplies(Buffer() As Byte)
+        ' Replies still queued from an earlier request are read and ignored before a new one is sent.
+        Dim tmp_endpoint As System.Net.EndPoint = Remote_IPEndPoint
+        While Ethernet_Socket IsNot Nothing AndAlso Ethernet_Socket.IsBound AndAlso Ethernet_Socket.Available > 0
+            Ethernet_Socket.ReceiveFrom(Buffer, tmp_endpoint)
+        End While
+    End Sub
 
     Private Function Socket_Received_Data(ByVal RX_Data() As Byte, ByVal RX_Count As Integer) As String()
 
@@ -681,8 +704,8 @@ Public Class PLC_EthernetCP1W_CIF41
         For i = 15 To RX_Count Step 20
             Dim result As String = ""
             For j As Integer = 0 To 19
-                ' A reply of 1015 bytes or more makes i + j pass 1024, which throws
-                ' IndexOutOfRangeException.
+                ' Entries past RX_Count are not read, so i + j stays within the array.
+                If i + j > RX_Count Then Exit For
                 result = result + RX_Data_String(i + j)
             Next
             tmp_data_string = tmp_data_string + result
@@ -690,9 +713,9 @@ Public Class PLC_EthernetCP1W_CIF41
         Next
 
         Dim j1 As Integer = 0
-        ' With 14 reply bytes or fewer the string is empty and (0 - 1) / 4 rounds to 0, so the
+        ' With 14 reply bytes or fewer the string is empty and (0 - 1) \ 4 is 0, so the
         ' result is a one-element array holding Nothing.
-        ReDim Socket_Received_Data(((tmp_data_string.Length - 1) / 4))
+        ReDim Socket_Received_Data(((tmp_data_string.Length - 1) \ 4))
         For x As Integer = 0 To (tmp_data_string.Length - 1) Step 4
             ' Every 4 hex characters, which is two reply bytes, become one word. For example, an
             ' 18-byte reply ending in 12h 34h 56h 78h gives {"1234", "5678"}.
