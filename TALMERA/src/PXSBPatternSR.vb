@@ -82,12 +82,12 @@ Public Class PXSBPatternSR
         If mPLC.IsPortOpen = False Then
             Throw New Exception(MLString.ml_string(964, "Cannot use port, please use correct COM"))
         End If
-        mSlot = slot
-        mOldMath = oldMath
-        mPattern = pattern
         If mPLC.IsBusy Then
             Throw New Exception(MLString.ml_string(834, "Cannot use port,it is already in use"))
         End If
+        mSlot = slot
+        mOldMath = oldMath
+        mPattern = pattern
         mAction = CurrentAction.Writing
         mWriteIndex = 0
         mCheckRTravel = False
@@ -127,6 +127,9 @@ Public Class PXSBPatternSR
         If mPLC.IsPortOpen = False Then
             Throw New Exception(MLString.ml_string(964, "Cannot use port, please use correct COM"))
         End If
+        If mPLC.IsBusy Then
+            Throw New Exception(MLString.ml_string(834, "Cannot use port,it is already in use"))
+        End If
         mSlot = slot
         mOldMath = oldMath
         If mOldMath Then
@@ -136,9 +139,6 @@ Public Class PXSBPatternSR
         End If
         mPattern.Loading = True
 
-        If mPLC.IsBusy Then
-            Throw New Exception(MLString.ml_string(834, "Cannot use port,it is already in use"))
-        End If
         mAction = CurrentAction.Reading
         mCheckRTravel = False
         mSFLeft = 239 + (mSlot - 1) * 60
