@@ -80,13 +80,14 @@ Public Class PXSCPatternSR
         ' The open-port check throws before any field is changed.
         If Not mPLC.IsPortOpen Then Throw New Exception(MLString.ml_string(964, "Cannot use port, please use correct COM"))
 
+        If mPLC.IsBusy Then
+            Throw New Exception(MLString.ml_string(834, "Cannot use port,it is already in use")) 'otherwise,throw and exception
+        End If
+
         mSlot = slot 'set instance variables
         mOldMath = oldMath
         mPattern = pattern
 
-        If mPLC.IsBusy Then
-            Throw New Exception(MLString.ml_string(834, "Cannot use port,it is already in use")) 'otherwise,throw and exception
-        End If
         mAction = CurrentAction.Writing
         mWriteIndex = 0
         mCheckRTravel = False
@@ -126,6 +127,10 @@ Public Class PXSCPatternSR
 
         If Not mPLC.IsPortOpen Then Throw New Exception(MLString.ml_string(964, "Cannot use port, please use correct COM"))
 
+        If mPLC.IsBusy Then
+            Throw New Exception(MLString.ml_string(834, "Cannot use port,it is already in use")) 'otherwise throw and exception
+        End If
+
         mSlot = slot 'set instance variables'
 
         mOldMath = oldMath
@@ -138,9 +143,6 @@ Public Class PXSCPatternSR
 
         ' Loading stays True until the reverse passes end and GotPattern is raised.
         mPattern.Loading = True 'set Loading equal to true
-        If mPLC.IsBusy Then
-            Throw New Exception(MLString.ml_string(834, "Cannot use port,it is already in use")) 'otherwise throw and exception
-        End If
         mAction = CurrentAction.Reading
         ' This is reset on each transfer so the first reverse-footage reply is taken as RTravel.
         mCheckRTravel = False
