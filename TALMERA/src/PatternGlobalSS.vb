@@ -20,7 +20,7 @@ Public Class PatternGlobalSS
     Private mInitialSettingsToReadWrite As Integer
     ''' <summary>
     ''' mTravel is the upper bound for setting 1955; m30 is the address of the latest copy-to-all
-    ''' write.
+    ''' write, or -1 once the copy has finished.
     ''' </summary>
     Private mTravel, m30 As Integer
     Private v30(0) As Integer
@@ -381,6 +381,7 @@ Public Class PatternGlobalSS
             Case m30.ToString
                 cnt30 += 1
                 If cnt30 = 31 Then
+                    m30 = -1
                     common.doBalloon(v30(0) & " For " & lblSetting.Text & " Written To All 30 Patterns", 7)
                 Else
                     WriteValueToAll30(cnt30, SettingDM30, v30)
