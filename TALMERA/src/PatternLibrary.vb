@@ -96,7 +96,9 @@ Public Class PatternLibrary
         '  download is complete, so download event set PBar to false
         'File comes down with the kosi file name from web server.  change it to pattern name so the will be in Kosi for choosing in designer.
         ' if file name already there, delete the downloaded file (it will be same file)
-        If IO.File.Exists(KosiPatternPath & PName & ".txt") Then
+        If String.Equals(FlleNme, PName & ".txt", StringComparison.OrdinalIgnoreCase) Then
+            ' The server file already carries the pattern's name, so there is nothing to rename.
+        ElseIf IO.File.Exists(KosiPatternPath & PName & ".txt") Then
             MsgBox("File Already exists")
             ' The existing file named after the pattern is kept, and only the freshly downloaded
             ' copy is removed.
@@ -141,7 +143,9 @@ Public Class PatternLibrary
         ' download is complete, so download event set PBar to false
         ' File comes down with the kosi file name from web server.  change it to pattern name.
         ' if file name already there, delete the downloaded file
-        If IO.File.Exists(PDFPath & PName & ".pdf") Then
+        If String.Equals(FlleNme, PName & ".pdf", StringComparison.OrdinalIgnoreCase) Then
+            ' The server file already carries the pattern's name, so there is nothing to rename.
+        ElseIf IO.File.Exists(PDFPath & PName & ".pdf") Then
             MsgBox("File Already exists")
             IO.File.Delete(PDFPath & FlleNme)
             ' When a same-named PDF already exists, it is not opened.
