@@ -44,6 +44,7 @@ Public Class PatternList
                 Dim tmlistItem = New TouchListDefaultItem(lstPatterns)
                 ' Every file is written here, but index only advances on a match, so a
                 ' non-matching path is overwritten and Patterns(i) stays the path of list item i.
+                If index > Patterns.GetUpperBound(0) Then ReDim Preserve Patterns(index * 2)
                 Patterns(index) = fFile
                 fpos1 = fFile.LastIndexOf("\") + 1
                 ' The extension is compared without its dot and case-sensitively: "C:\P\a.pat"
@@ -70,7 +71,8 @@ Public Class PatternList
             ' update the list and let me see it
             lstPatterns.UpdateList()
         Catch ex As Exception
-
+            lstPatterns.UpdateList()
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
