@@ -1003,7 +1003,7 @@ Public Class PatternMicsPerLoad
                     startBoard = CInt(values.ForwardStartBoard(lp))
                 End If
 
-                If values.ForwardStartBoard(lp) = "" Then
+                If values.ForwardStartBoard(lp) = "" Or values.ForwardStopBoard(lp) = "" Then
                     stopBoard = 38
                 Else
                     stopBoard = CInt(values.ForwardStopBoard(lp))
@@ -1052,7 +1052,7 @@ Public Class PatternMicsPerLoad
                     reverseStart = CInt(values.ReverseStartBoard(lp))
                 End If
 
-                If values.ReverseStartBoard(lp) = "" Then
+                If values.ReverseStartBoard(lp) = "" Or values.ReverseStopBoard(lp) = "" Then
                     reverseStop = 38
                 Else
                     reverseStop = CInt(values.ReverseStopBoard(lp))
@@ -1106,7 +1106,7 @@ Public Class PatternMicsPerLoad
             mBackEndStripSpeedAdjustment = values.BackEndStripSpeedAdjustment
             mOpen4 = values.Open4
             mOpen5 = values.Open5
-            mDropBrushInReverse = values.AdvanceBufferDrop
+            mDropBrushInReverse = values.DropBrushInReverse
         Catch exp As Exception
 
             MsgBox(exp.Message)
@@ -1170,6 +1170,7 @@ Public Class PatternMicsPerLoad
 
             message = message & vbCrLf
             message = message & "Pattern adjustments may be required."
+            MsgBox(message)
 
         End If
 
@@ -1333,9 +1334,9 @@ Public Class PatternMicsPerLoad
                         ReDim Preserve ret(1, idx)
                         ret(0, idx) = fS
                         If fE <= rE Then
-                            ret(1, idx) = rE
+                            ret(1, idx) = fS - rE
                         Else
-                            ret(1, idx) = fE
+                            ret(1, idx) = fS - fE
                         End If
                         idx = idx + 1
                     End If
@@ -1457,6 +1458,10 @@ Public Class PatternMicsPerLoad
     End Function
 
     Private Sub mForward_LoadError(description As String, index As Integer, code As Integer) Handles mForward.LoadError
+        RaiseEvent LoadError(description, index, code)
+    End Sub
+
+    Private Sub mReverse_LoadError(description As String, index As Integer, code As Integer) Handles mReverse.LoadError
         RaiseEvent LoadError(description, index, code)
     End Sub
 

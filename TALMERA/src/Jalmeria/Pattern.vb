@@ -1016,9 +1016,9 @@ Public Class Pattern
                 End If
 
                 If mStuff(i) = "" Then startBoard = 2 Else startBoard = CInt(mStuff(i))
-                ' When the start field is blank, boards default to 2 and 38; that test also
-                ' governs the stop board.
-                If mStuff(i) = "" Then stopBoard = 38 Else stopBoard = CInt(mStuff(i + 15))
+                ' When the start field is blank, boards default to 2 and 38; a blank stop field
+                ' also gives 38.
+                If mStuff(i) = "" Or mStuff(i + 15) = "" Then stopBoard = 38 Else stopBoard = CInt(mStuff(i + 15))
                 If mStuff(i + 30) = "" Then loads = 0 Else loads = CInt(mStuff(i + 30))
                 speed = CInt(mStuff(i + 45))
                 footage = CSng(Decimal.Round(CDec(mStuff(i + 122)), 1))
@@ -1041,7 +1041,7 @@ Public Class Pattern
                 End If
 
                 If mStuff(i) = "" Then startBoard = 2 Else startBoard = CInt(mStuff(i))
-                If mStuff(i) = "" Then stopBoard = 38 Else stopBoard = CInt(mStuff(i + 15))
+                If mStuff(i) = "" Or mStuff(i + 15) = "" Then stopBoard = 38 Else stopBoard = CInt(mStuff(i + 15))
                 If mStuff(i + 30) = "" Then loads = 0 Else loads = CInt(mStuff(i + 30))
                 speed = CInt(mStuff(i + 45))
                 footage = CSng(Decimal.Round(CDec(mStuff(i + 136)), 1))
@@ -1216,7 +1216,7 @@ Public Class Pattern
                     Exit For
                 End If
                 If fileValues.ForwardStartBoard(i) = "" Then startBoard = 2 Else startBoard = CInt(fileValues.ForwardStartBoard(i))
-                If fileValues.ForwardStartBoard(i) = "" Then stopBoard = 38 Else stopBoard = CInt(fileValues.ForwardStopBoard(i))
+                If fileValues.ForwardStartBoard(i) = "" Or fileValues.ForwardStopBoard(i) = "" Then stopBoard = 38 Else stopBoard = CInt(fileValues.ForwardStopBoard(i))
                 If fileValues.ForwardLoads(i) = "" Then loads = 0 Else loads = CInt(fileValues.ForwardLoads(i))
                 speed = fileValues.ForwardSpeed(i)
                 footage = CSng(Decimal.Round(CDec(fileValues.ForwardEndfootage(i)), 1))
@@ -1234,7 +1234,7 @@ Public Class Pattern
                     Exit For
                 End If
                 If fileValues.ReverseStartBoard(i) = "" Then startBoard = 2 Else startBoard = CInt(fileValues.ReverseStartBoard(i))
-                If fileValues.ReverseStartBoard(i) = "" Then stopBoard = 38 Else stopBoard = CInt(fileValues.ReverseStopBoard(i))
+                If fileValues.ReverseStartBoard(i) = "" Or fileValues.ReverseStopBoard(i) = "" Then stopBoard = 38 Else stopBoard = CInt(fileValues.ReverseStopBoard(i))
                 If fileValues.ReverseLoads(i) = "" Then loads = 0 Else loads = CInt(fileValues.ReverseLoads(i))
                 speed = fileValues.ReverseSpeed(i)
                 footage = CSng(Decimal.Round(CDec(fileValues.ReverseEndfootage(i)), 1))
@@ -1557,6 +1557,10 @@ Public Class Pattern
     End Function
 
     Private Sub mForward_LoadError(ByVal description As String, ByVal index As Integer, ByVal code As Integer) Handles mForward.LoadError
+        RaiseEvent LoadError(description, index, code)
+    End Sub
+
+    Private Sub mReverse_LoadError(ByVal description As String, ByVal index As Integer, ByVal code As Integer) Handles mReverse.LoadError
         RaiseEvent LoadError(description, index, code)
     End Sub
 End Class
