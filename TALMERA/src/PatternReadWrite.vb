@@ -92,8 +92,8 @@ Public Class PatternReadWrite
         End While
         PatternName = PatternName.Replace("_", " ")
         Dim stringVal As String = StringToHex(PatternName)
-        ' Only the first 40 hex digits are kept, giving 10 words of 4 digits.
-        While stringVal.Length > 40
+        ' Only the first 80 hex digits are kept, giving 20 words of 4 digits.
+        While stringVal.Length > 80
             stringVal = stringVal.Remove(stringVal.Length - 1, 1)
         End While
         Dim strtmp((CInt(stringVal.Length / 4) - 1)) As String
@@ -161,6 +161,8 @@ Public Class PatternReadWrite
             file = New System.IO.StreamWriter("KosiErrorLog.log", True)
             file.WriteLine(Format(DateAndTime.Now(), "MM/dd/yyyy hh:mm:ss") + " " + ex.Message)
             file.Close()
+            mPattern.Loading = False
+            RaiseEvent GotError(ex.Message)
         End Try
 
     End Sub
@@ -226,6 +228,7 @@ Public Class PatternReadWrite
             file = New System.IO.StreamWriter("KosiErrorLog.log", True)
             file.WriteLine(Format(DateAndTime.Now(), "MM/dd/yyyy hh:mm:ss") + " " + ex.Message)
             file.Close()
+            RaiseEvent GotError(ex.Message)
         End Try
 
     End Sub
@@ -331,6 +334,8 @@ Public Class PatternReadWrite
             file = New System.IO.StreamWriter("KosiErrorLog.log", True)
             file.WriteLine(Format(DateAndTime.Now(), "MM/dd/yyyy hh:mm:ss") + " " + ex.Message)
             file.Close()
+            mPattern.Loading = False
+            RaiseEvent GotError(ex.Message)
         End Try
     End Sub
     Private Sub mOmron_DataReceived(sender As Object, e As PlcComEventArgs) Handles mOmron.DataReceived
@@ -624,6 +629,7 @@ Public Class PatternReadWrite
             file = New System.IO.StreamWriter("KosiErrorLog.log", True)
             file.WriteLine(Format(DateAndTime.Now(), "MM/dd/yyyy hh:mm:ss") + " " + ex.Message)
             file.Close()
+            RaiseEvent GotError(ex.Message)
         End Try
 
     End Sub
