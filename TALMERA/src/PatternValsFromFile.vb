@@ -397,6 +397,7 @@ Public Class PatternValsFromFile
         Else
             DropDuster = test(243)
         End If
+        If test(244) = "" Then test(244) = CStr(0)
         Open1 = test(244)
         If test(245) = "" Then test(245) = CStr(50)
         If CInt(test(245)) = 0 Then
@@ -452,7 +453,9 @@ Public Class PatternValsFromFile
         Else
             BackEndStripSpeedAdjustment = test(252)
         End If
+        If test(253) = "" Then test(253) = CStr(0)
         Open4 = test(253)
+        If test(254) = "" Then test(254) = CStr(0)
         Open5 = test(254)
         If test(255) = "" Or test(255) = "0" Then
             test(255) = Travel

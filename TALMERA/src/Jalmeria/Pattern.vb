@@ -1070,6 +1070,7 @@ Public Class Pattern
             If CInt(mStuff(242)) = 0 Then mDropSqueegee = 190 Else mDropSqueegee = mStuff(242)
             If mStuff(243) = "" Then mStuff(243) = 190
             If CInt(mStuff(243)) = 0 Then mDropDuster = 190 Else mDropDuster = mStuff(243)
+            If mStuff(244) = "" Then mStuff(244) = 0
             mOpen1 = mStuff(244)
             If mStuff(245) = "" Then mStuff(245) = 50
             If CInt(mStuff(245)) = 0 Then mLastCleanerSquirt = 50 Else mLastCleanerSquirt = mStuff(245)
@@ -1089,7 +1090,9 @@ Public Class Pattern
             If CInt(mStuff(251)) = 0 Then mVacuumOnLocation = 50 Else mVacuumOnLocation = mStuff(251)
             If mStuff(252) = "" Then mStuff(252) = 4552
             If CInt(mStuff(252)) = 0 Then mBackEndStripSpeedAdjustment = 4552 Else mBackEndStripSpeedAdjustment = mStuff(252)
+            If mStuff(253) = "" Then mStuff(253) = 0
             mOpen4 = mStuff(253)
+            If mStuff(254) = "" Then mStuff(254) = 0
             mOpen5 = mStuff(254)
             ' A blank or "0" DropBrushInReverse becomes the travel distance; the property getter
             ' also clamps it to Travel.
