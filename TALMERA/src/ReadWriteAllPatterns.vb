@@ -174,6 +174,7 @@ Public Class ReadWriteAllPatterns
     End Sub
     Private Sub btnRead_Click(sender As Object, e As EventArgs) Handles btnRead.Click
         If DoQuestionBalloon("Read Pattern All Patterns and Save to a single file?") <> vbNo Then
+            ds.Tables("Data").Rows.Clear()
             ReadPatterns(1)
         End If
     End Sub
