@@ -200,6 +200,7 @@ Public Class SSKPIO
         ' is requested and the chain stops here.
         If mCheckMachine = False Then
             common.doBalloon(MLString.ml_string(1674, "This is not the correct Lane Machine"), -1)
+            EndChain()
             Exit Sub
         End If
         If Initial = "0073" Then
@@ -209,6 +210,7 @@ Public Class SSKPIO
         ElseIf Initial = "0585" Then
             If mPassword = False Then
                 common.doBalloon(MLString.ml_string(1674, "This is not the correct Lane Machine"), -1)
+                EndChain()
                 Exit Sub
             End If
             ' This parses as (mAction = CurrentAction.Reading) = True, so it is only the Reading
@@ -318,11 +320,25 @@ Public Class SSKPIO
         LevelBar1.Invoke(SetLevelBar, objects)
     End Sub
 
+    Private Sub EndChain()
+        If mAction = CurrentAction.Reading Then
+            Invoke(Sub() btnRead.Enabled = True)
+        Else
+            Invoke(Sub() btnSend.Enabled = True)
+        End If
+        Dim objects(1) As Object
+        objects(0) = 0
+        objects(1) = False
+        LevelBar1.Invoke(SetLevelBar, objects)
+    End Sub
+
     Private Sub mPLC_ReadError(type As PLC.MemoryType, Initial As String) Handles mPLC.ReadError
         common.doBalloon(MLString.ml_string(1472, "Read Timed Out"), 3)
+        EndChain()
     End Sub
     Private Sub mPLC_WriteError(type As PLC.MemoryType, Initial As String) Handles mPLC.WriteError
         common.doBalloon(MLString.ml_string(1473, "Write Timed Out"), 3)
+        EndChain()
     End Sub
 
     ''' <summary>
