@@ -245,6 +245,7 @@ Public Class SSKPIO_CP1L
                     ' The grid is filled only after every address has been read, through the
                     ' delegate so the grid is touched on its own thread.
                     grd.Invoke(SetGridValuesAfterReadSub)
+                    BarIndex = 0
 
                 Else
                     mPLC.Read(PLCTC.MemoryType.DM, DMValue(DMIndex), 1)
@@ -272,10 +273,10 @@ Public Class SSKPIO_CP1L
             Case Else
                 ' values(0) is stored as text in the slot the chain is currently on.
                 GridValue(DMIndex) = values(0)
+                ' Counts setting replies only, not the two probe reads.
+                BarIndex += 1
 
         End Select
-        ' Counts every reply, including the two probe reads.
-        BarIndex += 1
         Dim obj(1) As Object
 
 
@@ -286,10 +287,27 @@ Public Class SSKPIO_CP1L
 
     Private Sub mPLC_ReadError(type As PLCTC.MemoryType, Initial As String) Handles mPLC.ReadError
         doBalloon(ml_string(1472, "Read Timed Out"), 3)
+        EndRunAfterError()
     End Sub
 
     Private Sub mPLC_WriteError(type As PLCTC.MemoryType, Initial As String) Handles mPLC.WriteError
         doBalloon(ml_string(1473, "Write Timed Out"), 3)
+        EndRunAfterError()
+    End Sub
+
+    Private Sub EndRunAfterError()
+        Invoke(Sub()
+                   If mAction = CurrentAction.Reading Then
+                       btnRead.Enabled = True
+                   Else
+                       btnSend.Enabled = True
+                   End If
+               End Sub)
+        BarIndex = 0
+        Dim obj(1) As Object
+        obj(0) = BarIndex
+        obj(1) = False
+        LevelBar1.Invoke(SetLevelBar, obj)
     End Sub
 
     Private Sub btnRead_Click(sender As System.Object, e As System.EventArgs) Handles btnRead.Click
