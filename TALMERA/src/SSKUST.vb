@@ -203,6 +203,7 @@ Public Class SSKUST
 
         If mCheckMachine = False Then
             MessageBox.Show(ml_string(1675, "This is not a Kustodian Lane Machine"))
+            If mAction = CurrentAction.Reading Then SetButtonStates(btnRead, True) Else SetButtonStates(btnSend, True)
         Else
             Select Case Initial
                 Case "0073"
@@ -210,6 +211,7 @@ Public Class SSKUST
                 Case "0585"
                     If mPassword = False Then
                         doBalloon(ml_string(1674, "This is not the correct Lane Machine"), -1)
+                        If mAction = CurrentAction.Reading Then SetButtonStates(btnRead, True) Else SetButtonStates(btnSend, True)
                     Else
                         ' btnRead_Click sets DMIndex to -1, so this increment starts the row reads
                         ' at row 0.
@@ -313,12 +315,14 @@ Public Class SSKUST
     Private Sub mPLC_ReadError(ByVal type As TALMERA.PLC.MemoryType, ByVal Initial As String) Handles mPLC.ReadError
 
         doBalloon(ml_string(1472, "Read Timed Out"), 3)
+        If mAction = CurrentAction.Reading Then SetButtonStates(btnRead, True) Else SetButtonStates(btnSend, True)
 
     End Sub
 
     Private Sub mPLC_WriteError(ByVal type As TALMERA.PLC.MemoryType, ByVal Initial As String) Handles mPLC.WriteError
 
         doBalloon(ml_string(1473, "Write Timed Out"), 3)
+        SetButtonStates(btnSend, True)
 
     End Sub
     Private Delegate Sub delSetGridValuesAfterRead()
