@@ -157,6 +157,11 @@ Public Class SSKUSTCP1L
 
         If Not mCheckMachine Then
             MessageBox.Show(MLString.ml_string(1675, "This is not a Kustodian Lane Machine"))
+            If mAction = CurrentAction.Reading Then
+                SetButtonStates(btnRead, True)
+            Else
+                SetButtonStates(btnSend, True)
+            End If
             Exit Sub
         End If
 
@@ -174,6 +179,11 @@ Public Class SSKUSTCP1L
 
                     doBalloon(MLString.ml_string(1674, "This is not the correct Lane Machine"), -1)
 
+                    If mAction = CurrentAction.Reading Then
+                        SetButtonStates(btnRead, True)
+                    Else
+                        SetButtonStates(btnSend, True)
+                    End If
                     Exit Sub
 
                 End If
@@ -269,10 +279,16 @@ Public Class SSKUSTCP1L
 
     Private Sub mPLC_ReadError(ByVal type As PLCTC.MemoryType, ByVal Initial As String) Handles mPLC.ReadError
         doBalloon(MLString.ml_string(1472, "Read Timed Out"), 3)
+        If mAction = CurrentAction.Reading Then
+            SetButtonStates(btnRead, True)
+        Else
+            SetButtonStates(btnSend, True)
+        End If
     End Sub
 
     Private Sub mPLC_WriteError(ByVal type As PLCTC.MemoryType, ByVal Initial As String) Handles mPLC.WriteError
         doBalloon(MLString.ml_string(1473, "Write Timed Out"), 3)
+        SetButtonStates(btnSend, True)
     End Sub
 
     Private Sub btnRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRead.Click
