@@ -206,6 +206,7 @@ Public Class SSKWalkerC
             common.doBalloon(MLString.ml_resource(1474), 4) 'Write Successful
             SetButtonStates(btnSend, True)
             SetButtonStates(btnRead, True)
+            mAction = CurrentAction.None
             BarIndex = 0
             pp(0) = BarIndex
             pp(1) = False
@@ -233,6 +234,7 @@ Public Class SSKWalkerC
     Private Sub mPLC_AfterReadDone(ByVal type As PLC.MemoryType, ByVal Initial As String) Handles mPLC.AfterReadDone
         If mCheckMachine <> True Then
             common.doBalloon(MLString.ml_string(1674, "This is not the correct Lane Machine"))
+            EndSequence()
             Exit Sub
         End If
         ' The steps run in order: "0094" (machine ID), then "0585" (PIN), then the parameter
@@ -244,6 +246,7 @@ Public Class SSKWalkerC
         ElseIf Initial = "0585" Then
             If mPassword <> True Then
                 common.doBalloon(MLString.ml_string(1674, "This is not the correct Lane Machine"))
+                EndSequence()
                 Exit Sub
             End If
             ' mAction is set by the button before the chain starts, and it decides whether the
@@ -272,6 +275,7 @@ Public Class SSKWalkerC
             If DMIndex > GridValue.Length - 1 Then
                 common.doBalloon(MLString.ml_resource(841), 4) 'all Data read from unit in Bold Red Text
                 mRead = True
+                mAction = CurrentAction.None
                 SetButtonStates(btnSend, True)
                 SetButtonStates(btnPrint, True)
                 SetButtonStates(btnRead, True)
@@ -374,19 +378,32 @@ Public Class SSKWalkerC
         Me.Invoke(common.RunMsg, ID, txt)
     End Sub
 
+    Private Sub EndSequence()
+        If mAction = CurrentAction.Writing Then
+            SetButtonStates(btnSend, True)
+        Else
+            SetButtonStates(btnRead, True)
+        End If
+        mAction = CurrentAction.None
+        LevelBar1.Invoke(SetLevelBar, New Object() {0, False})
+    End Sub
+
     ''' <summary>
-    ''' Only a balloon is shown; no further read is issued from here.
+    ''' No further read is issued from here; the sequence ends and its button comes back.
     ''' </summary>
     Private Sub mPLC_ReadError(ByVal type As PLC.MemoryType, ByVal Initial As String) Handles mPLC.ReadError
         common.doBalloon(MLString.ml_string(1472, "Read Timed Out"), 3)
+        EndSequence()
     End Sub
 
     Private Sub mPLC_WriteError(ByVal type As PLC.MemoryType, ByVal Initial As String) Handles mPLC.WriteError
         common.doBalloon(MLString.ml_string(1473, "Write Timed Out"), 3)
+        EndSequence()
     End Sub
 
     'Read Values
     Private Sub btnRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRead.Click
+        If mAction <> CurrentAction.None Then Exit Sub
         ' The button stays disabled until the full read completes.
         btnRead.Enabled = False
         LevelBar1.Value = 0
@@ -405,6 +422,7 @@ Public Class SSKWalkerC
     End Sub
 
     Private Sub btnSend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSend.Click
+        If mAction <> CurrentAction.None Then Exit Sub
         btnSend.Enabled = False
         LevelBar1.Value = 0
         ' The write chain sets DMIndex to 1 after the first write, so this -1 only matters until
@@ -593,8 +611,9 @@ Public Class SSKWalkerC
                 grd.Sheets(0).SetText(i, 3, sr.ReadLine())
             Next
             sr.Close()
-            ' Send and Print become available without a machine read, and CurStopOnApproach keeps
-            ' its previous value.
+            Integer.TryParse(grd.Sheets(0).GetText(If(mMachine = MachineAndModel.KustodianWalkerZTR40, 18, 19), 3), CurStopOnApproach)
+            ' Send and Print become available without a machine read, and the loaded Stop on
+            ' Approach is the baseline for StopOnApproachCalc.
             btnSend.Enabled = True 'Make [Send Setting to PLC] button available
             btnPrint.Enabled = True
         Catch ex As Exception

@@ -160,6 +160,7 @@ Public Class SSKWalkerCP1L
             Call common.doBalloon(ml_resource(1474), 4)
             SetButtonStates(Me.btnSend, True)
             SetButtonStates(Me.btnRead, True)
+            mAction = CurrentAction.None
             BarIndex = 0
             args(0) = BarIndex
             args(1) = False
@@ -185,6 +186,7 @@ Public Class SSKWalkerCP1L
         ' model stops the sequence here.
         If mCheckMachine = False Then
             common.doBalloon(ml_string(1674, "This is not the correct Lane Machine"), -1)
+            EndSequence()
             Exit Sub
         End If
         ' Identification runs in order: 0094 gives the model code, 0585 gives the model number,
@@ -195,6 +197,7 @@ Public Class SSKWalkerCP1L
         ElseIf Initial = "0585" Then
             If mPassword = False Then
                 common.doBalloon(ml_string(1674, "This is not the correct Lane Machine"), -1)
+                EndSequence()
                 Exit Sub
 
             End If
@@ -221,6 +224,7 @@ Public Class SSKWalkerCP1L
             If DMIndex > GridValue.Length - 1 Then
                 common.doBalloon(ml_resource(841), 4)
                 mRead = True
+                mAction = CurrentAction.None
                 Call SetButtonStates(Me.btnSend, True)
                 Call SetButtonStates(Me.btnPrint, True)
                 Call SetButtonStates(Me.btnRead, True)
@@ -277,16 +281,28 @@ Public Class SSKWalkerCP1L
     Private Sub SetandRunMessageBox(ByVal ID As Integer, ByVal txt As String)
         Me.Invoke(common.RunMsg, ID, txt)
     End Sub
+    Private Sub EndSequence()
+        If mAction = CurrentAction.Writing Then
+            SetButtonStates(Me.btnSend, True)
+        Else
+            SetButtonStates(Me.btnRead, True)
+        End If
+        mAction = CurrentAction.None
+        Me.LevelBar1.Invoke(SetLevelBar, New Object() {0, False})
+    End Sub
     Private Sub mPLC_ReadError(ByVal type As PLCTC.MemoryType, ByVal Initial As String) Handles mPLC.ReadError
         common.doBalloon(ml_string(1472, "Read Timed Out"), 3)
+        EndSequence()
     End Sub
 
     Private Sub mPLC_WriteError(ByVal type As PLCTC.MemoryType, ByVal Initial As String) Handles mPLC.WriteError
         Call common.doBalloon(ml_string(1473, "Write Timed Out"), 3)
+        EndSequence()
 
     End Sub
 #End Region
     Private Sub btnRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRead.Click
+        If mAction <> CurrentAction.None Then Exit Sub
         Me.btnRead.Enabled = False
         Me.LevelBar1.Value = 0
         ' Starting at -1 means AfterReadDone's first increment reads row 0.
@@ -300,6 +316,7 @@ Public Class SSKWalkerCP1L
         mPLC.Read(PLCTC.MemoryType.DM, "0094", 1)
     End Sub
     Private Sub btnSend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSend.Click
+        If mAction <> CurrentAction.None Then Exit Sub
 
         Me.btnSend.Enabled = False
         Me.LevelBar1.Value = 0
@@ -440,6 +457,7 @@ Public Class SSKWalkerCP1L
 
             Next
             sr.Close()
+            Integer.TryParse(grd.Sheets(0).GetText(19, 3), CurStopOnApproach)
             ' Enabling Send lets these defaults be written to the machine without a read first.
             Me.btnSend.Enabled = True
             Me.btnPrint.Enabled = True
@@ -456,6 +474,7 @@ Public Class SSKWalkerCP1L
 
         Select Case mMachine
             Case MachineAndModel.KustodianWalkerZTR48, MachineAndModel.KustodianWalkerZTR49
+                If r = 19 Then Integer.TryParse(grd.Sheets(0).GetText(r, 3), CurStopOnApproach)
                 LoadCombosAndValuesZTR424344(r)
         End Select
 
