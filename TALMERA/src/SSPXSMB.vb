@@ -138,8 +138,8 @@ Public Class SSPXSMB
         Dim value(0) As Integer
         ' When the write for address "0022" completes, row 12 is sent as well. Its "No"/"Yes" text
         ' becomes 0 or 2000 and goes to HR "0099". Any other text sends 0. DMIndex is advanced
-        ' here so the normal DM write skips one index. The handler then still falls through and
-        ' issues the next DM write in the same call.
+        ' here so the normal DM write skips one index. The handler then returns, and the HR write's
+        ' own completion issues the next DM write.
         Select Case Initial
             Case "0022"
                 Dim BSValue(0) As Integer
@@ -153,6 +153,7 @@ Public Class SSPXSMB
                 DMIndex += 1
                 System.Threading.Thread.Sleep(50)
                 mPLC.Write(PLC.MemoryType.HR, "0099", BSValue)
+                Exit Sub
         End Select
         Dim len, lenMon As Integer
         len = GridValue.GetLength(0) - 1
