@@ -208,6 +208,7 @@ Done:
         ' for each read, or every callback is rejected here.
         If mCheckMachine = False Then
             doBalloon(MLString.ml_string(1674, "This is not the correct Lane Machine"), -1)
+            If mAction = CurrentAction.Reading Then SetButtonStates(btnRead, True) Else SetButtonStates(btnSend, True)
             Exit Sub
         End If
 
@@ -223,6 +224,7 @@ Done:
             If mPassword = False Then
                 'Password is wrong
                 doBalloon(MLString.ml_string(1674, "This is not the correct Lane Machine"), -1)
+                If mAction = CurrentAction.Reading Then SetButtonStates(btnRead, True) Else SetButtonStates(btnSend, True)
                 Exit Sub
 
             Else
@@ -333,10 +335,12 @@ Done:
 
     Private Sub mPLC_ReadError(ByVal type As PLC.MemoryType, ByVal Initial As String) Handles mPLC.ReadError
         doBalloon(MLString.ml_string(1472, "Read Timed Out"), 3)
+        If mAction = CurrentAction.Reading Then SetButtonStates(btnRead, True) Else SetButtonStates(btnSend, True)
     End Sub
 
     Private Sub mPLC_WriteError(ByVal type As PLC.MemoryType, ByVal Initial As String) Handles mPLC.WriteError
         doBalloon(MLString.ml_string(1473, "Write Timed Out"), 3)
+        SetButtonStates(btnSend, True)
     End Sub
 
     Private Sub btnRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRead.Click
