@@ -241,10 +241,18 @@ Public Class SSST
 
     Private Sub mPLC_ReadError(ByVal type As PLC.MemoryType, ByVal Initial As String) Handles mPLC.ReadError
         doBalloon(ml_string(1472, "Read Timed Out"), 3)
+        SetButtonStates(btnRead, True)
+        Dim args(1) As Object
+        args(0) = 0 : args(1) = False
+        LevelBar1.Invoke(SetLevelBar, args)
     End Sub
 
     Private Sub mPLC_WriteError(ByVal type As PLC.MemoryType, ByVal Initial As String) Handles mPLC.WriteError
         doBalloon(ml_string(1473, "Write Timed Out"), 3)
+        SetButtonStates(btnSend, True)
+        Dim args(1) As Object
+        args(0) = 0 : args(1) = False
+        LevelBar1.Invoke(SetLevelBar, args)
     End Sub
 
 #End Region
