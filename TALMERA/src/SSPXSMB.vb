@@ -253,11 +253,13 @@ Public Class SSPXSMB
     End Sub
     Private Sub mPLC_ReadError(ByVal type As PLC.MemoryType, ByVal Initial As String) Handles mPLC.ReadError
         doBalloon(ml_string(1472, "Read Timed Out"), 3)
+        SetButtonStates(btnRead, True)
 
 
     End Sub
     Private Sub mPLC_WriteError(ByVal type As PLC.MemoryType, ByVal Initial As String) Handles mPLC.WriteError
         doBalloon(ml_string(1473, "Write Timed Out"), 3)
+        SetButtonStates(btnSend, True)
     End Sub
     Private Sub btnRead_Click(sender As Object, e As EventArgs) Handles btnRead.Click
         ' Column 1 holds the controller address for each row. Both grids must have at least as

@@ -191,9 +191,10 @@ Public Class SSSTPXSMC09
     ''' </summary>
     Private Sub mPLC_AfterReadDone(ByVal type As TALMERA.PLC.MemoryType, ByVal Initial As String) Handles mPLC.AfterReadDone
         ' mCheckMachine comes from mPLC_ReadDone for the 1019 read. A false flag stops every chain
-        ' here, and the buttons stay disabled.
+        ' here, and the button that started it comes back.
         If mCheckMachine = False Then
             doBalloon(ml_string(1674, "This is not the correct Lane Machine"), -1)
+            If mAction = CurrentAction.Reading Then SetButtonStates(btnRead, True) Else SetButtonStates(btnSend, True)
             Exit Sub
         End If
         ' Initial is the address of the read that just finished. Parameter addresses must not be
@@ -223,6 +224,7 @@ Public Class SSSTPXSMC09
             ' If neither 1013 nor 1029 matched the configured model, the sequence stops.
             If mPassword = False Then
                 doBalloon(ml_string(1674, "This is not the correct Lane Machine"), -1)
+                If mAction = CurrentAction.Reading Then SetButtonStates(btnRead, True) Else SetButtonStates(btnSend, True)
                 Exit Sub
             Else
                 If mAction = CurrentAction.Reading Then
@@ -288,7 +290,7 @@ Public Class SSSTPXSMC09
                     mPassword = False
                 End If
             Case "1029"
-                If (Trim(stringValue) = "E1001" And mMachine = MachineAndModel.StandardE1001) Or (Trim(stringValue) = "E1002" And mMachine = MachineAndModel.StandardE1002) Or (Trim(stringValue) = "E1003" And mMachine = MachineAndModel.StandardE1003) Or (Trim(stringValue) = "E1004" And mMachine = MachineAndModel.StandardE1004) Or (Trim(stringValue) = "E1005" And mMachine = MachineAndModel.StandardE1005) Or (Trim(stringValue) = "E1007" And mMachine = MachineAndModel.StandardE1007) Or (Trim(stringValue) = "E1105" And mMachine = MachineAndModel.StandardE1105) Or (Trim(stringValue) = "E1106" And mMachine = MachineAndModel.StandardE1106) Or (Trim(stringValue) = "E1107" And mMachine = MachineAndModel.StandardE1107) Or (Trim(stringValue) = "E1108" And mMachine = MachineAndModel.StandardE1108) Then
+                If (Trim(stringValue) = "E1001" And mMachine = MachineAndModel.StandardE1001) Or (Trim(stringValue) = "E1002" And mMachine = MachineAndModel.StandardE1002) Or (Trim(stringValue) = "E1003" And mMachine = MachineAndModel.StandardE1003) Or (Trim(stringValue) = "E1004" And mMachine = MachineAndModel.StandardE1004) Or (Trim(stringValue) = "E1005" And mMachine = MachineAndModel.StandardE1005) Or (Trim(stringValue) = "E1007" And mMachine = MachineAndModel.StandardE1007) Or (Trim(stringValue) = "E1105" And mMachine = MachineAndModel.StandardE1105) Or (Trim(stringValue) = "E1106" And mMachine = MachineAndModel.StandardE1106) Or (Trim(stringValue) = "E1107" And mMachine = MachineAndModel.StandardE1107) Or (Trim(stringValue) = "E1108" And mMachine = MachineAndModel.StandardE1108) Or (Trim(stringValue) = "E1109" And mMachine = MachineAndModel.StandardE1109) Or (Trim(stringValue) = "E1110" And mMachine = MachineAndModel.StandardE1110) Then
                     mPassword = True
                 Else
                     mPassword = False
@@ -307,9 +309,11 @@ Public Class SSSTPXSMC09
     End Sub
     Private Sub mPLC_ReadError(ByVal type As TALMERA.PLC.MemoryType, ByVal Initial As String) Handles mPLC.ReadError
         doBalloon(ml_string(1472, "Read Timed Out"), 3)
+        If mAction = CurrentAction.Reading Then SetButtonStates(btnRead, True) Else SetButtonStates(btnSend, True)
     End Sub
     Private Sub mPLC_WriteError(ByVal type As TALMERA.PLC.MemoryType, ByVal Initial As String) Handles mPLC.WriteError
         doBalloon(ml_string(1473, "Write Timed Out"), 3)
+        SetButtonStates(btnSend, True)
 
     End Sub
     ''' <summary>
@@ -393,7 +397,7 @@ Public Class SSSTPXSMC09
                 FileName = "DefaultdsSSST1001To1004.txt"
             Case MachineAndModel.StandardE1005, MachineAndModel.StandardE1007, MachineAndModel.StandardE1105
                 FileName = "DefaultdsSSSTE1005ToE1105.txt"
-            Case MachineAndModel.StandardE1106, MachineAndModel.StandardE1107, MachineAndModel.StandardE1108
+            Case MachineAndModel.StandardE1106, MachineAndModel.StandardE1107, MachineAndModel.StandardE1108, MachineAndModel.StandardE1109, MachineAndModel.StandardE1110
                 FileName = "DefaultdsSSSTE1106ToE1108.txt"
 
         End Select
@@ -446,7 +450,7 @@ Public Class SSSTPXSMC09
                 LoadCombosAndReturnValues1001To1004(r)
             Case MachineAndModel.StandardE1005, MachineAndModel.StandardE1007, MachineAndModel.StandardE1105
                 LoadCombosAndReturnValuesE1005ToE1105(r)
-            Case MachineAndModel.StandardE1106, MachineAndModel.StandardE1107, MachineAndModel.StandardE1108
+            Case MachineAndModel.StandardE1106, MachineAndModel.StandardE1107, MachineAndModel.StandardE1108, MachineAndModel.StandardE1109, MachineAndModel.StandardE1110
                 LoadCombosAndReturnValuesE1106ToE1108(r)
         End Select
     End Sub
