@@ -343,7 +343,7 @@ Public Class ReadWriteAllPatterns
     End Sub
     Private Sub SaveFile()
         Dim dlg As New SaveFileDialog
-        dlg.Filter = "Pattern Files (*.pat)|*.*|All Files|*.*"
+        dlg.Filter = "Pattern Files (*.pat)|*.pat|All Files|*.*"
         dlg.DefaultExt = "pat"
         dlg.FileName = "AllPatterns"
         dlg.AddExtension = True

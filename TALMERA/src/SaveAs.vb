@@ -84,7 +84,7 @@ Public Class SaveAs
         ' Validation runs first, so an invalid design never opens the file dialog.
         Dim Messg As String = mPattern.Validate()
         Dim diag As New SaveFileDialog
-        diag.Filter = "Pattern Files (*.txt)|*.*|All Files|*.*"
+        diag.Filter = "Pattern Files (*.txt)|*.txt|All Files|*.*"
         diag.DefaultExt = "txt"
 
         With My.Settings
