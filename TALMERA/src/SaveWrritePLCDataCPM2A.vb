@@ -61,6 +61,7 @@ Public Class SaveWrritePLCDataCPM2A
         Catch ex As Exception
             doBalloon(ml_string(1490, "Connection Failed, Check Settings and Try Again"), 5)
             btnReadSave.Enabled = False
+            btnWrite.Enabled = False
         End Try
     End Sub
 
