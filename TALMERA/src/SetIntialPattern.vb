@@ -634,6 +634,7 @@ Public Class SetIntialPattern
                         For x As Integer = 0 To 2 Step 1
                             cboValue.Items.Add(x)
                         Next x
+                        Me.cboValue.Text = mcurValue
 
                     Case 11
                         For x As Integer = 10 To 55 Step 1
@@ -697,12 +698,14 @@ Public Class SetIntialPattern
                         For x As Integer = 0 To 2 Step 1
                             cboValue.Items.Add(x)
                         Next x
+                        Me.cboValue.Text = mcurValue
 
                     Case 20
 
                         For x As Integer = 0 To 2 Step 1
                             cboValue.Items.Add(x)
                         Next x
+                        Me.cboValue.Text = mcurValue
 
                 End Select
 
@@ -841,7 +844,7 @@ Public Class SetIntialPattern
                 End Select
             Case Machine.KustodianWalker
                 ' All KustodianWalker lists are numeric, so no label mapping is needed.
-                mValue = CInt(Me.cboValue.Text)
+                If Me.cboValue.Text <> "" Then mValue = CInt(Me.cboValue.Text)
             Case Machine.IONTC, Machine.WalkerTC
                 ' These labels must match the ones Load adds character for character, including
                 ' the double space in "Only Dust The  Lane". A label that matches no Case falls
