@@ -772,13 +772,15 @@ Public Class SevenDayPlanner
     End Sub
     Private Sub GetProgramsFromGrid()
 
-        ' Every program cell is read back through CInt.
+        ' Each filled program cell is read back through CInt. A blank cell keeps the default.
         For i As Integer = 0 To 5
             arrPrograms(i) = 1
         Next
 
         For i As Integer = 0 To 5
-            arrPrograms(i) = CInt(grd.Sheets(0).GetText(i, 1))
+            If grd.Sheets(0).GetText(i, 1) <> "" Then
+                arrPrograms(i) = CInt(grd.Sheets(0).GetText(i, 1))
+            End If
         Next
 
     End Sub
