@@ -131,20 +131,24 @@ Public Class SpeedKW
         Dim value(9) As Integer
         ' CInt throws on an empty or non-numeric entry, so nothing is written until all ten lists
         ' hold numbers.
-        value(0) = CInt(cbo10ips.Text)
-        value(1) = CInt(cbo14ips.Text)
-        value(2) = CInt(cbo18ips.Text)
-        value(3) = CInt(cbo22ips.Text)
-        value(4) = CInt(cbo26ips.Text)
-        value(5) = CInt(cbo30ips.Text)
-        value(6) = CInt(cboHigh.Text)
-        value(7) = CInt(cboLowOntoLane.Text)
-        value(8) = CInt(cboTurning.Text)
-        value(9) = CInt(cboOut.Text)
+        Try
+            value(0) = CInt(cbo10ips.Text)
+            value(1) = CInt(cbo14ips.Text)
+            value(2) = CInt(cbo18ips.Text)
+            value(3) = CInt(cbo22ips.Text)
+            value(4) = CInt(cbo26ips.Text)
+            value(5) = CInt(cbo30ips.Text)
+            value(6) = CInt(cboHigh.Text)
+            value(7) = CInt(cboLowOntoLane.Text)
+            value(8) = CInt(cboTurning.Text)
+            value(9) = CInt(cboOut.Text)
 
-        ' This is sent to 0692 only after the 0681 write completes. For example, a low onto-lane
-        ' speed of 40 sends 52.
-        mControlsToWrite(0) = (CInt(cboLowOntoLane.Text) + 12)
+            ' This is sent to 0692 only after the 0681 write completes. For example, a low onto-lane
+            ' speed of 40 sends 52.
+            mControlsToWrite(0) = (CInt(cboLowOntoLane.Text) + 12)
+        Catch ex As Exception
+            Exit Sub
+        End Try
 
         mPLC.Write(PLC.MemoryType.DM, "0681", value)
 
@@ -159,6 +163,7 @@ Public Class SpeedKW
         Select Case Initial
 
             Case ("0585")
+                mCheckMachine = False
                 ' Only a reply of "39" through "47" marks the machine as the right model; any
                 ' other value leaves mCheckMachine False, so the next handler reports the wrong
                 ' machine.
@@ -179,8 +184,8 @@ Public Class SpeedKW
     End Sub
 
     Private Sub mPLC_AfterReadDone(ByVal type As TALMERA.PLC.MemoryType, ByVal Initial As String) Handles mPLC.AfterReadDone
-        ' mCheckMachine is set only here on the model reply and never cleared, so once one check
-        ' passes every later read goes on without it.
+        ' mCheckMachine is cleared and set again on every model reply, so each read goes on only
+        ' when its own check passes.
         If mCheckMachine = False Then common.doBalloon(MLString.ml_string(969, "This is not a the correct lane machine"), 3) : Exit Sub
 
         ' The read is chained: the one-word model check at 0585 must pass before the ten speed

@@ -185,6 +185,7 @@ Public Class SpeedSettings
                 ) Handles mPLC.ReadDone
         Select Case Initial
             Case "0585"
+                mCheckMachine = False
                 Select Case stringValue
                     ' Only model codes 36 to 47 pass the check; any other reply leaves
                     ' mCheckMachine False.
