@@ -176,7 +176,13 @@ Public Class SpeedKWCP1L
     End Sub
 
     Private Sub mnuSend_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSend.Click
-        Call Send()
+        Try
+            Call Send()
+        Catch ex As InvalidCastException
+            doBalloon(ex.Message, 3)
+        Catch ex As OverflowException
+            doBalloon(ex.Message, 3)
+        End Try
     End Sub
     Private Sub mPLC_AfterWriteDone(ByVal type As PLCTC.MemoryType, ByVal Initial As String) Handles mPLC.AfterWriteDone
         Select Case Initial
