@@ -1155,8 +1155,8 @@ Public Class StandardLaneToLane
 #Region "mnuOpen"
 
     ''' <summary>
-    ''' Any failure while loading is swallowed here, and the grid stays as OpenPatternFromFile left
-    ''' it.
+    ''' Any failure while loading shows a message and turns off sending and saving for this
+    ''' direction, and the grid stays as OpenPatternFromFile left it.
     ''' </summary>
     Private Sub mnuOpenLeftToRightFile_Click(sender As Object, e As EventArgs) Handles mnuOpenLeftToRightFile.Click
         Try
@@ -1188,6 +1188,9 @@ Public Class StandardLaneToLane
                 grdLeftToRight.ShowRow(0, 0, FarPoint.Win.Spread.VerticalPosition.Top)
             End If
         Catch ex As Exception
+            doBalloon("This is Not a Lane To  Lane File!", 4)
+            mnuSendLeftToRight.Enabled = False
+            mnuSaveLeftToRight.Enabled = False
         End Try
 
     End Sub
@@ -1223,6 +1226,9 @@ Public Class StandardLaneToLane
             End If
 
         Catch ex As Exception
+            doBalloon("This is Not a Lane To  Lane File!", 4)
+            mnuSendRightToLeft.Enabled = False
+            mnuSaveRightToLeft.Enabled = False
         End Try
 
     End Sub
@@ -1272,7 +1278,7 @@ Public Class StandardLaneToLane
     Private Sub OpenPatternFromFile(Path As String, LeftOrRight As String)
         Select Case LeftOrRight
             Case "L"
-                dsLeftToRight.Tables("System").Clear()
+                If dsLeftToRight.Tables.Contains("System") Then dsLeftToRight.Tables("System").Clear()
                 dsLeftToRight.ReadXml(Path)
                 grdLeftToRight.DataSource = dsLeftToRight.Tables("System")
                 SetGridSettings(grdLeftToRight.Sheets(0))
@@ -1280,7 +1286,7 @@ Public Class StandardLaneToLane
                 SelectRow(0, grdLeftToRight)
                 SetValuesFromGrid(grdLeftToRight)
             Case "R"
-                dsRightToLeft.Tables("System").Clear()
+                If dsRightToLeft.Tables.Contains("System") Then dsRightToLeft.Tables("System").Clear()
                 dsRightToLeft.ReadXml(Path)
                 grdRightToLeft.DataSource = dsRightToLeft.Tables("System")
                 SetGridSettings(grdRightToLeft.Sheets(0))
