@@ -66,10 +66,10 @@ Public Class StandardPatternSR
 
     Public Sub SendPattern(slot As Integer, pattern As Jalmeria.Pattern, oldMath As Boolean) Implements CommonData.MachinePatternConnection.SendPattern
         If Not mPLC.IsPortOpen Then Throw New Exception(MLString.ml_string(964, "Cannot use port, please use correct COM"))
+        If mPLC.IsBusy Then Throw New Exception(MLString.ml_string(834, "Cannot use port,it is already in use"))
         mSlot = slot
         mOldMath = oldMath
         mPattern = pattern
-        If mPLC.IsBusy Then Throw New Exception(MLString.ml_string(834, "Cannot use port,it is already in use"))
         mAction = CurrentAction.Writing
         mWriteIndex = 0
         mCheckRTravel = False
@@ -104,6 +104,7 @@ Public Class StandardPatternSR
 
     Public Sub ReadPattern(slot As Integer, oldMath As Boolean) Implements CommonData.MachinePatternConnection.ReadPattern
         If Not mPLC.IsPortOpen Then Throw New Exception(MLString.ml_string(964, "Cannot use port, please use correct COM"))
+        If mPLC.IsBusy Then Throw New Exception(MLString.ml_string(834, "Cannot use port,it is already in use"))
         mSlot = slot
         mOldMath = oldMath
         If mOldMath Then
@@ -113,7 +114,6 @@ Public Class StandardPatternSR
         End If
         ' Loading stays True until the closing reverse zone is read and GotPattern is raised.
         mPattern.Loading = True
-        If mPLC.IsBusy Then Throw New Exception(MLString.ml_string(834, "Cannot use port,it is already in use"))
         mAction = CurrentAction.Reading
         mCheckRTravel = False
         ' This map must stay identical to the one in SendPattern, since both feed the same
