@@ -101,8 +101,10 @@ Public Class StartMachine
         Dim WriteValue(0) As Integer
         If (cboStartLane.Text = "") Or (cboEndLane.Text = "") Or (cboOperationMode.Text = "") Then
             MessageBox.Show("Must have Start Lane, End Lane and Operation Mode")
+        ElseIf Not Integer.TryParse(cboStartLane.Text, WriteValue(0)) OrElse Not Integer.TryParse(cboEndLane.Text, EndLaneValue) OrElse cboOperationMode.FindStringExact(cboOperationMode.Text) < 0 Then
+            MessageBox.Show("Start Lane and End Lane must be numbers and Operation Mode must be one of the listed modes")
         Else
-            WriteValue(0) = CInt(cboStartLane.Text)
+            OperationMode = cboOperationMode.FindStringExact(cboOperationMode.Text)
             ' Only the first write is sent here. DM 0087 and the HR writes follow from
             ' mPLC_AfterWriteDone.
             mPLC.Write(PLC.MemoryType.DM, "0067", WriteValue)
@@ -112,8 +114,8 @@ Public Class StartMachine
         Dim WriteValue(0) As Integer
         Select Case Initial
             Case "0067"
-                ' Taken from the field kept by cboEndLane_SelectedIndexChanged, not from the combo
-                ' text.
+                ' Taken from the field, which btnStart_Click sets from the combo text before the
+                ' first write.
                 WriteValue(0) = EndLaneValue
                 mPLC.Write(PLC.MemoryType.DM, "0087", WriteValue)
             Case "0087"
