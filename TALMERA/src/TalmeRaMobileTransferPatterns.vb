@@ -110,7 +110,7 @@ Public Class TalmeRaMobileTransferPatterns
             Try
                 myrapi.CopyFileToDevice(Patterns(L2.SelectedIndex), "\Program Files\TalmeRaMobile\Patterns\" & L2.Text, True)
             Catch ex2 As Exception
-
+                MessageBoxEx.Show(ex2.Message, "", Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Information, Windows.Forms.MessageBoxDefaultButton.Button1, fMessageBox.enuLanguage.English, 5, "")
             End Try
         End Try
     End Sub
