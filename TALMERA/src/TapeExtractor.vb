@@ -156,7 +156,6 @@ Public Class TapeExtractor
                 dr("ReadMode") = grd.Sheets(0).GetText(i, 70)
                 dr("Version") = grd.Sheets(0).GetText(i, 71)
                 dr("2Board") = grd.Sheets(0).GetText(i, 72)
-                grd.Sheets(0).SetText(i, 73, "")
                 If grd.Sheets(0).GetText(i, 73) = "" Then
                     dr("PatternDistance") = 0
                 Else
