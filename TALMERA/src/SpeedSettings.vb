@@ -155,7 +155,7 @@ Public Class SpeedSettings
 
     Private Sub mPLC_AfterReadDone(ByVal type As PLC.MemoryType, ByVal Initial As String) Handles mPLC.AfterReadDone
         ' While the model check has not passed, every read reply stops the chain here.
-        If mCheckMachine = False Then MessageBox.Show(ml_string(966, "This is not the correct lane machine")) : Exit Sub
+        If mCheckMachine = False Then MessageBox.Show(ml_string(966, "This is not the correct lane machine")) : SetButtonStates(btnRead, True) : Exit Sub
 
         If Initial = "0585" Then
             DMIndex += 1
@@ -202,10 +202,12 @@ Public Class SpeedSettings
 
     Private Sub mPLC_ReadError(ByVal type As PLC.MemoryType, ByVal Initial As String) Handles mPLC.ReadError
         doBalloon(ml_string(1472, "Read Timed Out"), 3)
+        SetButtonStates(btnRead, True)
     End Sub
 
     Private Sub mPLC_WriteError(ByVal type As PLC.MemoryType, ByVal Initial As String) Handles mPLC.WriteError
         doBalloon(ml_string(1473, "Write Timed Out"), 3)
+        SetButtonStates(btnSend, True)
     End Sub
 
 #End Region

@@ -119,6 +119,7 @@ Public Class TurnSettings
   Private Sub mPLC_AfterReadDone(ByVal type As TALMERA.PLC.MemoryType, ByVal Initial As String) Handles mPLC.AfterReadDone
     If mCheckMachine = False Then
       MessageBox.Show(MLString.ml_string(966, "This is not the correct lane machine"))
+      Me.SetButtonStates(btnRead, True)
       Return
     End If
     Select Case Initial
@@ -160,10 +161,12 @@ Public Class TurnSettings
 
   Private Sub mPLC_ReadError(ByVal type As TALMERA.PLC.MemoryType, ByVal Initial As String) Handles mPLC.ReadError
     MessageBox.Show(MLString.ml_string(1472, "Read Timed Out"))
+    Me.SetButtonStates(btnRead, True)
   End Sub
 
   Private Sub mPLC_WriteError(ByVal type As TALMERA.PLC.MemoryType, ByVal Initial As String) Handles mPLC.WriteError
     MessageBox.Show(MLString.ml_string(1473, "Write Timed Out"))
+    Me.SetButtonStates(btnSend, True)
   End Sub
 
   Private Sub mnuRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRead.Click
