@@ -144,8 +144,9 @@ Public Class SpeedKWCP1L
         Dim mValues(9) As Object
         Select Case Initial
             Case "0585"
-                ' Only "48" or "49" set the flag. Once True it stays True for the life of the
-                ' form.
+                mCheckMachine = False
+                ' Only "48" or "49" set the flag, which every model reply clears first, so each
+                ' read goes on only when its own check passes.
                 If stringValue(0) = "48" Then
                     mCheckMachine = True
                 End If

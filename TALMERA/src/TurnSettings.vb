@@ -145,8 +145,9 @@ Public Class TurnSettings
   Private Sub mPLC_ReadDone(ByVal type As TALMERA.PLC.MemoryType, ByVal Initial As String, ByVal message As String, ByVal values() As Integer, ByVal valuesBCD() As Integer, ByVal stringValue As String) Handles mPLC.ReadDone
     Select Case Initial
       Case "0585"
-        ' Accepts only the exact strings "36" through "47". Once set, mCheckMachine stays True for
-        ' the life of the form, since only Load clears it.
+        mCheckMachine = False
+        ' Accepts only the exact strings "36" through "47". mCheckMachine is cleared on every model
+        ' reply, so each read goes on only when its own check passes.
         If stringValue = "36" Or stringValue = "37" Or stringValue = "38" Or stringValue = "39" Or stringValue = "40" Or stringValue = "41" Or stringValue = "42" _
           Or stringValue = "43" Or stringValue = "44" Or stringValue = "45" Or stringValue = "46" Or stringValue = "47" Then
           mCheckMachine = True

@@ -128,6 +128,7 @@ Public Class TurnSettingsCP1L
     Private Sub mPLC_AfterReadDone(ByVal type As PLCTC.MemoryType, ByVal Initial As String) Handles mPLC.AfterReadDone
         If Not mCheckMachine Then
             MessageBox.Show(ml_string(966, "This is not the correct lane machine"))
+            SetButtonStates(btnRead, True)
             Exit Sub
         End If
 
@@ -155,10 +156,11 @@ Public Class TurnSettingsCP1L
                                   ByVal Initial As String, ByVal message As String,
                                   ByVal values() As Integer, ByVal stringValue() As String) Handles mPLC.ReadDone
 
-        ' A 0585 reply only sets the model flag; any other reply is stored in the row DMIndex
-        ' points at.
+        ' A 0585 reply only sets or clears the model flag; any other reply is stored in the row
+        ' DMIndex points at.
         Select Case Initial
             Case "0585"
+                mCheckMachine = False
                 Select Case stringValue(0)
                     Case "48"
                         mCheckMachine = True
@@ -172,10 +174,12 @@ Public Class TurnSettingsCP1L
 
     Private Sub mPLC_ReadError(ByVal type As PLCTC.MemoryType, ByVal Initial As String) Handles mPLC.ReadError
         MessageBox.Show(ml_string(1472, "Read Timed Out"))
+        SetButtonStates(btnRead, True)
     End Sub
 
     Private Sub mPLC_WriteError(ByVal type As PLCTC.MemoryType, ByVal Initial As String) Handles mPLC.WriteError
         MessageBox.Show(ml_string(1473, "Write Timed Out"))
+        SetButtonStates(btnSend, True)
     End Sub
 
     Private Sub mnuRead_Click(sender As Object, e As System.EventArgs) Handles btnRead.Click
@@ -199,9 +203,9 @@ Public Class TurnSettingsCP1L
         Next
         Dim values(0) As Integer
         values(0) = grd.Item(3, 0).Value
-        mPLC.Write(PLCTC.MemoryType.DM, "0757", 1, values)
         ' The 0757 write carries row 0's value, so the write chain resumes at row 1.
         DMIndex = 1
+        mPLC.Write(PLCTC.MemoryType.DM, "0757", 1, values)
     End Sub
 
     Private Sub SetGridValuesAfterRead()
@@ -228,10 +232,13 @@ Public Class TurnSettingsCP1L
         ' Overwrites the same file each time, then opens it with the program Windows associates
         ' with .txt files.
         Dim sw As New IO.StreamWriter(AppPath() & "TurnSettings.txt")
-        For i As Integer = 0 To grd.Rows.Count - 1
-            sw.WriteLine(CStr(grd.Item(0, i).Value) & " = " & CStr(grd.Item(3, i).Value))
-        Next
-        sw.Close()
+        Try
+            For i As Integer = 0 To grd.Rows.Count - 1
+                sw.WriteLine(CStr(grd.Item(0, i).Value) & " = " & CStr(grd.Item(3, i).Value))
+            Next
+        Finally
+            sw.Close()
+        End Try
         System.Diagnostics.Process.Start(AppPath() & "TurnSettings.txt")
     End Sub
 
