@@ -209,8 +209,12 @@ Public Class PatternReadWrite
         mLowerBufferBrsuhInReverse = 1955 + ((mSlot - 1) * 20)
         ' Date stamps take 3 words per slot: slot 3 starts at 9476.
         mDateStampStartDM = 9470 + ((mSlot - 1) * 3)
-        ' Month, day and two-digit year come from fields set when this object was created, not
-        ' when the write starts.
+        ' MonthInt, DayInt and YearStr are refreshed here, so the stamp carries the date of
+        ' sending.
+        Dim sendDate As DateTime = Now
+        MonthInt = sendDate.Month
+        DayInt = sendDate.Day
+        YearStr = sendDate.Year.ToString.Substring(2, 2)
         DateVals(0) = MonthInt
         DateVals(1) = DayInt
         DateVals(2) = CInt(YearStr)

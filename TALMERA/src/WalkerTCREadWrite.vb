@@ -96,10 +96,10 @@ Public Class WalkerTCREadWrite
             PatternName = PatternName.Insert(PatternName.Length, "_")
         End While
         PatternName = PatternName.Replace("_", " ")
-        ' Each 4 hex digits fill one DM word. The hex text is cut to at most 40 digits, so at most
-        ' 10 words are written starting at DM.
+        ' Each 4 hex digits fill one DM word. The hex text is cut to at most 80 digits, so at most
+        ' 20 words are written starting at DM.
         Dim newPN As String = common.StringToHex(PatternName)
-        While newPN.Length > 40
+        While newPN.Length > 80
             newPN = newPN.Remove(newPN.Length - 1, 1)
         End While
         Dim S As Integer = newPN.Length / 4
@@ -128,9 +128,9 @@ Public Class WalkerTCREadWrite
 
     Public Sub SendPattern(ByVal slot As Integer, ByVal pattern As Jalmeria.Pattern) Implements MachinePatternConnectionTC.SendPattern
         If mPLCTC.IsPortOpen = False Then Throw New Exception(MLString.ml_string(964, "Cannot use port, please use correct COM"))
+        If mPLCTC.IsBusy Then Throw New Exception(MLString.ml_string(834, "Cannot use port,it is already in use"))
         mSlot = slot
         mPattern = pattern
-        If mPLCTC.IsBusy Then Throw New Exception(MLString.ml_string(834, "Cannot use port,it is already in use"))
 
         mAction = CurrentAction.Writing
         mWriteIndex = 0
@@ -172,8 +172,12 @@ Public Class WalkerTCREadWrite
         mForwardDistance = 1944 + (mSlot - 1) * 20
         mLowerBufferBrsuhInReverse = 1955 + (mSlot - 1) * 20
         mDateStampStartDM = 9470 + (mSlot - 1) * 3
-        ' MonthInt, DayInt and YearStr are field initializers, so the stamp carries the date this
-        ' object was created, not the date of sending. The year keeps only its last two digits.
+        ' MonthInt, DayInt and YearStr are refreshed here, so the stamp carries the date of
+        ' sending. The year keeps only its last two digits.
+        Dim sendDate As DateTime = Now
+        MonthInt = sendDate.Month
+        DayInt = sendDate.Day
+        YearStr = sendDate.Year.ToString.Substring(2, 2)
         DateVals(0) = MonthInt
         DateVals(1) = DayInt
         DateVals(2) = CInt(YearStr)
@@ -190,12 +194,12 @@ Public Class WalkerTCREadWrite
     End Sub
     Public Sub ReadPattern(ByVal slot As Integer) Implements MachinePatternConnectionTC.ReadPattern
         If mPLCTC.IsPortOpen = False Then Throw New Exception(MLString.ml_string(964, "Cannot use port, please use correct COM"))
+        If mPLCTC.IsBusy Then Throw New Exception(MLString.ml_string(834, "Cannot use port,it is already in use"))
         mSlot = slot
         ' Loading stays True until the reverse list ends and GotPattern is raised.
         mPattern = New Jalmeria.Pattern(MathType.New_Math)
         mPattern.Loading = True
 
-        If mPLCTC.IsBusy Then Throw New Exception(MLString.ml_string(834, "Cannot use port,it is already in use"))
 
         mAction = CurrentAction.Reading
         mCheckRTravel = False
