@@ -69,9 +69,13 @@ Public Class dlgPickRatioDist
         Next
         ' A third selection clears everything and resets both labels, so the user starts picking
         ' again.
-        If RowSelectionCount = 3 Then
+        If RowSelectionCount >= 3 Then
             common.doBalloon(MLString.ml_string(1568, "Select only 2 tapes from Low Distance to High!"), 4)
             grd.Sheets(0).ClearSelection()
+            Me.FirstTape = -1
+            Me.SecondTape = -1
+            FirstTapeDescription = ""
+            SecondTapeDescription = ""
             lblFirstTape.Text = MLString.ml_string(1569, "First Tape Distance: ")
             lblSecondTape.Text = MLString.ml_string(1570, "Second Tape Distance: ")
             Exit Sub
