@@ -311,6 +311,7 @@ Public Class frmKosiSettings
         ' pattern is written.
         mWait = New Thread(AddressOf DoWait)
         mWait.Start()
+        Try
 
         ' make pattern_name the primary key
         Dim cols(0) As DataColumn
@@ -349,8 +350,10 @@ Public Class frmKosiSettings
 
         Next
 
+        Finally
         ' Abort ends the wait box thread, since ShowDialog there never returns on its own.
         mWait.Abort()
+        End Try
 
         If mErrors = "" Then
             common.doBalloon(MLString.ml_string(906, "Pattern retrieval from previous version completed."), 3)
