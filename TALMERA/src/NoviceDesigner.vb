@@ -42,7 +42,7 @@ Public Class NoviceDesigner
     ''' </summary>
     Private Function ForwardStartStopDMValueArray(ByVal ScreensUsed As Integer) As Integer
         Dim ScreenCounter As Integer = 0
-        Array.Clear(FStartStop, 0, 29)
+        Array.Clear(FStartStop, 0, 30)
         Try
             ' Each screen fills one pair of slots. The even slot holds Start minus 2 and the odd
             ' slot holds Stop, so a screen running from 5 to 20 is stored as 3, 20.
@@ -207,7 +207,7 @@ Public Class NoviceDesigner
     ''' </summary>
     Private Function ReverseStartStopDMValueArray(ByVal ScreensUsed As Integer) As Integer
         Dim ScreenCounter As Integer = 0
-        Array.Clear(RStartStop, 0, 29)
+        Array.Clear(RStartStop, 0, 30)
         Try
             RStartStop(0) = mPattern.Reverses(0).Start - 2
             RStartStop(1) = mPattern.Reverses(0).Stop

@@ -166,7 +166,7 @@ Partial Public Class frmPatternBrowser
     Private Function ForwardStartStopDMValueArray(ByVal ScreensUsed As Integer) As Integer
         Dim i As Integer
         Dim DMValueCount As Integer = 0
-        Array.Clear(FStartStop, 0, 29)
+        Array.Clear(FStartStop, 0, 30)
 
         Try
             ' Start is stored as two less than the pattern value; Stop is stored unchanged.
@@ -376,7 +376,7 @@ Partial Public Class frmPatternBrowser
     Private Function ReverseStartStopDMValueArray(ByVal ScreensUsed As Integer) As Integer
         Dim i As Integer
         Dim DMValueCount As Integer = 0
-        Array.Clear(RStartStop, 0, 29)
+        Array.Clear(RStartStop, 0, 30)
 
         Try
             RStartStop(0) = mPattern.Reverses(0).Start - 2
