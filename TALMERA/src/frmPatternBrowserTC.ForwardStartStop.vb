@@ -15,7 +15,7 @@ Partial Public Class frmPatternBrowserTC
     Private Function ForwardStartStopDMValueArray(ByVal ScreensUsed As Integer) As Integer
         Dim CountScreens As Integer = 0
         Dim StartStop As Integer
-        Array.Clear(FStartStop, 0, 29)
+        Array.Clear(FStartStop, 0, 30)
         Try
             FStartStop(0) = mPattern.Forwards(0).Start  'stack 0  start
             ' The stop is stored counted back from 40, so Stop 38 gives 2 and Stop 10 gives 30,
