@@ -26,10 +26,9 @@ Partial Public Class DesignerTC
     Private Function ForwardLoadDMValueArray(ByVal ScreensUsed As Integer) As Integer
 
         Dim index As Int32 = 0
-        ' Clear covers indices 0–13 only; index 14 is always written by the padding loop below.
         ' Slots 0 to ScreensUsed-1 take the pattern's screens and the rest are zeroed. More than
         ' 15 screens makes SetValue throw, and the function then returns 0.
-        System.Array.Clear(CommonData.FLoads, 0, 14)
+        System.Array.Clear(CommonData.FLoads, 0, 15)
 
         Try
             Do Until index = ScreensUsed
@@ -51,7 +50,7 @@ Partial Public Class DesignerTC
     Private Function ReverseLoadDMValueArray(ByVal ScreensUsed As Integer) As Integer
 
         Dim index As Int32 = 0
-        System.Array.Clear(CommonData.RLoads, 0, 14)
+        System.Array.Clear(CommonData.RLoads, 0, 15)
 
         Try
             Do Until index = ScreensUsed
@@ -72,7 +71,7 @@ Partial Public Class DesignerTC
     Private Function ForwardSpeedDMValueArray(ByVal ScreensUsed As Integer) As Integer
 
         Dim index As Int32 = 0
-        System.Array.Clear(CommonData.FSpeeds, index, 14)
+        System.Array.Clear(CommonData.FSpeeds, index, 15)
 
         Try
             Do Until index = ScreensUsed
@@ -94,7 +93,7 @@ Partial Public Class DesignerTC
     Private Function ReverseSpeedDMValueArray(ByVal ScreensUsed As Integer) As Integer
 
         Dim index As Integer = 0
-        System.Array.Clear(CommonData.RSpeeds, index, 14)
+        System.Array.Clear(CommonData.RSpeeds, index, 15)
 
         Try
             Do Until index = ScreensUsed
@@ -116,7 +115,7 @@ Partial Public Class DesignerTC
     Private Function ForwardEndFootageDMValueArray(ByVal ScreensUsed As Integer) As Integer
 
         Dim index As Int32 = 0
-        System.Array.Clear(CommonData.FEndFootage, 0, 14)
+        System.Array.Clear(CommonData.FEndFootage, 0, 15)
 
         Try
             Do Until index = ScreensUsed
@@ -141,7 +140,7 @@ Partial Public Class DesignerTC
     Private Function ReverseEndFootageDMValueArray(ByVal ScreensUsed As Integer) As Integer
 
         Dim index As Int32 = 0
-        System.Array.Clear(CommonData.REndFootage, index, 14)
+        System.Array.Clear(CommonData.REndFootage, index, 15)
 
         Try
             Do Until index = ScreensUsed

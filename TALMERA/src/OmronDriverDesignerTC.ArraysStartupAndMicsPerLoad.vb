@@ -174,7 +174,7 @@ Partial Public Class OmronDriverDesignerTC
 	End Function
 	Private Function ForwardLoadDMValueArray(ByVal ScreensUsed As Integer) As Integer
         Dim counter As Integer = 0
-		Array.Clear(FLoads, 0, 14)
+		Array.Clear(FLoads, 0, 15)
 		Try
             ' ScreensUsed must not exceed Forwards.Count or 15. Otherwise the exception is
             ' swallowed and 0 is returned with the array only partly filled.
@@ -193,7 +193,7 @@ Partial Public Class OmronDriverDesignerTC
 	End Function
 	Private Function ReverseLoadDMValueArray(ByVal ScreensUsed As Integer) As Integer
         Dim counter As Integer = 0
-		Array.Clear(RLoads, 0, 14)
+		Array.Clear(RLoads, 0, 15)
 		Try
             While counter <> ScreensUsed
                 RLoads(counter) = mPattern.Reverses(counter).Loads
@@ -210,7 +210,7 @@ Partial Public Class OmronDriverDesignerTC
 
 	Private Function ForwardMicsPerLoadDMValueArray(ByVal ScreensUsed As Integer) As Integer
 		Dim counter As Integer = 0
-        Array.Clear(FMicsPerLoad, 0, 14)
+        Array.Clear(FMicsPerLoad, 0, 15)
 		Try
 			While counter <> ScreensUsed
                 FMicsPerLoad(counter) = mPattern.Forwards(counter).MicsPerLoad
@@ -226,7 +226,7 @@ Partial Public Class OmronDriverDesignerTC
 	End Function
 	Private Function ReverseMicsPerLoadDMValueArray(ByVal ScreensUsed As Integer) As Integer
 		Dim counter As Integer = 0
-        Array.Clear(RMicsPerLoad, 0, 14)
+        Array.Clear(RMicsPerLoad, 0, 15)
 		Try
 			While counter <> ScreensUsed
                 RMicsPerLoad(counter) = mPattern.Reverses(counter).MicsPerLoad
@@ -242,7 +242,7 @@ Partial Public Class OmronDriverDesignerTC
 	End Function
 	Private Function ForwardSpeedDMValueArray(ByVal ScreensUsed As Integer) As Integer
 		Dim counter As Integer = 0
-		Array.Clear(FSpeeds, 0, 14)
+		Array.Clear(FSpeeds, 0, 15)
 		Try
 			While counter <> ScreensUsed
 				FSpeeds(counter) = mPattern.Forwards(counter).Speed
@@ -259,7 +259,7 @@ Partial Public Class OmronDriverDesignerTC
 	End Function
 	Private Function ReverseSpeedDMValueArray(ByVal ScreensUsed As Integer) As Integer
 		Dim counter As Integer = 0
-		Array.Clear(RSpeeds, 0, 14)
+		Array.Clear(RSpeeds, 0, 15)
 		Try
 			While counter <> ScreensUsed
 				RSpeeds(counter) = mPattern.Reverses(counter).Speed
@@ -275,7 +275,7 @@ Partial Public Class OmronDriverDesignerTC
 	End Function
 	Private Function ForwardEndFootageDMValueArray(ByVal ScreensUsed As Integer) As Integer
 		Dim counter As Integer = 0
-        Array.Clear(FEndFootage, 0, 14)
+        Array.Clear(FEndFootage, 0, 15)
 		Try
 			While counter <> ScreensUsed
                 ' End footage is scaled by 10, so 38 becomes 380.
@@ -293,7 +293,7 @@ Partial Public Class OmronDriverDesignerTC
 	End Function
     Private Function ReverseEndFootageDMValueArray(ByVal ScreensUsed As Integer) As Integer
 		Dim counter As Integer = 0
-        Array.Clear(REndFootage, 0, 14)
+        Array.Clear(REndFootage, 0, 15)
 		Try
 			While counter <> ScreensUsed
                 REndFootage(counter) = mPattern.Reverses(counter).EndFootage * 10

@@ -582,7 +582,7 @@ Partial Public Class frmPatternBrowser
     ''' </summary>
     Private Function ForwardLoadDMValueArray(ByVal ScreensUsed As Integer) As Integer
         Dim DMValueCount As Integer = 0
-        Array.Clear(FLoads, 0, 14)
+        Array.Clear(FLoads, 0, 15)
 
         Try
             ' The loop ends normally only when the counter equals ScreensUsed. For any other
@@ -607,7 +607,7 @@ Partial Public Class frmPatternBrowser
     ''' </summary>
     Private Function ReverseLoadDMValueArray(ByVal ScreensUsed As Integer) As Integer
         Dim DMValueCount As Integer = 0
-        Array.Clear(RLoads, 0, 14)
+        Array.Clear(RLoads, 0, 15)
 
         Try
             Do Until DMValueCount = ScreensUsed
@@ -631,7 +631,7 @@ Partial Public Class frmPatternBrowser
     ''' </summary>
     Private Function ForwardSpeedDMValueArray(ByVal ScreensUsed As Integer) As Integer
         Dim DMValueCount As Integer = 0
-        Array.Clear(FSpeeds, 0, 14)
+        Array.Clear(FSpeeds, 0, 15)
 
         Try
             Do Until DMValueCount = ScreensUsed
@@ -654,7 +654,7 @@ Partial Public Class frmPatternBrowser
     ''' </summary>
     Private Function ReverseSpeedDMValueArray(ByVal ScreensUsed As Integer) As Integer
         Dim DMValueCount As Integer = 0
-        Array.Clear(RSpeeds, 0, 14)
+        Array.Clear(RSpeeds, 0, 15)
 
         Try
             Do Until DMValueCount = ScreensUsed
@@ -679,7 +679,7 @@ Partial Public Class frmPatternBrowser
     ''' </summary>
     Private Function ForwardEndFootageDMValueArray(ByVal ScreensUsed As Integer) As Integer
         Dim DMValueCount As Integer = 0
-        Array.Clear(FEndFootage, 0, 14)
+        Array.Clear(FEndFootage, 0, 15)
 
         Try
             Do Until DMValueCount = ScreensUsed
@@ -712,7 +712,7 @@ Partial Public Class frmPatternBrowser
     ''' </summary>
     Private Function ReverseEndFootageDMValueArray(ByVal ScreensUsed As Integer) As Integer
         Dim DMValueCount As Integer = 0
-        Array.Clear(REndFootage, 0, 14)
+        Array.Clear(REndFootage, 0, 15)
 
         Try
             Do Until DMValueCount = ScreensUsed

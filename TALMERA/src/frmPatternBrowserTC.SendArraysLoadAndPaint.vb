@@ -14,7 +14,7 @@ Partial Public Class frmPatternBrowserTC
     Private Function ReverseStartStopDMValueArray(ScreensUsed As Integer) As Integer
         '' Reverse Start
         Dim RStartCount As Integer = 0
-        Array.Clear(CommonData.RStartStop, 0, 29)
+        Array.Clear(CommonData.RStartStop, 0, 30)
         Try
             CommonData.RStartStop(0) = mPattern.Reverses(0).Start
             ' A Stop of 35 is stored as 40 - 35 = 5.
@@ -177,7 +177,7 @@ Partial Public Class frmPatternBrowserTC
     ''' </summary>
     Private Function ForwardLoadDMValueArray(ScreensUsed As Integer) As Integer
         Dim FLoadCount As Integer = 0
-        Array.Clear(CommonData.FLoads, 0, 14)
+        Array.Clear(CommonData.FLoads, 0, 15)
         Try
             '' Load the values for the selected screens
             Do Until FLoadCount = ScreensUsed
@@ -197,7 +197,7 @@ Partial Public Class frmPatternBrowserTC
     Private Function ReverseLoadDMValueArray(ScreensUsed As Integer) As Integer
         '' Reverse Start
         Dim RLoadCount As Integer = 0
-        Array.Clear(CommonData.RLoads, 0, 14)
+        Array.Clear(CommonData.RLoads, 0, 15)
         Try
             '' Load the values for the selected screens
             Do Until RLoadCount = ScreensUsed
@@ -220,7 +220,7 @@ Partial Public Class frmPatternBrowserTC
     Private Function ForwardSpeedDMValueArray(ScreensUsed As Integer) As Integer
         '' Forward Speeds
         Dim FSpeedCount As Integer = 0
-        Array.Clear(CommonData.FSpeeds, 0, 14)
+        Array.Clear(CommonData.FSpeeds, 0, 15)
         Try
             Do Until FSpeedCount = ScreensUsed
                 CommonData.FSpeeds(FSpeedCount) = mPattern.Forwards(FSpeedCount).Speed
@@ -239,7 +239,7 @@ Partial Public Class frmPatternBrowserTC
     Private Function ReverseSpeedDMValueArray(ScreensUsed As Integer) As Integer
         '' Reverse Speeds
         Dim RSpeedCount As Integer = 0
-        Array.Clear(CommonData.RSpeeds, 0, 14)
+        Array.Clear(CommonData.RSpeeds, 0, 15)
         Try
             Do Until RSpeedCount = ScreensUsed
                 CommonData.RSpeeds(RSpeedCount) = mPattern.Reverses(RSpeedCount).Speed
@@ -258,7 +258,7 @@ Partial Public Class frmPatternBrowserTC
     Private Function ForwardEndFootageDMValueArray(ScreensUsed As Integer) As Integer
         '' Forward End Footage
         Dim FEndFootageCount As Integer = 0
-        Array.Clear(CommonData.FEndFootage, 0, 14)
+        Array.Clear(CommonData.FEndFootage, 0, 15)
         Try
             Do Until FEndFootageCount = ScreensUsed
                 ' End footage is stored in tenths of a foot, so 38.5 becomes 385. CInt rounds
@@ -281,7 +281,7 @@ Partial Public Class frmPatternBrowserTC
     Private Function ReverseEndFootageDMValueArray(ScreensUsed As Integer) As Integer
         '' Reverse End Footage
         Dim REndFootageCount As Integer = 0
-        Array.Clear(CommonData.REndFootage, 0, 14)
+        Array.Clear(CommonData.REndFootage, 0, 15)
         Try
             Do Until REndFootageCount = ScreensUsed
                 CommonData.REndFootage(REndFootageCount) = CInt(mPattern.Reverses(REndFootageCount).EndFootage * 10)
