@@ -29,8 +29,8 @@ Public Class frmProductCalculator
         txtCondPerYearContainer.Text = Int(ConditionerPerYear) + 1
 
         txtCondPerMonthCase.Text = Int(ConditionerPerMonth / 4) + 1
-        ' Yearly cases are the monthly case count times 12, not derived from ConditionerPerYear.
-        txtCondPerYearCase.Text = CInt(txtCondPerMonthCase.Text) * 12
+        ' Yearly cases are derived from ConditionerPerYear.
+        txtCondPerYearCase.Text = Int(ConditionerPerYear / 4) + 1
 
     End Sub
 
@@ -59,7 +59,7 @@ Public Class frmProductCalculator
         txtCleanByCapPerYearContainer.Text = Int(CleanerPerYear) + 1
 
         txtCleanByCapPerMonthCase.Text = Int(CleanerPerMonth / 2) + 1
-        txtCleanByCapPerYearCase.Text = CInt(txtCleanByCapPerMonthCase.Text) * 12
+        txtCleanByCapPerYearCase.Text = Int(CleanerPerYear / 2) + 1
 
     End Sub
     Private Sub CleanerUsage()
@@ -71,7 +71,7 @@ Public Class frmProductCalculator
         txtCleanPerYearContainer.Text = Int(CleanerPerYear) + 1
 
         txtCleanPerMonthCase.Text = Int(CleanerPerMonth / 2) + 1
-        txtCleanPerYearCase.Text = CInt(txtCleanPerMonthCase.Text) * 12
+        txtCleanPerYearCase.Text = Int(CleanerPerYear / 2) + 1
 
     End Sub
 
@@ -85,9 +85,9 @@ Public Class frmProductCalculator
         txtSolidCleanPerMonthContainer.Text = Int(CleanerPerMonth) + 1
         txtSolidCleanPerYearContainer.Text = Int(CleanerPerYear) + 1
 
-        ' CInt rounds to nearest, ties to even, where the other case counts truncate with Int.
-        txtSolidCleanPerMonthCase.Text = 1 + CInt(CleanerPerMonth / 80)
-        txtSolidCleanPerYearCase.Text = CInt(txtSolidCleanPerMonthCase.Text) * 12
+        ' Int plus 1 rounds up, as the other case counts do.
+        txtSolidCleanPerMonthCase.Text = 1 + Int(CleanerPerMonth / 80)
+        txtSolidCleanPerYearCase.Text = 1 + Int(CleanerPerYear / 80)
 
     End Sub
     Private Sub ClothUsage()
@@ -96,7 +96,7 @@ Public Class frmProductCalculator
         ClothPerYear = Lanes * CleanPerDay * ClothPerLane * 365 / ClothPerCase
 
         txtClothPerMonthCase.Text = Int(ClothPerMonth) + 1
-        txtCothPerYearCase.Text = CInt(txtClothPerMonthCase.Text) * 12
+        txtCothPerYearCase.Text = Int(ClothPerYear) + 1
 
     End Sub
 
