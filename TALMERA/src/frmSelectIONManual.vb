@@ -51,7 +51,6 @@ Public Class frmSelectIONManual
                     Exit Sub
                 Else
                     common.manualsfound = False
-                    Me.Close()
                 End If
             Next
             If common.manualsfound = False Then
