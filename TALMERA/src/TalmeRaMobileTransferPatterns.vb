@@ -4,7 +4,7 @@ Public Class TalmeRaMobileTransferPatterns
     Private WithEvents myrapi As RAPI
 
     ''' <summary>
-    ''' Full desktop paths, parallel to the L2 list and filled from index 0 to 499.
+    ''' Full desktop paths, parallel to the L2 list and filled from index 0, growing past 500 as needed.
     ''' </summary>
     Dim Patterns(499) As String
     Dim index As Integer = 0
@@ -156,6 +156,7 @@ Public Class TalmeRaMobileTransferPatterns
         For Each f As String In filesThatIWant
             ' Assigned before the extension check; a non-txt file is overwritten by the next file,
             ' because index only advances for txt files, so Patterns(i) always matches L2 item i.
+            If index > Patterns.GetUpperBound(0) Then ReDim Preserve Patterns(index)
             Patterns(index) = f
             Dim pos1 As Integer = f.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1
             ' For "C:\App\Patterns\oil.txt" this gives "oil.txt" and "txt"; with no dot,

@@ -4,7 +4,7 @@ Imports OpenNETCF.Desktop.Communication
 Public Class frmTransferPatterns
     Private WithEvents myrapi As RAPI
     ''' <summary>
-    ''' Holds up to 500 desktop paths aligned with L2 rows. index must be reset to 0 whenever L2 is
+    ''' Holds desktop paths aligned with L2 rows, growing past 500 as needed. index must be reset to 0 whenever L2 is
     ''' cleared.
     ''' </summary>
     Dim Patterns(499) As String
@@ -36,9 +36,9 @@ Public Class frmTransferPatterns
             L.Items.Clear()
             Call Connect()
             Try
-                ' SD Card is tried first, then Storage Card. If both enumerations throw, the list
-                ' stays empty with no message. The outer handler catches only failures outside
-                ' them, such as Connect.
+                ' SD Card is tried first, then Storage Card. If both enumerations throw, the error
+                ' goes to the outer handler, which also catches failures outside them, such as
+                ' Connect.
                 For Each item In myrapi.EnumFiles("\SD Card\Patterns\*.txt")
                     L.Items.Add(item.FileName)
                 Next
@@ -48,6 +48,7 @@ Public Class frmTransferPatterns
                         L.Items.Add(item.FileName)
                     Next
                 Catch e As Exception
+                    Throw
                 End Try
             End Try
         Catch ex As Exception
@@ -94,12 +95,15 @@ Public Class frmTransferPatterns
     Private Sub TransferSelectedFileDeskToPocket()
         Try
             ' Looks up the full path by the L2 row. This relies on ListPatterns keeping Patterns
-            ' in row order. If both card paths fail, nothing is reported.
+            ' in row order. If both card paths fail, a message is shown.
             myrapi.CopyFileToDevice(Patterns(L2.SelectedIndex), "\SD Card\Patterns\" + L2.Text, True)
         Catch ex As Exception
             Try
                 myrapi.CopyFileToDevice(Patterns(L2.SelectedIndex), "\Storage Card\Patterns\" + L2.Text, True)
             Catch e As Exception
+                msg = "The pattern could not be copied to the device"
+                MessageBoxEx.Show(msg, "", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1,
+                                  fMessageBox.enuLanguage.English, fMessageBox.enuBeepSounds.A, "")
             End Try
         End Try
     End Sub
@@ -146,6 +150,7 @@ Public Class frmTransferPatterns
             ' Written before the extension check. A non-txt entry is overwritten by the next file
             ' because index only advances on txt, so Patterns(i) stays the full path of row i in
             ' L2.
+            If index > Patterns.GetUpperBound(0) Then ReDim Preserve Patterns(index)
             Patterns(index) = File
             i = File.LastIndexOf(Path.DirectorySeparatorChar) + 1
             ' Example: "...\Patterns\oil.txt" gives fn "oil.txt" and ext "txt". A name without a
