@@ -52,6 +52,20 @@ Public Class PlcTests
         Assert.Equal("07010000" & "2403050907", message.Substring(27, 18))
     End Sub
 
+    <Fact>
+    Public Sub ReadWithoutAWholeReplyFailsAfterTheGivenTimeOut()
+        ' The test's thread stands for the program's form thread, where the port's replies arrive.
+        SynchronizationContext.SetSynchronizationContext(New Windows.Forms.WindowsFormsSynchronizationContext())
+        Using plc As New PLC(1, 1000)
+            plc.Open()
+            Dim failed As Boolean
+            AddHandler plc.ReadError, Sub(type, initial) failed = True
+            ' Forty words come back in two frames and PLC asks for no second one, so the reply never ends.
+            plc.Read(PLC.MemoryType.DM, "100", 40)
+            Assert.True(Pump(Function() failed, 5))
+        End Using
+    End Sub
+
     <Theory>
     <InlineData("@00RD01000005", "@00RD13")>
     <InlineData("@00FA0800002000000000000000701", "@00FA13")>
