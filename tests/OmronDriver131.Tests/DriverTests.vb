@@ -178,6 +178,36 @@ Public Class DriverTests
     End Sub
 
     <Fact>
+    Public Sub ControllerClosingTheConnectionLeavesNoBusyReceiveLoop()
+        ' This controller answers one frame and then closes the connection.
+        Dim listener As New TcpListener(IPAddress.Parse("127.0.0.29"), 5000)
+        listener.Start()
+        Dim served As New Thread(Sub()
+                                     Using client As TcpClient = listener.AcceptTcpClient(), s As NetworkStream = client.GetStream()
+                                         Dim frame As New StringBuilder
+                                         Do Until frame.ToString.EndsWith("*" & vbCr)
+                                             frame.Append(ChrW(s.ReadByte()))
+                                         Loop
+                                         Dim reply As String = FakePlc.FinsReply(frame.ToString, "0000" & "0001")
+                                         s.Write(Encoding.ASCII.GetBytes(reply), 0, reply.Length)
+                                     End Using
+                                 End Sub) With {.IsBackground = True}
+        served.Start()
+        Try
+            Using d = NewFins("127.0.0.29")
+                Assert.Equal({"0001"}, d.ReadAny("D1", 1))
+                Assert.True(served.Join(5000))
+                Thread.Sleep(200)
+                Dim before As TimeSpan = Process.GetCurrentProcess().TotalProcessorTime
+                Thread.Sleep(1000)
+                Assert.True((Process.GetCurrentProcess().TotalProcessorTime - before).TotalMilliseconds < 500)
+            End Using
+        Finally
+            listener.Stop()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub HostLinkCModeReadsWordsAndReportsEndCodes()
         Dim answer As Func(Of String, String) = Function(f) If(f.StartsWith("@00RR0253"), FakePlc.WithFcs("@00RR00" & "2000"), FakePlc.WithFcs("@00RD14"))
         Using plc As New FakePlc("127.0.0.28", answer), d As New HostLinkCom With {.PortName = "127.0.0.28"}
