@@ -201,6 +201,17 @@ Public Class DesignerTests
     End Sub
 
     <Fact>
+    Public Sub NewPatternCancelledKeepsTheOpenPattern()
+        Dim frm = OpenDesigner(MachineAndModel.Kustodian7P, "vdesign Keep")
+        Using Answer(Of myInputBox)(Sub(b) b.btnCancel.PerformClick())
+            frm.mnuNewPattern.PerformClick()
+        End Using
+        frm.mnuSavePattern.PerformClick()
+        Assert.Equal({"Pattern Saved"}, mCloser.Messages)
+        Assert.Equal("vdesign Keep", File.ReadAllLines(Path.Combine(mApp, "Patterns", "vdesign Keep.txt"))(1))
+    End Sub
+
+    <Fact>
     Public Sub EditInsertAndDeleteRowsReworkTheLoads()
         Dim frm = OpenDesigner(MachineAndModel.Kustodian7P, "vdesign Edit")
         frm.FpForward.ActiveSheet.AddSelection(1, 0, 1, 9)
