@@ -257,6 +257,15 @@ Public Class DesignerTests
     End Sub
 
     <Fact>
+    Public Sub ClickOnTheSettingsGridsEmptyNewRowOpensNothing()
+        Dim frm = OpenDesigner(MachineAndModel.Kustodian7P, "vdesign NewRow")
+        Dim newRow = frm.grdInitialSettings.RowCount - 1
+        Assert.True(frm.grdInitialSettings.Rows(newRow).IsNewRow)
+        GetType(Designer).GetMethod("grdInitialSettings_CellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {frm.grdInitialSettings, New DataGridViewCellEventArgs(0, newRow)})
+        Assert.Empty(mCloser.Messages)
+    End Sub
+
+    <Fact>
     Public Sub SaveWritesTheOpenPatternBack()
         Dim frm = OpenDesigner(MachineAndModel.Kustodian7P, "vdesign Save")
         frm.txtNotes.Text = "oiled for league"
