@@ -466,6 +466,24 @@ Public Class DesignerTests
         Assert.Equal({"Pattern Saved", "Email Sent"}, mCloser.Messages)
     End Sub
 
+    <Fact>
+    Public Sub DesignerOpenedWithAPathEmailsThatPattern()
+        mSettings.LastPatternOpened = WritePattern("Patterns", "vdesign Last")
+        Dim given = WritePattern("Patterns", "vdesign Given")
+        mSettings.MT = MachineAndModel.Kustodian7P
+        mForm = New Designer(given)
+        mForm.Show()
+        Assert.True(Pump(Function() mForm.txtName.Text = "vdesign Given"))
+        Dim emailed As String = Nothing
+        Using Answer(Of EmailPattern)(Sub(m)
+                                          emailed = m.lblPattternPath.Text
+                                          m.Close()
+                                      End Sub)
+            mForm.mnuEmailPattern.PerformClick()
+        End Using
+        Assert.Equal(given, emailed)
+    End Sub
+
     ''' <summary>An SMTP sink: answers each client and gives back what the first DATA carried.</summary>
     Private Shared Function SmtpSink(listener As Net.Sockets.TcpListener) As Task(Of String)
         Return Task.Run(Function()
