@@ -559,4 +559,19 @@ Public Class DesignerTests
             Assert.Empty(mCloser.Messages)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub CP1LReverseDistanceBeforeThePatternDistanceKeepsTheUnsetMarker()
+        mSettings.MT = MachineAndModel.Kustodian9K
+        Using frm As New DesignerCP1L
+            frm.Show()
+            Assert.True(Pump(Function() frm.grdInitialSettings.RowCount > 1 AndAlso frm.mnuReadFromMachine.DropDownItems.Count > 0))
+            frm.grdInitialSettings(3, 1).Value = "-1"
+            frm.grdInitialSettings(3, 2).Value = "30"
+            Assert.Equal("-1", CStr(frm.grdInitialSettings(3, 2).Value))
+            ' The pattern distance row reads the reverse row as a number.
+            frm.grdInitialSettings(3, 1).Value = "40"
+            Assert.Equal("-1", CStr(frm.grdInitialSettings(3, 2).Value))
+        End Using
+    End Sub
 End Class
