@@ -14,7 +14,8 @@ Public Class DesignerTests
 
     ''' <summary>Files of the program's folder (AppPath, the test host's folder here) a test may read or write; put back at the end.</summary>
     Private Shared ReadOnly AppFiles As String() = {"InitialPatternSettingsKUSTOld.xml", "InitialPatternSettingsStandardPXSMC.xml", "InitialPatternSettingsKUSTNew.xml", "Pattern.xls",
-        "rptStandardReport.xml", "rpt3DReport.xml", "PelreLia.txt", "Patterns.xml", "lane.jpg", "comp.jpg", "forward.bmp", "reverse.bmp", "arrowzone.jpg", "trackzone.jpg", "forward.jpg", "reverse.jpg"}
+        "rptStandardReport.xml", "rpt3DReport.xml", "PelreLia.txt", "Patterns.xml", "lane.jpg", "comp.jpg", "forward.bmp", "reverse.bmp", "arrowzone.jpg", "trackzone.jpg", "forward.jpg", "reverse.jpg",
+        "InitialNewWalkerPatternSettingsDMs.xml"}
     Private ReadOnly mStandIn As New PlcStandIn
     Private ReadOnly mDM As UShort() = mStandIn.Server.Memory("DM")
     Private ReadOnly mCloser As New DialogCloser
@@ -572,6 +573,23 @@ Public Class DesignerTests
             ' The pattern distance row reads the reverse row as a number.
             frm.grdInitialSettings(3, 1).Value = "40"
             Assert.Equal("-1", CStr(frm.grdInitialSettings(3, 2).Value))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TcNewPatternCancelledKeepsTheOpenPattern()
+        mSettings.MT = MachineAndModel.WalkerM31
+        Dim file = WritePattern("Patterns", "vdesign TC Keep")
+        Using frm As New DesignerTC(file)
+            frm.Show()
+            Assert.True(Pump(Function() frm.grdTCSettings.RowCount > 1 AndAlso frm.txtName.Text = "vdesign TC Keep"))
+            Using Answer(Of myInputBox)(Sub(b) b.btnCancel.PerformClick())
+                frm.mnuNewPattern.PerformClick()
+            End Using
+            frm.txtNotes.Text = "kept"
+            frm.mnuSavePattern.PerformClick()
+            Assert.Contains("Pattern Saved", mCloser.Messages)
+            Assert.Equal("kept", IO.File.ReadAllLines(file)(2))
         End Using
     End Sub
 End Class
