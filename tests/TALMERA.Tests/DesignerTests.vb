@@ -592,4 +592,22 @@ Public Class DesignerTests
             Assert.Equal("kept", IO.File.ReadAllLines(file)(2))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub TcNewPatternTakesEachSettingFromItsOwnRow()
+        mSettings.MT = MachineAndModel.WalkerM31
+        Using frm As New DesignerTC
+            frm.Show()
+            Assert.True(Pump(Function() frm.grdTCSettings.RowCount > 18 AndAlso frm.mnuReadFromMachine.DropDownItems.Count + mCloser.Messages.Count > 0))
+            Using Answer(Of myInputBox)(Sub(b)
+                                            b.txtResult.Text = "vdesign TC New"
+                                            b.btnOK.PerformClick()
+                                        End Sub)
+                frm.mnuNewPattern.PerformClick()
+            End Using
+            Dim pattern = CType(GetType(DesignerTC).GetProperty("mPattern", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(frm), Pattern)
+            ' InitialNewWalkerPatternSettingsDMs.xml: forward distance 40 (row 1), back end strip speed adjust 4552 (row 18).
+            Assert.Equal({40, 4552}, {pattern.Travel, pattern.BackEndStripSpeedAdjustment})
+        End Using
+    End Sub
 End Class
