@@ -610,4 +610,26 @@ Public Class DesignerTests
             Assert.Equal({40, 4552}, {pattern.Travel, pattern.BackEndStripSpeedAdjustment})
         End Using
     End Sub
+
+    <Fact>
+    Public Sub TcOpenAfterAFailedSaveKeepsTheEditedPattern()
+        mSettings.MT = MachineAndModel.WalkerM31
+        Dim first = WritePattern("Patterns", "vdesign TC First")
+        WritePattern("Patterns", "vdesign TC Second")
+        Using frm As New DesignerTC(first)
+            frm.Show()
+            Assert.True(Pump(Function() frm.grdTCSettings.RowCount > 1 AndAlso frm.txtName.Text = "vdesign TC First"))
+            ' Mono's paths use "/", so the Patterns combo lists each file with its folder.
+            Dim pick = Sub(name As String) frm.cboPatternsFolder.SelectedItem = frm.cboPatternsFolder.Items.Cast(Of String).First(Function(i) i.EndsWith(name))
+            ' Yes to saving the changed pattern, which saves it, before the second one opens.
+            frm.txtNotes.Text = "changed"
+            pick("vdesign TC Second.txt")
+            Assert.Equal("vdesign TC Second", frm.txtName.Text)
+            ' Yes again, but a pattern without a name can't be saved: it stays open.
+            frm.txtName.Text = ""
+            pick("vdesign TC First.txt")
+            Assert.Equal("", frm.txtName.Text)
+            Assert.Equal({"Pattern has changed, do you want to Save changes?", "Pattern Saved", "Pattern has changed, do you want to Save changes?", "Pattern Error"}, mCloser.Messages)
+        End Using
+    End Sub
 End Class
