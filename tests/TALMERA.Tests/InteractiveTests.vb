@@ -181,6 +181,20 @@ Public Class InteractiveTests
     End Sub
 
     <Fact>
+    Public Sub UndoTakesBackANarrowing()
+        Dim frm = OpenHouse3()
+        SendToSlot1(frm)
+        Dim sent = mDm.ToArray()
+        ' "More area" moves the two points at the inner limit a board inward; undo puts them back.
+        frm.drpAdjustments.SelectedIndex = 5
+        frm.cmdDo.PerformClick()
+        frm.cmdUndo.PerformClick()
+        mCloser.Messages.Clear()
+        SendToSlot1(frm)
+        Assert.Equal(sent, mDm.ToArray())
+    End Sub
+
+    <Fact>
     Public Sub NewPatternIsNotSentUntilItHasANameAndLoads()
         Dim frm = OpenHouse3()
         frm.mnuNewPattern.PerformClick()
