@@ -429,6 +429,24 @@ Public Class DesignerTests
     End Sub
 
     <Fact>
+    Public Sub ThreeDGraphAddsEachReversePassOnceToTheForwardOil()
+        Dim frm = OpenDesigner(MachineAndModel.Kustodian7P, "vdesign 3D")
+        Dim added As New List(Of Double)
+        Using Answer(Of GraphsC)(Sub(g)
+                                     Dim grid = g.Lane3D.ChartGroups.Group0.ChartData.SetGrid
+                                     ' Boards 6 and 8 take the same forward oil (the 5L-5R screen only); the reverse 8L-8R
+                                     ' screens at speed 14 cover board 8, the loaded one at foot 33, the closing one at foot 20.
+                                     added.Add(grid(8, 33) - grid(6, 33))
+                                     added.Add(grid(8, 20) - grid(6, 20))
+                                     g.Close()
+                                 End Sub)
+            frm.mnu3DGraph.PerformClick()
+        End Using
+        Assert.Equal(339 / 14, added(0), 4)
+        Assert.Equal(339 / 14, added(1), 4)
+    End Sub
+
+    <Fact>
     Public Sub ExcelExportFillsTheTemplateWithTheLoads()
         Dim frm = OpenDesigner(MachineAndModel.Kustodian7P, "vdesign Excel")
         Dim xls = Path.Combine(mApp, "Patterns", "vdesign Excel.xls")
