@@ -188,6 +188,16 @@ Public Class MachineSettingsTests
     End Sub
 
     <Fact>
+    Public Sub StandardE1109SettingsAreRead()
+        PutText(DM(), 1019, "ST") : PutText(DM(), 1013, "S3003 ") : PutText(DM(), 1029, "E1109 ")
+        PutBcd(72, Enumerable.Range(1, 11).ToArray())
+        Dim f = Open(Of SSSTPXSMC09)(MachineAndModel.StandardE1109)
+        Click(f.btnRead)
+        WaitForBox("Read Successful")
+        WaitFor(Function() Values(f.grd, 11).SequenceEqual(Enumerable.Range(1, 11).Select(Function(n) n.ToString)))
+    End Sub
+
+    <Fact>
     Public Sub AutoProgramSelectShowsTheReadDayAgainFromItsFile()
         mSettings.Lanes = "6"
         PutBcd(4808, 6)
