@@ -97,6 +97,18 @@ Public Class MachineSettingsTests
     End Sub
 
     <Fact>
+    Public Sub KustodianSettingsReadAgainAfterARefusal()
+        PutText(DM(), 73, "KU") : PutText(DM(), 585, "9D")
+        PutBcd(600, Enumerable.Range(1, 22).ToArray())
+        Dim f = Open(Of SSKUST)(MachineAndModel.Kustodian9A)
+        Click(f.btnRead)
+        WaitForBox("This is not the correct Lane Machine")
+        PutText(DM(), 585, "9A")
+        Click(f.btnRead)
+        WaitForBox("Read Successful")
+    End Sub
+
+    <Fact>
     Public Sub DefaultSettingsFillTheGridFromTheModelsFile()
         Dim f = Open(Of SSKUST)(MachineAndModel.Kustodian9E)
         Click(f.btnDisplayDefaultSettings)
