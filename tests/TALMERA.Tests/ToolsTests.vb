@@ -196,6 +196,15 @@ Public Class ToolsTests
     End Sub
 
     <Fact>
+    Public Sub SpeedSendsNothingBeforeARead()
+        DM()(681) = Bcd(30)
+        Dim f = Open(Of SpeedKW)(MachineAndModel.KustodianWalkerZTR39)
+        Click(f.btnSend)
+        Settle()
+        Assert.Equal(Bcd(30), DM()(681))
+    End Sub
+
+    <Fact>
     Public Sub OutputTestSwitchesTheChosenOutputOnAndOffAgain()
         mStandIn.Server.Memory("CIO")(19) = 1
         Dim f = Open(Of OutputTestKW)(MachineAndModel.KustodianWalkerZTR40)
