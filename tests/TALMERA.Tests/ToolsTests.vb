@@ -219,6 +219,17 @@ Public Class ToolsTests
     End Sub
 
     <Fact>
+    Public Sub OutputTestSwitchesTheOutputOffWhenClosed()
+        Dim f = Open(Of OutputTestKW)(MachineAndModel.KustodianWalkerZTR40)
+        f.cboFunction.SelectedIndex = 3
+        Settle()
+        Click(f.btnOn)
+        WaitFor(Function() Mem("CIO", 19) = &H10)
+        f.Close()
+        WaitFor(Function() Mem("CIO", 19) = 0)
+    End Sub
+
+    <Fact>
     Public Sub OilVolumeTestRunsThePumpAndTheChosenProgram()
         Dim f = Open(Of OilVolumeTest)(MachineAndModel.KustodianWalkerZTR40)
         Click(f.btnOilPump)
