@@ -370,6 +370,16 @@ Public Class DesignerTests
         Assert.Equal("0000 0000 0000", Words(731, 3))
     End Sub
 
+    <Fact>
+    Public Sub SendToAnotherLaneMachineAfterASendIsRefused()
+        Dim frm = OpenDesigner(MachineAndModel.Kustodian7P, "vdesign Refused After")
+        Assert.Equal("Download Complete!", SendSlot(1).Last())
+        mDM(73) = 0
+        mCloser.Messages.Clear()
+        Assert.Equal("This is not the correct lane machine", SendSlot(2).Last())
+        Assert.Equal("0000 0000 0000", Words(734, 3))
+    End Sub
+
     <Theory>
     <InlineData(MachineAndModel.Kustodian7P, 4)>
     <InlineData(MachineAndModel.StandardS3003, 7)>
