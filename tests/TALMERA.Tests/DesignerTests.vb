@@ -267,6 +267,16 @@ Public Class DesignerTests
     End Sub
 
     <Fact>
+    Public Sub TouchScreenSettingDialogKeepsTheValueWhenOkIsPressedAtOnce()
+        mSettings.MT = MachineAndModel.WalkerM31
+        Using d As New SetIntialPattern(10, "Setting 10", "1", 40, 35)
+            d.Show()
+            d.btnOk.PerformClick()
+            Assert.Equal(1, d.ComboValue)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SaveWritesTheOpenPatternBack()
         Dim frm = OpenDesigner(MachineAndModel.Kustodian7P, "vdesign Save")
         frm.txtNotes.Text = "oiled for league"
