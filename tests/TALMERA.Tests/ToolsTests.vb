@@ -136,6 +136,33 @@ Public Class ToolsTests
     End Sub
 
     <Fact>
+    Public Sub GlobalLaneToLaneOpensASavedFileWhenTheLaneCountWasNeverRead()
+        Dim saved As New DataSet
+        Dim table = saved.Tables.Add("System")
+        For Each column In {"Lanes", "Value", "Inches", "Centimeter"}
+            table.Columns.Add(column)
+        Next
+        table.Rows.Add("1-2", "200", "62", "157.48")
+        table.Rows.Add("2-3", "210", "65.1", "165.35")
+        Dim file = Path.Combine(Path.GetTempPath(), "GlobalLaneToLane LR.xml")
+        saved.WriteXml(file)
+        ' The form makes its two file folders in the program's folder; those it makes go again at the end.
+        Dim made = {"GlobalSkipLaneToLaneLR", "GlobalSkipLaneToLaneRL"}.Select(Function(n) Path.Combine(Application.StartupPath, n)).Where(Function(d) Not Directory.Exists(d)).ToList()
+        Try
+            ' The serial line does not open here, so the lane count never arrives and no grid is built.
+            Dim f = Open(Of GlobalLaneToLane)(MachineAndModel.StandardS3003)
+            Settle()
+            GetType(GlobalLaneToLane).GetMethod("OpenPatternFromFile", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {file, "L"})
+            Assert.Equal({"200", "210"}, {f.grdLeftToRight.Sheets(0).GetText(0, 1), f.grdLeftToRight.Sheets(0).GetText(1, 1)})
+        Finally
+            IO.File.Delete(file)
+            For Each folder In made.Where(Function(d) Directory.Exists(d) AndAlso Not Directory.EnumerateFileSystemEntries(d).Any())
+                Directory.Delete(folder)
+            Next
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CustomSkippingSendsSkipOneLane()
         Dim f = Open(Of CustomSkipping)(MachineAndModel.KustodianWalkerZTR40)
         Click(f.btnSkip1LaneLeftRight)
