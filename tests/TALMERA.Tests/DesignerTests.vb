@@ -286,6 +286,17 @@ Public Class DesignerTests
     End Sub
 
     <Fact>
+    Public Sub SaveKeepsTheDropBrushInReverseOfTheOpenedFile()
+        Dim file = WritePattern("Patterns", "vdesign Drop")
+        Dim lines = IO.File.ReadAllLines(file)
+        lines(255) = "30"
+        IO.File.WriteAllLines(file, lines)
+        Dim frm = OpenDesigner(MachineAndModel.Kustodian7P, "vdesign Drop")
+        frm.mnuSavePattern.PerformClick()
+        Assert.Equal("30", IO.File.ReadAllLines(file)(255))
+    End Sub
+
+    <Fact>
     Public Sub PatternFromPreLoadedIsSavedUnderPatterns()
         Dim preloaded = WritePattern("PreLoaded", "vdesign Pre")
         mWritten.Add(Path.Combine(mApp, "Patterns", "vdesign Pre.txt"))
