@@ -286,6 +286,16 @@ Public Class DesignerTests
     End Sub
 
     <Fact>
+    Public Sub OpenReadsAPatternWhoseReservedLinesAreBlank()
+        Dim file = WritePattern("Patterns", "vdesign Blank")
+        Dim lines = IO.File.ReadAllLines(file)
+        lines(244) = "" : lines(253) = "" : lines(254) = ""
+        IO.File.WriteAllLines(file, lines)
+        Dim frm = OpenDesigner(MachineAndModel.Kustodian7P, "vdesign Blank")
+        Assert.Equal({"5L,5R,3,14,5.0", "10L,10R,2,18,10.0", "2L,2R,0,26,40.0"}, Rows(frm.FpForward))
+    End Sub
+
+    <Fact>
     Public Sub SaveKeepsTheDropBrushInReverseOfTheOpenedFile()
         Dim file = WritePattern("Patterns", "vdesign Drop")
         Dim lines = IO.File.ReadAllLines(file)
