@@ -314,6 +314,26 @@ Public Class ToolsTests
     End Sub
 
     <Fact>
+    Public Sub SevenDayPlannerSendsAClearedProgramCellAsProgramOne()
+        DM()(304) = Bcd(6)
+        DM()(1257) = Bcd(3)
+        DM()(1073) = Bcd(1) : DM()(1074) = Bcd(6)
+        For i = 2 To 11
+            DM()(1073 + i) = Bcd(200)
+        Next
+        Dim f = Open(Of frm7DayPlanner)(MachineAndModel.Kustodian9A)
+        f.cboWeekdays.SelectedIndex = 1
+        Click(f.cmdRead)
+        WaitForBox("Read Successful")
+        WaitFor(Function() f.cmdSend.Enabled)
+        ' As the blank first item of the program list leaves the cell.
+        f.grd.Sheets(0).SetText(0, 1, "")
+        Click(f.cmdSend)
+        WaitForBox("Download Complete!")
+        Assert.Equal(Bcd(1), DM()(1257))
+    End Sub
+
+    <Fact>
     Public Sub SevenDayPlannerStopsWhenTheMachineHasOtherLanes()
         DM()(304) = Bcd(8)
         Dim f = Open(Of frm7DayPlanner)(MachineAndModel.Kustodian9A)
