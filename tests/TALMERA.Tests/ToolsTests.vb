@@ -469,6 +469,16 @@ Public Class ToolsTests
     End Sub
 
     <Fact>
+    Public Sub ProductCalculatorCountsTheYearsCasesFromTheYearsNeed()
+        Dim f = Open(Of frmProductCalculator)(MachineAndModel.Kustodian9A)
+        f.drpLane.Text = "10"
+        Click(f.cmdCalculate)
+        ' A year takes 23.2 containers of conditioner (6 cases of 4), 18.3 of cleaner (10 cases of 2)
+        ' and 2.6 cases of cloths: not 12 times the one case a month takes.
+        Assert.Equal({"6", "10", "3"}, {f.txtCondPerYearCase.Text, f.txtCleanPerYearCase.Text, f.txtCothPerYearCase.Text})
+    End Sub
+
+    <Fact>
     Public Sub JalmeriaPatternReportsListsAndOpensEveryReportNamed()
         Dim madeReports = Not Directory.Exists(Path.Combine(Application.StartupPath, "Reports"))
         Dim reports = Directory.CreateDirectory(Path.Combine(Application.StartupPath, "Reports")).FullName
