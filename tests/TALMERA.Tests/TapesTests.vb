@@ -57,7 +57,7 @@ Public Class TapesTests
         Dim readings As New LMReadings
         For id = firstId To firstId + count - 1
             Dim reading As New LMReadings.LMReading With {.Id = id, .CenterName = "Main Lanes", .LaneNumber = id, .TapeDate = New Date(2024, 3, id),
-                .Distance = 30 + id, .PatternName = "House", .AvgUnits = 12.5F, .Board2 = "2"}
+                .Distance = 30 + id, .PatternName = "House", .AvgUnits = 12.5F, .Board2 = "2", .PatternDistance = 40}
             For board = 1 To 39
                 reading(board) = board + id / 2.0F
             Next
@@ -133,5 +133,20 @@ Public Class TapesTests
         settings.Save()
         If made.Contains("Tapes") Then Directory.Delete(app & "Tapes", True)
         If made.Contains("PelreLia.txt") Then IO.File.Delete(app & "PelreLia.txt")
+    End Sub
+
+    <Fact>
+    Public Sub ExtractTapesKeepsThePatternDistanceOfAPickedTape()
+        Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "TapesTests")).FullName
+        Dim settings = Global.TALMERA.My.MySettings.Default, oldFolder = settings.InitialDirectory
+        Using closer As New DialogCloser, extractor As New TapeExtractor, answers = AnswerFileDialogs(WriteTapes(Path.Combine(folder, "three.xml"), 1, 3))
+            extractor.Show()
+            extractor.mnuOpenXML.PerformClick()
+            extractor.grd.Sheets(0).AddSelection(1, -1, 1, -1)
+            GetType(TapeExtractor).GetMethod("grd_SelectionChanged", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(extractor, {extractor.grd, Nothing})
+            Assert.Equal("40", extractor.grdList.Sheets(0).GetText(0, 73))
+        End Using
+        settings.InitialDirectory = oldFolder
+        settings.Save()
     End Sub
 End Class
