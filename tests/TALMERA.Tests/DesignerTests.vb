@@ -691,4 +691,17 @@ Public Class DesignerTests
             Assert.Equal({"Pattern has changed, do you want to Save changes?", "Pattern Saved", "Pattern has changed, do you want to Save changes?", "Pattern Error"}, mCloser.Messages)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub TcClickOnTheSettingsGridsEmptyNewRowOpensNothing()
+        mSettings.MT = MachineAndModel.WalkerM31
+        Using frm As New DesignerTC
+            frm.Show()
+            Assert.True(Pump(Function() frm.grdTCSettings.RowCount > 18 AndAlso frm.mnuReadFromMachine.DropDownItems.Count + mCloser.Messages.Count > 0))
+            Dim newRow = frm.grdTCSettings.RowCount - 1
+            Assert.True(frm.grdTCSettings.Rows(newRow).IsNewRow)
+            GetType(DesignerTC).GetMethod("grdTCSettings_CellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {frm.grdTCSettings, New DataGridViewCellEventArgs(0, newRow)})
+            Assert.Empty(mCloser.Messages)
+        End Using
+    End Sub
 End Class
