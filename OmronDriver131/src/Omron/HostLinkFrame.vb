@@ -103,19 +103,19 @@ Friend Class HostLinkFrame
         FullPacket.Add(&H40)
         ' The unit number is written as decimal digits, "5" becomes "05". Only the first two
         ' characters are sent, so values up to 99 fit.
-        Dim temp2 As String = Format(m_UnitNumber, "00")
-        FullPacket.Add(Convert.ToByte(Asc(temp2.Substring(0, 1))))
-        FullPacket.Add(Convert.ToByte(Asc(temp2.Substring(1, 1))))
+        Dim unitDigits As String = Format(m_UnitNumber, "00")
+        FullPacket.Add(Convert.ToByte(Asc(unitDigits.Substring(0, 1))))
+        FullPacket.Add(Convert.ToByte(Asc(unitDigits.Substring(1, 1))))
         FullPacket.Add(Convert.ToByte(Asc(m_HeaderCode.Substring(0, 1))))
         FullPacket.Add(Convert.ToByte(Asc(m_HeaderCode.Substring(1, 1))))
         ' FA frames carry a "0" character after the header code.
         If m_HeaderCode = "FA" Then FullPacket.Add(&H30)
         Dim index As Integer
-        Dim temp As String
+        Dim hexPair As String
         While index < m_EncapsulatedData.Count
-            temp = ByteToHex(m_EncapsulatedData(index))
-            FullPacket.Add(Convert.ToByte(Asc(temp.Substring(0, 1))))
-            FullPacket.Add(Convert.ToByte(Asc(temp.Substring(1, 1))))
+            hexPair = ByteToHex(m_EncapsulatedData(index))
+            FullPacket.Add(Convert.ToByte(Asc(hexPair.Substring(0, 1))))
+            FullPacket.Add(Convert.ToByte(Asc(hexPair.Substring(1, 1))))
             index += 1
         End While
         ' The FCS covers everything from "@" through the last data character.
