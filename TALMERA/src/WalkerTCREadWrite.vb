@@ -102,14 +102,14 @@ Public Class WalkerTCREadWrite
         While newPN.Length > 80
             newPN = newPN.Remove(newPN.Length - 1, 1)
         End While
-        Dim S As Integer = newPN.Length / 4
-        Dim strPN(S - 1) As String
+        Dim wordCount As Integer = newPN.Length / 4
+        Dim strPN(wordCount - 1) As String
         Dim count = 0
         For i = 0 To newPN.Length - 1 Step 4
             strPN(count) = newPN.Substring(i, 4)
             count = count + 1
         Next
-        mPLCTC.WriteStringInHex(PLCTC.MemoryType.DM, DM, S, strPN)
+        mPLCTC.WriteStringInHex(PLCTC.MemoryType.DM, DM, wordCount, strPN)
     End Sub
     ''' <summary>
     ''' The first link of both chains, as the other TC classes' machine check: a machine whose
