@@ -655,7 +655,6 @@ Public Class PLC_EthernetCP1W_CIF41
         Ethernet_Socket.ReceiveTimeout = 200
         Dim incoming_length2 As Integer = Ethernet_Socket.ReceiveFrom(IncomingByteArray, Reply_EndPoint)
         Dim tmp_values() As String
-        ReDim tmp_values(0)
         tmp_values = Socket_Received_Data(IncomingByteArray, incoming_length2)
         ' When the reply carries no data, this returns Nothing.
         Return tmp_values(0)
