@@ -402,8 +402,8 @@ Partial Public Class Designer
         mModel = CType(My.Settings.MT, MachineAndModel)
         ' SetIntialPatternSettings runs on its own thread while the port is opened and the menus
         ' are built below.
-        Dim SetIntialPattern As New Thread(AddressOf SetIntialPatternSettings)
-        SetIntialPattern.Start()
+        Dim SettingsThread As New Thread(AddressOf SetIntialPatternSettings)
+        SettingsThread.Start()
         Me.Text = "Advanced Classic Designer " & TALMERA.Jalmeria.Machines.EnumToMachineAndModelString(CType(My.Settings.MT, MachineAndModel))
 
         Try
@@ -490,7 +490,7 @@ Partial Public Class Designer
         End If
 
         ' A pattern is opened into the settings grid once SetIntialPatternSettings has filled it.
-        While SetIntialPattern.IsAlive
+        While SettingsThread.IsAlive
             Application.DoEvents()
         End While
         ' "None" marks that no pattern has been opened yet.

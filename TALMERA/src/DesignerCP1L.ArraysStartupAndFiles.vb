@@ -305,8 +305,8 @@ Partial Public Class DesignerCP1L
         mMachine = Jalmeria.Machines.GetMachine(CType(My.Settings.MT, MachineAndModel))
         mModel = CType(My.Settings.MT, MachineAndModel)
 
-        Dim Intial As New System.Threading.Thread(AddressOf SetIntialPatternSettings)
-        Intial.Start()
+        Dim SettingsThread As New System.Threading.Thread(AddressOf SetIntialPatternSettings)
+        SettingsThread.Start()
 
         Me.Text = "Advanced Classic Designer " & Jalmeria.Machines.EnumToMachineAndModelString(CType(My.Settings.MT, MachineAndModel))
 
