@@ -501,7 +501,7 @@ Partial Public Class OmronDriverDesignerTC
 			doBalloon(MLString.ml_string(1479, "Error connecting to communication port, be sure you are using the right COM number"), 3)
 			mDisableReadSendMenu = True
 		End Try
-		SetLoadScreenCombos(2)
+		SetLoadScreenCombos(Direction.Both)
 		LoadProgramSlotMenus()
 
 		mPattern = New PatternMicsPerLoad

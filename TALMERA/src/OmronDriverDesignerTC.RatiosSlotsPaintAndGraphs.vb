@@ -423,13 +423,13 @@ Partial Public Class OmronDriverDesignerTC
         SetGrid(FpForward, mPattern.Forwards)
         SetGrid(FpReverse, mPattern.Reverses)
 
-        SetLoadScreenCombos(0)
-        SetLoadScreenCombos(1)
+        SetLoadScreenCombos(Direction.Forward)
+        SetLoadScreenCombos(Direction.Reverse)
         cmdFAdd.Text = "Add"
-        EnableLoadScreenCombos(0)
+        EnableLoadScreenCombos(Direction.Forward)
         cmdFCancel.Enabled = False
         cmdRAdd.Text = "Add"
-        EnableLoadScreenCombos(1)
+        EnableLoadScreenCombos(Direction.Reverse)
         cmdRCancel.Enabled = False
         mIsLoading = False
 
