@@ -347,11 +347,9 @@ Partial Public Class DesignerTC
                 ' Column 2 holds a resource ID. When it is empty, the text in column 0 is kept as
                 ' is; otherwise it is replaced with the localized resource string.
                 If mydataset.Tables(0).Rows(p).Item(2).Equals("") Then
-                    Dim s As String = mydataset.Tables(0).Rows(p).Item(0).ToString
-                    mydataset.Tables(0).Rows(p).Item(0) = s
+                    mydataset.Tables(0).Rows(p).Item(0) = mydataset.Tables(0).Rows(p).Item(0).ToString
                 Else
-                    Dim s As String = ml_resource(CInt(mydataset.Tables(0).Rows(p).Item(2)))
-                    mydataset.Tables(0).Rows(p).Item(0) = s
+                    mydataset.Tables(0).Rows(p).Item(0) = ml_resource(CInt(mydataset.Tables(0).Rows(p).Item(2)))
                 End If
 
             Next

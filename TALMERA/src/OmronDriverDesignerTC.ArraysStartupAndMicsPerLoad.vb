@@ -601,11 +601,9 @@ Partial Public Class OmronDriverDesignerTC
                 ' Column 2 holds a resource number. When it is empty, the row keeps its own text
                 ' from column 0. Otherwise the text is replaced by the localized resource.
                 If myData.Tables(0).Rows(i)(2).Equals("") = True Then
-                    Dim j As String = myData.Tables(0).Rows(i)(0).ToString
-                    myData.Tables(0).Rows(i)(0) = j
+                    myData.Tables(0).Rows(i)(0) = myData.Tables(0).Rows(i)(0).ToString
                 Else
-                    Dim j As String = MLString.ml_resource(CInt(myData.Tables(0).Rows(i)(2)))
-                    myData.Tables(0).Rows(i)(0) = j
+                    myData.Tables(0).Rows(i)(0) = MLString.ml_resource(CInt(myData.Tables(0).Rows(i)(2)))
 
                 End If
             Next
