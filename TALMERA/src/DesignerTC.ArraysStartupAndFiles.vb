@@ -725,7 +725,7 @@ Partial Public Class DesignerTC
 
         ' Validate returns an empty string for a valid pattern, otherwise the error text shown
         ' below.
-        Dim pv As String = mPattern.Validate
+        Dim Errors As String = mPattern.Validate
         Dim SaveDialog1 As New SaveFileDialog
         Dim savedialogresult As DialogResult
         Dim dirInfo As IO.FileInfo
@@ -748,7 +748,7 @@ Partial Public Class DesignerTC
 
         End Select
 
-        If pv = "" Then
+        If Errors = "" Then
             SaveDialog1.FileName = txtName.Text
             SaveDialog1.AddExtension = True
             savedialogresult = SaveDialog1.ShowDialog
@@ -776,7 +776,7 @@ Partial Public Class DesignerTC
                 End Try
             End If
         Else
-            MessageBoxEx.Show(pv, ml_string(1297, "Pattern Error"), MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, fMessageBox.enuLanguage.English, 5, "")
+            MessageBoxEx.Show(Errors, ml_string(1297, "Pattern Error"), MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1, fMessageBox.enuLanguage.English, 5, "")
         End If
 
     End Sub
