@@ -461,7 +461,7 @@ Partial Public Class frmPatternBrowserTC
                         ' digit such as 5 gives "05" = 5, and the loop then runs out of
                         ' characters. A digit inside the translated prefix would make the
                         ' conversion throw and land in the catch below.
-                        slot = CType(CType(slot, String) & CType(CType(str.Substring(i), Integer), String), Integer)
+                        slot = CType(slot & CType(str.Substring(i), Integer), Integer)
                         'THIS SETS THE GLOBAL!
                         common.DownloadSlot = slot.ToString
                         If slot > 9 Then Exit For
