@@ -11,10 +11,10 @@ Partial Public Class GraphsCMicsPerLoad
         mMachine = Jalmeria.Machines.GetMachine(My.Settings.MT)
         mModel = My.Settings.MT
 
-        Dim cCy As Integer
-        Dim cRow As Integer
-        Dim xprint As New FarPoint.Win.ComplexBorderSide(Color.Black)
-        Dim NoBorder As New FarPoint.Win.ComplexBorderSide(Color.Gray)
+        Dim row As Integer
+        Dim column As Integer
+        Dim blackSide As New FarPoint.Win.ComplexBorderSide(Color.Black)
+        Dim graySide As New FarPoint.Win.ComplexBorderSide(Color.Gray)
 
         ' mPattern must be assigned before the form loads; it is dereferenced here without a
         ' check.
@@ -25,20 +25,20 @@ Partial Public Class GraphsCMicsPerLoad
 
         'Lane Grid display 
         'Added 8/10/00
-        cCy = 0
+        row = 0
         ' Draws a right border on every fifth row (0, 5, ..., 55) across columns 0 to 38. Row 60,
         ' the bottom row, gets gray sides and a black right border.
         Do
-            cRow = 0
+            column = 0
             Do
-                FpLane.Sheets(0).Cells(60, cRow).Border _
-                        = New FarPoint.Win.ComplexBorder(NoBorder, xprint, NoBorder, Nothing)
-                FpLane.Sheets(0).Cells(cCy, cRow).Border _
-                        = New FarPoint.Win.ComplexBorder(Nothing, xprint, Nothing, Nothing)
-                cRow = cRow + 1
-            Loop Until cRow > 38
-            cCy = cCy + 5
-        Loop Until cCy > 55
+                FpLane.Sheets(0).Cells(60, column).Border _
+                        = New FarPoint.Win.ComplexBorder(graySide, blackSide, graySide, Nothing)
+                FpLane.Sheets(0).Cells(row, column).Border _
+                        = New FarPoint.Win.ComplexBorder(Nothing, blackSide, Nothing, Nothing)
+                column = column + 1
+            Loop Until column > 38
+            row = row + 5
+        Loop Until row > 55
 
         PopulateCompositeGraph()
 
@@ -204,74 +204,74 @@ Partial Public Class GraphsCMicsPerLoad
         Dim nR As Integer
         Dim nG As Integer
         Dim nB As Integer
-        Dim nLgoz As Integer
-        Dim nOz As Integer
+        Dim foot As Integer
+        Dim board As Integer
 
         nR = 0
         nG = 0
         nB = 255
 
         ' Rows 5 to 59 get the base tan before the gradient is drawn over the first Travel feet.
-        For nLgoz = 1 To 55
-            For nOz = 1 To 37
-                FpLane.ActiveSheet.Cells((60 - nLgoz), nOz).BackColor = Color.FromArgb(253, 209, 119)
+        For foot = 1 To 55
+            For board = 1 To 37
+                FpLane.ActiveSheet.Cells((60 - foot), board).BackColor = Color.FromArgb(253, 209, 119)
             Next
         Next
 
         ' Foot n maps to row 60 - n. R and G rise by 10 per foot and are capped at 255, so foot 1
         ' is (10,10,255), foot 25 is (250,250,255) and feet 26 and beyond are (255,255,255). The
         ' vacuum pass reads row 60 - Travel - 1, so Travel must stay at or below 59.
-        For nLgoz = 1 To mPattern.Travel
+        For foot = 1 To mPattern.Travel
             nG = nG + 10
             nR = nR + 10
-            For nOz = 1 To 37
+            For board = 1 To 37
                 If nG > 255 Then
                     nG = 255
                 End If
                 If nR > 255 Then
                     nR = 255
                 End If
-                FpLane.ActiveSheet.Cells((60 - nLgoz), nOz).BackColor = Color.FromArgb(nR, nG, nB)
+                FpLane.ActiveSheet.Cells((60 - foot), board).BackColor = Color.FromArgb(nR, nG, nB)
             Next
         Next
 
         'Color Forward Points
-        For nLgoz = 0 To mPattern.Travel
+        For foot = 0 To mPattern.Travel
             ' Every pattern code is painted pure blue (G = 0) in this pass, so the next pass can
             ' tell oil cells from dry ones by the green channel alone. The real code colors are
             ' applied afterwards.
-            For nOz = 2 To 38
-                Select Case mPattern.GetGraph(nOz, nLgoz)
+            For board = 2 To 38
+                Select Case mPattern.GetGraph(board, foot)
                     Case 1
-                        FpLane.ActiveSheet.Cells((60 - nLgoz), (nOz - 1)).BackColor = Color.FromArgb(0, 0, 255)
+                        FpLane.ActiveSheet.Cells((60 - foot), (board - 1)).BackColor = Color.FromArgb(0, 0, 255)
                     Case 2
-                        FpLane.ActiveSheet.Cells((60 - nLgoz), (nOz - 1)).BackColor = Color.FromArgb(0, 0, 255)
+                        FpLane.ActiveSheet.Cells((60 - foot), (board - 1)).BackColor = Color.FromArgb(0, 0, 255)
                     Case 3
-                        FpLane.ActiveSheet.Cells((60 - nLgoz), (nOz - 1)).BackColor = Color.FromArgb(0, 0, 255)
+                        FpLane.ActiveSheet.Cells((60 - foot), (board - 1)).BackColor = Color.FromArgb(0, 0, 255)
                 End Select
             Next
         Next
 
         'Vacuume color
-        For nOz = 2 To 38
-            For nLgoz = 0 To mPattern.Travel
+        For board = 2 To 38
+            For foot = 0 To mPattern.Travel
                 nR = 0
                 nG = 55
-                Dim curR As Integer = FpLane.ActiveSheet.Cells((60 - nLgoz), (nOz - 1)).BackColor.R
-                Dim curG As Integer = FpLane.ActiveSheet.Cells((60 - nLgoz), (nOz - 1)).BackColor.G
-                Dim curB As Integer = FpLane.ActiveSheet.Cells((60 - nLgoz), (nOz - 1)).BackColor.B
+                Dim curR As Integer = FpLane.ActiveSheet.Cells((60 - foot), (board - 1)).BackColor.R
+                Dim curG As Integer = FpLane.ActiveSheet.Cells((60 - foot), (board - 1)).BackColor.G
+                Dim curB As Integer = FpLane.ActiveSheet.Cells((60 - foot), (board - 1)).BackColor.B
 
                 ' Only the first oil cell on a board whose cell above is not oil starts a repaint.
                 ' Every cell from there up to Travel is repainted in a blue ramp with G > 0, so no
                 ' higher oil cell on that board can match again. Because nR and nG are reset on
                 ' each cell, the ramp starts at (7,62,255), then (14,69,255), and both values cap
                 ' at 255 after 36 steps.
-                Dim nextR As Integer = FpLane.ActiveSheet.Cells((60 - nLgoz - 1), (nOz - 1)).BackColor.R
-                Dim nextG As Byte = FpLane.ActiveSheet.Cells((60 - nLgoz - 1), (nOz - 1)).BackColor.G
-                Dim nextB As Integer = FpLane.ActiveSheet.Cells((60 - nLgoz - 1), (nOz - 1)).BackColor.B
+                Dim nextR As Integer = FpLane.ActiveSheet.Cells((60 - foot - 1), (board - 1)).BackColor.R
+                Dim nextG As Byte = FpLane.ActiveSheet.Cells((60 - foot - 1), (board - 1)).BackColor.G
+                Dim nextB As Integer = FpLane.ActiveSheet.Cells((60 - foot - 1), (board - 1)).BackColor.B
 
                 If nextG <> 0 And curG = 0 Then
-                    For nLgoz2 As Integer = nLgoz To mPattern.Travel
+                    For laterFoot As Integer = foot To mPattern.Travel
                         nR += 7
                         nG += 7
                         If nR > 255 Then
@@ -280,33 +280,33 @@ Partial Public Class GraphsCMicsPerLoad
                         If nG > 255 Then
                             nG = 255
                         End If
-                        FpLane.ActiveSheet.Cells((60 - nLgoz2), (nOz - 1)).BackColor = Color.FromArgb(nR, nG, 255)
+                        FpLane.ActiveSheet.Cells((60 - laterFoot), (board - 1)).BackColor = Color.FromArgb(nR, nG, 255)
                     Next
                 End If
             Next
         Next
 
         'Put Pattern Gradiant on top of vacuume colors
-        For nLgoz = 0 To mPattern.Travel
-            For nOz = 2 To 38
-                Select Case mPattern.GetGraph(nOz, nLgoz)
+        For foot = 0 To mPattern.Travel
+            For board = 2 To 38
+                Select Case mPattern.GetGraph(board, foot)
                     Case 1
                         ' Codes 1, 2 and 3 (forward, reverse, combined) are painted last among the
                         ' lane cells, so they sit on top of the vacuum ramp.
-                        FpLane.ActiveSheet.Cells((60 - nLgoz), (nOz - 1)).BackColor = Color.DarkTurquoise
+                        FpLane.ActiveSheet.Cells((60 - foot), (board - 1)).BackColor = Color.DarkTurquoise
                     Case 2
-                        FpLane.ActiveSheet.Cells((60 - nLgoz), (nOz - 1)).BackColor = Color.MediumBlue
+                        FpLane.ActiveSheet.Cells((60 - foot), (board - 1)).BackColor = Color.MediumBlue
                     Case 3
-                        FpLane.ActiveSheet.Cells((60 - nLgoz), (nOz - 1)).BackColor = Color.DarkBlue
+                        FpLane.ActiveSheet.Cells((60 - foot), (board - 1)).BackColor = Color.DarkBlue
                 End Select
             Next
         Next
 
         'Finally put the base gray (shadow) on buttoms
-        For nOz = 0 To 38
+        For board = 0 To 38
             ' Row 60 is painted gray after everything else, so it overrides any code color at foot
             ' 0.
-            FpLane.ActiveSheet.Cells(60, nOz).BackColor = Color.Gray
+            FpLane.ActiveSheet.Cells(60, board).BackColor = Color.Gray
         Next
 
     End Sub
@@ -366,7 +366,7 @@ Partial Public Class GraphsCMicsPerLoad
     'This routine is completely arbitrary - it is not an object, its properties, or its methods.
     Private Sub DoReport()
 
-        Dim nLgoz As Integer
+        Dim i As Integer
 
         'Get lane (we should take the gridLines turnoff out)
         'Workaround, correct way: lane cells back color, but the gridlines turnoff contiues to work 
@@ -415,7 +415,7 @@ Partial Public Class GraphsCMicsPerLoad
 
         ' Brings the chart forward and pumps about 50 ms of messages so it has painted before it
         ' is captured.
-        For nLgoz = 1 To 50
+        For i = 1 To 50
             Threading.Thread.Sleep(1)
             Application.DoEvents()
         Next
@@ -671,9 +671,9 @@ Partial Public Class GraphsCMicsPerLoad
         Dim pgridLine(0 To 39) As Single
 
         'Set the pgridLine
-        For nOz As Integer = 1 To 39
+        For board As Integer = 1 To 39
             ' Index 0 is never set and stays 0.
-            pgridLine(nOz) = nOz 'OzNum 
+            pgridLine(board) = board 
         Next
 
         'Set the pgrid (+ pattern)
