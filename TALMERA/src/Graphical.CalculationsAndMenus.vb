@@ -179,7 +179,6 @@ Partial Public Class Graphical
                     ' shifted up by one.
                     Do While LeftLoadsPerBoard(NumLoad) <> RightLoadsPerBoard(NumLoad)
                         If LeftLoadsPerBoard(NumLoad) > RightLoadsPerBoard(NumLoad) Then  'Right needs move
-                            ' To fix one screen early issue
                             For Col = MaxScreenCount + 1 To NumLoad + 2 Step -1
                                 LeftLoadScreenBoard(Col) = LeftLoadScreenBoard(Col - 1)
                                 LeftLoadsPerBoard(Col) = LeftLoadsPerBoard(Col - 1)
@@ -194,7 +193,6 @@ Partial Public Class Graphical
                         End If
 
                         If RightLoadsPerBoard(NumLoad) > LeftLoadsPerBoard(NumLoad) Then  'Left needs move
-                            ' To fix one screen early issue
                             For Col = MaxScreenCount + 1 To NumLoad + 2 Step -1
                                 RightLoadScreenBoard(Col) = RightLoadScreenBoard(Col - 1)
                                 RightLoadsPerBoard(Col) = RightLoadsPerBoard(Col - 1)
