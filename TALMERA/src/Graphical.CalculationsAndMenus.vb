@@ -517,15 +517,15 @@ Partial Public Class Graphical
     End Sub
 
     Private Sub DoWaitPatterns()
-        Dim msg As New Wait()
-        msg.CustomText = mMessage
-        msg.ShowDialog()
+        Dim waitForm As New Wait()
+        waitForm.CustomText = mMessage
+        waitForm.ShowDialog()
     End Sub
 
     Private Sub DoWait()
-        Dim msg As New Wait()
-        msg.CustomText = ml_string(865, "Calculating Graphs...")
-        msg.ShowDialog()
+        Dim waitForm As New Wait()
+        waitForm.CustomText = ml_string(865, "Calculating Graphs...")
+        waitForm.ShowDialog()
     End Sub
 
     Private Sub mnuNewPattern_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNewPattern.Click
