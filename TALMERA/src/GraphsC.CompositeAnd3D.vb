@@ -10,7 +10,7 @@ Partial Public Class GraphsC
   Private Sub Custom3D()
 
     Dim Forward(39) As Double, Reverse(39) As Double, Combined() As Double
-    Dim AxisZvalues(39) As Single, strardvalues(39) As String
+    Dim AxisZvalues(39) As Single
     Dim newLoad As TALMERA.Jalmeria.LoadScreen
     For xyz As Integer = 1 To 39
       AxisZvalues(xyz) = xyz
@@ -36,7 +36,6 @@ Partial Public Class GraphsC
     For x As Integer = 0 To 39
       Combined(x) = Forward(x) + Reverse(x)
     Next
-    Dim Buff(39) As Double
     Dim Travel As Single = mPattern.Travel
     Dim Boards As Integer = 18
 
@@ -52,8 +51,8 @@ Partial Public Class GraphsC
 
 
   Public Sub PopulateCompositeGraph()
-    Dim Forward(39) As Single, Reverse(39) As Single, asd As Integer
-    Dim AxisZvalues(39) As Single, strardvalues(39) As String
+    Dim Forward(39) As Single, Reverse(39) As Single
+    Dim AxisZvalues(39) As Single
     Dim newLoad As TALMERA.Jalmeria.LoadScreen
     For xyz As Integer = 0 To 39
       AxisZvalues(xyz) = xyz
