@@ -429,7 +429,7 @@ Partial Public Class GraphsOld
         'this speed ends.  However because of rounding errors the next speed might not start where the totals 
         'equal.  We will not worry about rounding differences.
 
-        Dim bar1, bar2, bar3, bar4, bar5 As Integer
+        Dim startBoard, stopBoard, loads, speed, endFoot As Integer
         Dim boardst(38) As Single
         Dim i As Integer = 0
         Dim j As Integer
@@ -449,62 +449,62 @@ Partial Public Class GraphsOld
 
         End With
         For j = 0 To mPattern.Forwards.Count - 1
-            bar1 = mPattern.Forwards.Item(j).Start
-            bar2 = mPattern.Forwards.Item(j).Stop
-            bar3 = mPattern.Forwards.Item(j).Loads
-            bar4 = mPattern.Forwards.Item(j).Speed
-            bar5 = mPattern.Forwards.Item(j).EndFootage
-            If bar3 > 0 Then
+            startBoard = mPattern.Forwards.Item(j).Start
+            stopBoard = mPattern.Forwards.Item(j).Stop
+            loads = mPattern.Forwards.Item(j).Loads
+            speed = mPattern.Forwards.Item(j).Speed
+            endFoot = mPattern.Forwards.Item(j).EndFootage
+            If loads > 0 Then
 
                 ' i is the first footage row not yet covered. Each entry fills rows i through its
                 ' EndFootage, then i moves past it.
-                For l = i To bar5
-                    For p = bar1 To bar2
+                For l = i To endFoot
+                    For p = startBoard To stopBoard
                         ' Bar height is 339 divided by speed, so a slower pass stands taller:
                         ' speed 15 gives 22.6 and speed 20 gives 16.95.
-                        Units(p, l) = 339 / bar4
+                        Units(p, l) = 339 / speed
                         Lane3D.ChartGroups.Group0.ChartData.SetGrid.SetValue(p, l, Units(p, l))
-                        Stop2(p) = bar5
-                        totspeed(l) = bar4
-                        If l = bar5 Then
-                            total(p) += bar3
+                        Stop2(p) = endFoot
+                        totspeed(l) = speed
+                        If l = endFoot Then
+                            total(p) += loads
                         End If
                     Next
                     For w = 2 To 38
-                        If l = bar5 AndAlso (w < bar1 Or w > bar2) Then
+                        If l = endFoot AndAlso (w < startBoard Or w > stopBoard) Then
                             ' Boards outside this pass accumulate 12 times the rows covered
                             ' divided by speed. Example: 10 rows at speed 20 add 6. This total is
                             ' the divisor for the taper below.
-                            boardst(w) += 12 * ((bar5 - i) + 1) / bar4
+                            boardst(w) += 12 * ((endFoot - i) + 1) / speed
                         End If
                     Next
                 Next
-                i = bar5 + 1
+                i = endFoot + 1
             Else
                 For u = 2 To 38
-                    boardst(u) += 12 * ((bar5 - i) + 1) / bar4
+                    boardst(u) += 12 * ((endFoot - i) + 1) / speed
                     ' A board that has had no oil yet takes the start of this dry stretch as the
                     ' point where its taper begins.
                     If Stop2(u) = 0 Then Stop2(u) = i
                 Next
-                For p = i To bar5
-                    totspeed(p) = bar4
+                For p = i To endFoot
+                    totspeed(p) = speed
                 Next
-                i = bar5 + 1
+                i = endFoot + 1
 
             End If
         Next
         ' Only boards 2 to 38 are tapered. totspeed holds rows 0 to 60, so no EndFootage may
         ' exceed 60.
         For p = 2 To 38
-            ' bar5 here is the EndFootage of the last forward entry, so the final row gets 1.5
+            ' endFoot here is the EndFootage of the last forward entry, so the final row gets 1.5
             ' times the loads each board collected: 12 loads give 18.
-            Units(p, bar5) = total(p) * 1.5
-            Lane3D.ChartGroups.Group0.ChartData.SetGrid.SetValue(p, bar5, Units(p, bar5))
+            Units(p, endFoot) = total(p) * 1.5
+            Lane3D.ChartGroups.Group0.ChartData.SetGrid.SetValue(p, endFoot, Units(p, endFoot))
             ' The taper runs from each board's last oiled row to the final row, stepping by ratio
             ' scaled to the speed of each row.
-            ratio(p) = (Units(p, Stop2(p)) - Units(p, bar5)) / (-boardst(p))
-            For l = Stop2(p) + 1 To bar5 - 1
+            ratio(p) = (Units(p, Stop2(p)) - Units(p, endFoot)) / (-boardst(p))
+            For l = Stop2(p) + 1 To endFoot - 1
                 Units(p, l) = Units(p, l - 1) + ratio(p) / (totspeed(l) / 12)
                 Lane3D.ChartGroups.Group0.ChartData.SetGrid.SetValue(p, l, Units(p, l))
             Next
@@ -512,7 +512,7 @@ Partial Public Class GraphsOld
 
     End Sub
     Private Sub Graph3DReverse()
-        Dim bar3, bar4, bar5 As Integer
+        Dim loads, speed, endFoot As Integer
         Dim i As Single
         Dim j As Integer
         Dim l As Integer
@@ -520,43 +520,43 @@ Partial Public Class GraphsOld
 
 
         For j = 0 To mPattern.Reverses.Count - 1
-            bar3 = mPattern.Reverses.Item(j).Loads
-            bar4 = mPattern.Reverses.Item(j).Speed
-            bar5 = mPattern.Reverses.Item(j).EndFootage
+            loads = mPattern.Reverses.Item(j).Loads
+            speed = mPattern.Reverses.Item(j).Speed
+            endFoot = mPattern.Reverses.Item(j).EndFootage
             ' start and stop2 carry over from the last loaded entry that ended short of Travel.
             ' Entries that fail this test reuse those boards.
-            If bar3 > 0 AndAlso bar5 < mPattern.Travel Then
+            If loads > 0 AndAlso endFoot < mPattern.Travel Then
                 start = mPattern.Reverses.Item(j).Start
                 stop2 = mPattern.Reverses.Item(j).Stop
             End If
-            If bar3 = 0 AndAlso bar5 > 0 Then
+            If loads = 0 AndAlso endFoot > 0 Then
                 ' A dry entry with a nonzero end restarts the next loaded stretch from the full
                 ' pattern travel.
                 endft = mPattern.Travel
             End If
 
 
-            If bar3 > 0 Then
-                For i = endft To bar5 Step -1
+            If loads > 0 Then
+                For i = endft To endFoot Step -1
                     For l = start To stop2
-                        Units(l, i) += 339 / bar4
+                        Units(l, i) += 339 / speed
                         Lane3D.ChartGroups.Group0.ChartData.SetGrid.SetValue(l, i, Units(l, i))
                     Next
                 Next
                 ' The next loaded entry fills from just below where this one ended, walking back
                 ' toward the foul line.
-                endft = bar5 - 1
+                endft = endFoot - 1
             Else
-                If bar5 = 0 Then
-                    For i = endft To bar5 Step -1
+                If endFoot = 0 Then
+                    For i = endft To endFoot Step -1
                         For l = start To stop2
-                            Units(l, i) += 339 / bar4
+                            Units(l, i) += 339 / speed
                             Lane3D.ChartGroups.Group0.ChartData.SetGrid.SetValue(l, i, Units(l, i))
                         Next
                     Next
 
                 Else
-                    endft = bar5 - 1
+                    endft = endFoot - 1
                 End If
             End If
         Next
