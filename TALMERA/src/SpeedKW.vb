@@ -118,7 +118,7 @@ Public Class SpeedKW
 #End Region
 
 #Region "MenuStrip Code"
-    Private Sub mnuRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRead.Click
+    Private Sub btnRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRead.Click
         Read()
     End Sub
 
@@ -200,7 +200,7 @@ Public Class SpeedKW
         End If
     End Sub
 
-    Private Sub mnuSend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSend.Click
+    Private Sub btnSend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSend.Click
         Send()
     End Sub
 

@@ -110,7 +110,7 @@ Public Class SpeedKWCP1L
             doBalloon(ml_string(1490, "Connection Failed, Check Settings and Try Again"), 3)
         End Try
     End Sub
-    Private Sub mnuRead_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRead.Click
+    Private Sub btnRead_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRead.Click
         Call Read()
     End Sub
     Private Sub Read()
@@ -176,7 +176,7 @@ Public Class SpeedKWCP1L
         End If
     End Sub
 
-    Private Sub mnuSend_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSend.Click
+    Private Sub btnSend_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSend.Click
         Try
             Call Send()
         Catch ex As InvalidCastException

@@ -170,7 +170,7 @@ Public Class TurnSettings
     Me.SetButtonStates(btnSend, True)
   End Sub
 
-  Private Sub mnuRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRead.Click
+  Private Sub btnRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRead.Click
     btnRead.Enabled = False
     ' Starts at -1 so the step after the model check in AfterReadDone lands on row 0.
     DMIndex = -1
@@ -184,7 +184,7 @@ Public Class TurnSettings
     mPLC.Read(PLC.MemoryType.DM, "0585", 1)
   End Sub
 
-  Private Sub mnuSend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSend.Click
+  Private Sub btnSend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSend.Click
     btnSend.Enabled = False
     Dim i As Integer
     For i = 0 To GridValue.GetLength(0) - 1

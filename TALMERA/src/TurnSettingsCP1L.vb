@@ -182,7 +182,7 @@ Public Class TurnSettingsCP1L
         SetButtonStates(btnSend, True)
     End Sub
 
-    Private Sub mnuRead_Click(sender As Object, e As System.EventArgs) Handles btnRead.Click
+    Private Sub btnRead_Click(sender As Object, e As System.EventArgs) Handles btnRead.Click
         btnRead.Enabled = False
         ' Starts at -1 so that the step after the 0585 check moves to row 0.
         DMIndex = -1
@@ -195,7 +195,7 @@ Public Class TurnSettingsCP1L
         Me.mPLC.Read(PLCTC.MemoryType.DM, "0585", 1)
     End Sub
 
-    Private Sub mnuSend_Click(sender As Object, e As System.EventArgs) Handles btnSend.Click
+    Private Sub btnSend_Click(sender As Object, e As System.EventArgs) Handles btnSend.Click
         btnSend.Enabled = False
         For i As Integer = 0 To GridValue.GetLength(0) - 1
             GridValue(i) = grd.Item(3, i).Value
