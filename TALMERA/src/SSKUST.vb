@@ -173,9 +173,7 @@ Public Class SSKUST
                 ' GetLength(0) is the number of rows. Example for 9D: GridValue(19) has 20
                 ' elements, so the last index is 19. After row 19 is written DMIndex is 20, and
                 ' the sequence ends with Send enabled again.
-                Dim mys As Integer = 0
-                mys = GridValue.GetLength(mys) - 1
-                If DMIndex > mys Then
+                If DMIndex > GridValue.GetLength(0) - 1 Then
                     doBalloon(ml_resource(1474), 4)
                     SetButtonStates(btnSend, True)
                     Exit Sub

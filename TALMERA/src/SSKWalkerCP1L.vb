@@ -335,9 +335,7 @@ Public Class SSKWalkerCP1L
     End Sub
     Private Sub SetGridValuesAfterRead()
         Dim i As Integer
-        ' The For bound is evaluated once while i is still 0, so this is GetLength(0), all 23
-        ' rows.
-        For i = 0 To GridValue.GetLength(i) - 1
+        For i = 0 To GridValue.GetLength(0) - 1
             grd.Sheets(0).SetText(i, 3, GridValue(i))
             Select Case mMachine
                 Case MachineAndModel.KustodianWalkerZTR40

@@ -165,8 +165,7 @@ Public Class SSST
                 mPLC.Write(PLC.MemoryType.DM, dm, myArgs)
                 DMIndex += 1
             Case Else
-                Dim s As Integer = 0 : s = GridValue.GetLength(0) - 1
-                If DMIndex > s Then
+                If DMIndex > GridValue.GetLength(0) - 1 Then
                     doBalloon(ml_resource(1474), 4)
                     SetButtonStates(btnSend, True)
                     BarIndex = 0
