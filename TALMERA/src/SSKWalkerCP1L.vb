@@ -371,15 +371,10 @@ Public Class SSKWalkerCP1L
         NewStopOnApproach = grd.Sheets(0).GetText(r, 3) '
         Dim deltaStopOnApproach As Integer = 0
         Dim testval As Integer = 0
-        Dim SettleOilMist1StartTime As Integer = grd.Sheets(0).GetText(14, 3)
-        Dim SettleOilMist2StartTime As Integer = grd.Sheets(0).GetText(15, 3)
-        Dim SettleOilMist1EndTime As Integer = grd.Sheets(0).GetText(16, 3)
-        Dim SettleOilMist2EndTime As Integer = grd.Sheets(0).GetText(17, 3)
-
-        Dim Valid_SettleOilMist1StartTime As Integer = 0
-        Dim Valid_SettleOilMist2StartTime As Integer = 0
-        Dim Valid_SettleOilMist1EndTime As Integer = 0
-        Dim Valid_SettleOilMist2EndTime As Integer = 0
+        Dim NewDropSqueegee As Integer = 0
+        Dim NewStartOil As Integer = 0
+        Dim NewDropDuster As Integer = 0
+        Dim NewStartCleanerPump As Integer = 0
         Dim errorCount As Integer = 0
         deltaStopOnApproach = NewStopOnApproach - CurStopOnApproach
         'do calculation 1
@@ -387,32 +382,32 @@ Public Class SSKWalkerCP1L
         If testval < 90 Or testval > 200 Then
             errorCount += 1
         Else
-            Valid_SettleOilMist1StartTime = testval
+            NewDropSqueegee = testval
         End If
         testval = CInt(grd.Sheets(0).GetText(15, 3)) + deltaStopOnApproach
         If testval < 90 Or testval > 200 Then
             errorCount += 1
         Else
-            Valid_SettleOilMist2StartTime = testval
+            NewStartOil = testval
         End If
         testval = CInt(grd.Sheets(0).GetText(16, 3)) + deltaStopOnApproach
         If testval < 90 Or testval > 200 Then
             errorCount += 1
         Else
-            Valid_SettleOilMist1EndTime = testval
+            NewDropDuster = testval
         End If
         testval = CInt(grd.Sheets(0).GetText(17, 3)) + deltaStopOnApproach
         If testval < 90 Or testval > 200 Then
             errorCount += 1
         Else
-            Valid_SettleOilMist2EndTime = testval
+            NewStartCleanerPump = testval
         End If
         'now verify all cases are error-free
         If errorCount = 0 Then 'good, assign values
-            grd.Sheets(0).SetText(14, 3, Valid_SettleOilMist1StartTime)
-            grd.Sheets(0).SetText(15, 3, Valid_SettleOilMist2StartTime)
-            grd.Sheets(0).SetText(16, 3, Valid_SettleOilMist1EndTime)
-            grd.Sheets(0).SetText(17, 3, Valid_SettleOilMist2EndTime)
+            grd.Sheets(0).SetText(14, 3, NewDropSqueegee)
+            grd.Sheets(0).SetText(15, 3, NewStartOil)
+            grd.Sheets(0).SetText(16, 3, NewDropDuster)
+            grd.Sheets(0).SetText(17, 3, NewStartCleanerPump)
         Else
             MsgBox(ml_string(1678, "Change in [Stop on Approach] has caused invalid values in 1 of the following: ") & _
             ml_string(1679, "[Drop Squeegee], [Start Oil], [Drop Duster], [Start Cleaner Pump].  Please Adjust Stop On Approach"))
