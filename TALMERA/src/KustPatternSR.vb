@@ -145,11 +145,10 @@ Public Class KustPatternSR
         Else
             mPattern = New Pattern(MathType.New_Math)
         End If
-        mPattern.Loading = True 'Kosi2803 'let machine know not to adj.consec travel per material
+        mPattern.Loading = True 'let machine know not to adj.consec travel per material
         mAction = CurrentAction.Reading
         mCheckRTravel = False
 
-        'bug fix 8/24/04 left/right were off by one.
         mSFLeft = 1250 + ((mSlot - 1) * 60)
         mSFRight = 1251 + ((mSlot - 1) * 60)
         mSFLoads = 1610 + ((mSlot - 1) * 30)
@@ -186,7 +185,7 @@ Public Class KustPatternSR
 
         If Initial = "0073" Then
             ' Any of these three IDs at DM 0073 lets the sequence go on to the model check.
-            If (stringValue = "KU" Or stringValue = "ST" Or stringValue = " K") Then  'P8088-both Kosi and Kosi-CT read "ST" from DM0073 
+            If (stringValue = "KU" Or stringValue = "ST" Or stringValue = " K") Then  'both Kosi and Kosi-CT read "ST" from DM0073 
                 mCheckMachine = True
             Else
                 mCheckMachine = False
@@ -449,7 +448,7 @@ Public Class KustPatternSR
                     'we are done reading the pattern
                     mPattern.Notes = MLString.ml_string(967, "New Upload #") & Now.Year.ToString & Now.DayOfYear.ToString & Now.Hour.ToString & Now.Minute.ToString & Now.Second.ToString & Now.Millisecond.ToString
                     ' Loading goes back to False only here, after the last reverse load.
-                    mPattern.Loading = False 'Kosi2803 'do not adj.consec travel per material
+                    mPattern.Loading = False 'do not adj.consec travel per material
                     RaiseEvent GotPattern(mPattern)
 
 
