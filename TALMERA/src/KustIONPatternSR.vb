@@ -486,17 +486,17 @@ Public Class KustIONPatternSR
 				ThreadWrite(PLC.MemoryType.DM, (mSFLeftDM + 50).ToString, StartStopCPM2A_3R)
 			ElseIf ITemp = mSFLeftDM + 50 Then
 				ThreadWrite(PLC.MemoryType.DM, mSFLoadsDM, FLoads)
-			ElseIf ITemp = mSFLoadsDM.ToString Then
+			ElseIf ITemp = mSFLoadsDM Then
 				ThreadWrite(PLC.MemoryType.DM, mSRLoadsDM, RLoads)
-			ElseIf ITemp = mSRLoadsDM.ToString Then
+			ElseIf ITemp = mSRLoadsDM Then
 				ThreadWrite(PLC.MemoryType.DM, mSFSpeedDM, FSpeeds)
-			ElseIf ITemp = mSFSpeedDM.ToString Then
+			ElseIf ITemp = mSFSpeedDM Then
 				ThreadWrite(PLC.MemoryType.DM, mSRSpeedDM, RSpeeds)
-			ElseIf ITemp = mSRSpeedDM.ToString Then
+			ElseIf ITemp = mSRSpeedDM Then
 				ThreadWrite(PLC.MemoryType.DM, mSFFootageDM, FEndFootage)
-			ElseIf ITemp = mSFFootageDM.ToString Then
+			ElseIf ITemp = mSFFootageDM Then
 				ThreadWrite(PLC.MemoryType.DM, mSRFootageDM, REndFootage)
-			ElseIf ITemp = mSRFootageDM.ToString Then
+			ElseIf ITemp = mSRFootageDM Then
 				' PatternSent is raised only after the reverse footage block, which is the
 				' last write in the chain.
 				RaiseEvent PatternSent()

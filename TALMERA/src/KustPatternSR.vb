@@ -478,7 +478,7 @@ Public Class KustPatternSR
             'unplug cable from pattern card(works here)
             'Write to RS-232
             'Plug cable back to PC(will not write) need to restart hyper terminal which drops the connection
-            If InitialAsDouble = mInitialSettingsToReadWrite.ToString Then
+            If InitialAsDouble = mInitialSettingsToReadWrite Then
                 Thread.Sleep(5)
                 ' Only the start settings come from the pattern passed to SendPattern. Every block
                 ' from here on is taken from the CommonData arrays, which must already hold this
@@ -499,19 +499,19 @@ Public Class KustPatternSR
             ElseIf InitialAsDouble = (mSFLeftDM + 50) Then
 
                 writeDMBlock.Invoke(PLC.MemoryType.DM, mSFLoadsDM, CommonData.FLoads)
-            ElseIf InitialAsDouble = mSFLoadsDM.ToString Then
+            ElseIf InitialAsDouble = mSFLoadsDM Then
 
                 writeDMBlock.Invoke(PLC.MemoryType.DM, mSRLoadsDM, CommonData.RLoads)
-            ElseIf InitialAsDouble = mSRLoadsDM.ToString Then
+            ElseIf InitialAsDouble = mSRLoadsDM Then
 
                 writeDMBlock.Invoke(PLC.MemoryType.DM, mSFSpeedDM, CommonData.FSpeeds)
-            ElseIf InitialAsDouble = mSFSpeedDM.ToString Then
+            ElseIf InitialAsDouble = mSFSpeedDM Then
                 writeDMBlock.Invoke(PLC.MemoryType.DM, mSRSpeedDM, CommonData.RSpeeds)
-            ElseIf InitialAsDouble = mSRSpeedDM.ToString Then
+            ElseIf InitialAsDouble = mSRSpeedDM Then
                 writeDMBlock.Invoke(PLC.MemoryType.DM, mSFFootageDM, CommonData.FEndFootage)
-            ElseIf InitialAsDouble = mSFFootageDM.ToString Then
+            ElseIf InitialAsDouble = mSFFootageDM Then
                 writeDMBlock.Invoke(PLC.MemoryType.DM, mSRFootageDM, CommonData.REndFootage)
-            ElseIf InitialAsDouble = mSRFootageDM.ToString Then
+            ElseIf InitialAsDouble = mSRFootageDM Then
                 ' PatternSent is raised only after the reverse end footages are written.
                 RaiseEvent PatternSent()
 

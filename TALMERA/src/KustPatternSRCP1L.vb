@@ -306,7 +306,7 @@ Public Class KustPatternSRCP1L
         Dim int As Double = CDbl(Initial)
         ' The write chain continues only after the DM 0585 model check has passed.
         If mPassword Then
-            If int = CDbl(mInitialSettingsToReadWrite.ToString) Then
+            If int = mInitialSettingsToReadWrite Then
                 ' Delays the first start/stop block by 5 ms on the thread that raises this event.
                 Threading.Thread.Sleep(5)
                 ' Start/stop data goes in six 10-word blocks, forward pairs then reverse pairs,
@@ -325,17 +325,17 @@ Public Class KustPatternSRCP1L
                 Write(PLCTC.MemoryType.DM, (mSFLeftDM + 50).ToString, 10, CommonData.StartStopCPM2A_3R)
             ElseIf int = mSFLeftDM + 50 Then
                 Write(PLCTC.MemoryType.DM, CStr(mSFLoadsDM), 15, CommonData.FLoads)
-            ElseIf int = CDbl(mSFLoadsDM.ToString) Then
+            ElseIf int = mSFLoadsDM Then
                 Write(PLCTC.MemoryType.DM, CStr(mSRLoadsDM), 15, CommonData.RLoads)
-            ElseIf int = CDbl(mSRLoadsDM.ToString) Then
+            ElseIf int = mSRLoadsDM Then
                 Write(PLCTC.MemoryType.DM, CStr(mSFSpeedDM), 15, CommonData.FSpeeds)
-            ElseIf int = CDbl(mSFSpeedDM.ToString) Then
+            ElseIf int = mSFSpeedDM Then
                 Write(PLCTC.MemoryType.DM, CStr(mSRSpeedDM), 15, CommonData.RSpeeds)
-            ElseIf int = CDbl(mSRSpeedDM.ToString) Then
+            ElseIf int = mSRSpeedDM Then
                 Write(PLCTC.MemoryType.DM, CStr(mSFFootageDM), 15, CommonData.FEndFootage)
-            ElseIf int = CDbl(mSFFootageDM.ToString) Then
+            ElseIf int = mSFFootageDM Then
                 Write(PLCTC.MemoryType.DM, CStr(mSRFootageDM), 15, CommonData.REndFootage)
-            ElseIf int = CDbl(mSRFootageDM.ToString) Then
+            ElseIf int = mSRFootageDM Then
                 ' Raised only after the reverse footage block, which is the last write in the
                 ' chain.
                 RaiseEvent PatternSent()

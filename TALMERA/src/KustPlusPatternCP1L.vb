@@ -352,7 +352,7 @@ Public Class KustPlusPatternCP1L
         innum = CDbl(Initial)
         'Starting address of DM table in machine (for the upload).
         If mPassword Then
-            If innum = mInitialSettingsToReadWrite.ToString Then
+            If innum = mInitialSettingsToReadWrite Then
                 Thread.Sleep(5)
                 mMem.Invoke(PLCTC.MemoryType.DM, mSFLeftDM.ToString, 10, CommonData.StartStopCPM2A_1F)
             ElseIf innum = mSFLeftDM Then
@@ -369,17 +369,17 @@ Public Class KustPlusPatternCP1L
                 mMem.Invoke(PLCTC.MemoryType.DM, (mSFLeftDM + 50).ToString, 10, CommonData.StartStopCPM2A_3R)
             ElseIf innum = mSFLeftDM + 50 Then
                 mMem.Invoke(PLCTC.MemoryType.DM, mSFLoadsDM, 15, CommonData.FLoads)
-            ElseIf innum = CDbl(mSFLoadsDM.ToString) Then
+            ElseIf innum = mSFLoadsDM Then
                 mMem.Invoke(PLCTC.MemoryType.DM, mSRLoadsDM, 15, CommonData.RLoads)
-            ElseIf innum = CDbl(mSRLoadsDM.ToString) Then
+            ElseIf innum = mSRLoadsDM Then
                 mMem.Invoke(PLCTC.MemoryType.DM, mSFSpeedDM, 15, CommonData.FSpeeds)
-            ElseIf innum = CDbl(mSFSpeedDM.ToString) Then
+            ElseIf innum = mSFSpeedDM Then
                 mMem.Invoke(PLCTC.MemoryType.DM, mSRSpeedDM, 15, CommonData.RSpeeds)
-            ElseIf innum = CDbl(mSRSpeedDM.ToString) Then
+            ElseIf innum = mSRSpeedDM Then
                 mMem.Invoke(PLCTC.MemoryType.DM, mSFFootageDM, 15, CommonData.FEndFootage)
-            ElseIf innum = CDbl(mSFFootageDM.ToString) Then
+            ElseIf innum = mSFFootageDM Then
                 mMem.Invoke(PLCTC.MemoryType.DM, mSRFootageDM, 15, CommonData.REndFootage)
-            ElseIf innum = CDbl(mSRFootageDM.ToString) Then
+            ElseIf innum = mSRFootageDM Then
                 RaiseEvent PatternSent()
             End If
         End If

@@ -430,7 +430,7 @@ Public Class KustWalkerPatternSR
             ' Each write is issued only when the previous one is acknowledged, keyed by the
             ' address just written. The start addresses are all distinct, so one acknowledgment
             ' triggers exactly one step.
-            If mDMAddress = mInitialSettingsToReadWrite.ToString Then
+            If mDMAddress = mInitialSettingsToReadWrite Then
                 Threading.Thread.Sleep(5)
                 ' Screen data comes from the CommonData arrays, not from mPattern, so those arrays
                 ' must already hold this pattern's values. mPattern only supplies the initial
@@ -451,17 +451,17 @@ Public Class KustWalkerPatternSR
                 writeIt(TALMERA.PLC.MemoryType.DM, (mSFLeftDM + 50).ToString, CommonData.StartStopCPM2A_3R)
             ElseIf mDMAddress = mSFLeftDM + 50 Then
                 writeIt(TALMERA.PLC.MemoryType.DM, mSFLoadsDM, CommonData.FLoads)
-            ElseIf mDMAddress = mSFLoadsDM.ToString Then
+            ElseIf mDMAddress = mSFLoadsDM Then
                 writeIt(TALMERA.PLC.MemoryType.DM, mSRLoadsDM, CommonData.RLoads)
-            ElseIf mDMAddress = mSRLoadsDM.ToString Then
+            ElseIf mDMAddress = mSRLoadsDM Then
                 writeIt(TALMERA.PLC.MemoryType.DM, mSFSpeedDM, CommonData.FSpeeds)
-            ElseIf mDMAddress = mSFSpeedDM.ToString Then
+            ElseIf mDMAddress = mSFSpeedDM Then
                 writeIt(TALMERA.PLC.MemoryType.DM, mSRSpeedDM, CommonData.RSpeeds)
-            ElseIf mDMAddress = mSRSpeedDM.ToString Then
+            ElseIf mDMAddress = mSRSpeedDM Then
                 writeIt(TALMERA.PLC.MemoryType.DM, mSFFootageDM, CommonData.FEndFootage)
-            ElseIf mDMAddress = mSFFootageDM.ToString Then
+            ElseIf mDMAddress = mSFFootageDM Then
                 writeIt(TALMERA.PLC.MemoryType.DM, mSRFootageDM, CommonData.REndFootage)
-            ElseIf mDMAddress = mSRFootageDM.ToString Then
+            ElseIf mDMAddress = mSRFootageDM Then
                 ' PatternSent is raised only after the reverse footage write, the last step, is
                 ' acknowledged.
                 RaiseEvent PatternSent()

@@ -350,7 +350,7 @@ Public Class KustWalkerPatternSRCP1L
             ' The write chain runs settings, then six 10-word start/stop blocks, then 15-word
             ' forward and reverse blocks for loads, speeds and end footage. Each write is started
             ' by the completion of the one before.
-            If dblInitial = mInitialSettingsToReadWrite.ToString Then
+            If dblInitial = mInitialSettingsToReadWrite Then
                 System.Threading.Thread.Sleep(5)
                 ' From here on the data comes from the shared CommonData arrays, not from
                 ' mPattern. Those arrays must already hold the pattern when SendPattern is called.
@@ -367,17 +367,17 @@ Public Class KustWalkerPatternSRCP1L
                 mWriteDM.Invoke(PLCTC.MemoryType.DM, (mSFLeftDM + 50).ToString, 10, CommonData.StartStopCPM2A_3R)
             ElseIf dblInitial = mSFLeftDM + 50 Then
                 mWriteDM.Invoke(PLCTC.MemoryType.DM, CStr(mSFLoadsDM), 15, CommonData.FLoads)
-            ElseIf dblInitial = CDbl(mSFLoadsDM.ToString) Then
+            ElseIf dblInitial = mSFLoadsDM Then
                 mWriteDM.Invoke(PLCTC.MemoryType.DM, CStr(mSRLoadsDM), 15, CommonData.RLoads)
-            ElseIf dblInitial = CDbl(mSRLoadsDM.ToString) Then
+            ElseIf dblInitial = mSRLoadsDM Then
                 mWriteDM.Invoke(PLCTC.MemoryType.DM, CStr(mSFSpeedDM), 15, CommonData.FSpeeds)
-            ElseIf dblInitial = CDbl(mSFSpeedDM.ToString) Then
+            ElseIf dblInitial = mSFSpeedDM Then
                 mWriteDM.Invoke(PLCTC.MemoryType.DM, CStr(mSRSpeedDM), 15, CommonData.RSpeeds)
-            ElseIf dblInitial = CDbl(mSRSpeedDM.ToString) Then
+            ElseIf dblInitial = mSRSpeedDM Then
                 mWriteDM.Invoke(PLCTC.MemoryType.DM, CStr(mSFFootageDM), 15, CommonData.FEndFootage)
-            ElseIf dblInitial = CDbl(mSFFootageDM.ToString) Then
+            ElseIf dblInitial = mSFFootageDM Then
                 mWriteDM.Invoke(PLCTC.MemoryType.DM, CStr(mSRFootageDM), 15, CommonData.REndFootage)
-            ElseIf dblInitial = CDbl(mSRFootageDM.ToString) Then
+            ElseIf dblInitial = mSRFootageDM Then
                 ' PatternSent is raised only after the last block, reverse end footage, has been
                 ' written.
                 RaiseEvent PatternSent()

@@ -459,7 +459,7 @@ Public Class PXSBPatternSR
 
         mInitial = CDbl(Initial)
         If mPassword = True Then
-            If mInitial = CDbl(mInitialSettingsToReadWrite.ToString) Then
+            If mInitial = mInitialSettingsToReadWrite Then
                 Thread.Sleep(5)
                 ' Everything after the settings block comes from the shared CommonData arrays, not
                 ' from mPattern.
@@ -483,22 +483,22 @@ Public Class PXSBPatternSR
             ElseIf mInitial = mSFLeftDM + 50 Then
                 mWriteDMBlock(PLC.MemoryType.DM, CStr(mSFLoadsDM), CommonData.FLoads)
 
-            ElseIf mInitial = mSFLoadsDM.ToString Then
+            ElseIf mInitial = mSFLoadsDM Then
                 mWriteDMBlock(PLC.MemoryType.DM, CStr(mSRLoadsDM), CommonData.RLoads)
 
-            ElseIf mInitial = mSRLoadsDM.ToString Then
+            ElseIf mInitial = mSRLoadsDM Then
                 mWriteDMBlock(PLC.MemoryType.DM, CStr(mSFSpeedDM), CommonData.FSpeeds)
 
-            ElseIf mInitial = mSFSpeedDM.ToString Then
+            ElseIf mInitial = mSFSpeedDM Then
                 mWriteDMBlock(PLC.MemoryType.DM, CStr(mSRSpeedDM), CommonData.RSpeeds)
 
-            ElseIf mInitial = mSRSpeedDM.ToString Then
+            ElseIf mInitial = mSRSpeedDM Then
                 mWriteDMBlock(PLC.MemoryType.DM, CStr(mSFFootageDM), CommonData.FEndFootage)
 
-            ElseIf mInitial = mSFFootageDM.ToString Then
+            ElseIf mInitial = mSFFootageDM Then
                 mWriteDMBlock(PLC.MemoryType.DM, CStr(mSRFootageDM), CommonData.REndFootage)
 
-            ElseIf mInitial = mSRFootageDM.ToString Then
+            ElseIf mInitial = mSRFootageDM Then
 
                 RaiseEvent PatternSent()
             End If

@@ -453,7 +453,7 @@ Public Class PXSCPatternSR
         Dim initialDouble As Double
         initialDouble = Initial 'store Initial as a double
         If mPassword Then
-            If initialDouble = mInitialSettingsToReadWrite.ToString Then 'check if it left the initial where it belongs
+            If initialDouble = mInitialSettingsToReadWrite Then 'check if it left the initial where it belongs
                 Thread.Sleep(5)
                 ' The start/stop data goes out as six 10-word blocks from mSFLeftDM: three
                 ' forward, then three reverse starting at mSFLeftDM + 30, which equals mSRLeftDM.
@@ -474,17 +474,17 @@ Public Class PXSCPatternSR
                 ' From here the Integer address becomes the Initial text. The next test compares
                 ' it numerically with the field's text.
                 dlg.Invoke(PLC.MemoryType.DM, mSFLoadsDM, CommonData.FLoads)
-            ElseIf initialDouble = mSFLoadsDM.ToString Then  'write the next in the series after checking the error
+            ElseIf initialDouble = mSFLoadsDM Then  'write the next in the series after checking the error
                 dlg.Invoke(PLC.MemoryType.DM, mSRLoadsDM, CommonData.RLoads)
-            ElseIf initialDouble = mSRLoadsDM.ToString Then  'write the next in the series after checking the error
+            ElseIf initialDouble = mSRLoadsDM Then  'write the next in the series after checking the error
                 dlg.Invoke(PLC.MemoryType.DM, mSFSpeedDM, CommonData.FSpeeds)
-            ElseIf initialDouble = mSFSpeedDM.ToString Then  'write the next in the series after checking the error
+            ElseIf initialDouble = mSFSpeedDM Then  'write the next in the series after checking the error
                 dlg.Invoke(PLC.MemoryType.DM, mSRSpeedDM, CommonData.RSpeeds)
-            ElseIf initialDouble = mSRSpeedDM.ToString Then  'write the next in the series after checking the error
+            ElseIf initialDouble = mSRSpeedDM Then  'write the next in the series after checking the error
                 dlg.Invoke(PLC.MemoryType.DM, mSFFootageDM, CommonData.FEndFootage)
-            ElseIf initialDouble = mSFFootageDM.ToString Then  'write the next in the series after checking the error
+            ElseIf initialDouble = mSFFootageDM Then  'write the next in the series after checking the error
                 dlg.Invoke(PLC.MemoryType.DM, mSRFootageDM, CommonData.REndFootage)
-            ElseIf initialDouble = mSRFootageDM.ToString Then  'write the next in the series after checking the error
+            ElseIf initialDouble = mSRFootageDM Then  'write the next in the series after checking the error
                 ' PatternSent is raised only after the reverse-footage block is written. When
                 ' mPassword is False, no step of this chain runs.
                 RaiseEvent PatternSent()

@@ -434,7 +434,7 @@ Public Class StandardPatternSR
         ' Each step is keyed on the address just written, so every block address in a slot must be
         ' distinct. Nothing after the settings is written unless a model matched.
         If mPassword = True Then
-            If mInitial = mInitialSettingsToReadWrite.ToString Then
+            If mInitial = mInitialSettingsToReadWrite Then
                 Threading.Thread.Sleep(5)
                 ' The zone blocks come from the CommonData arrays, not from the pattern passed to
                 ' SendPattern. Only the 8 settings words come from mPattern.
@@ -453,17 +453,17 @@ Public Class StandardPatternSR
                 delWrite.Invoke(MemoryType.DM, (mSFLeftDM + 50).ToString, CommonData.StartStopCPM2A_3R)
             ElseIf mInitial = (mSFLeftDM + 50) Then
                 delWrite.Invoke(MemoryType.DM, mSFLoadsDM, CommonData.FLoads)
-            ElseIf mInitial = mSFLoadsDM.ToString Then
+            ElseIf mInitial = mSFLoadsDM Then
                 delWrite.Invoke(MemoryType.DM, mSRLoadsDM, CommonData.RLoads)
-            ElseIf mInitial = mSRLoadsDM.ToString Then
+            ElseIf mInitial = mSRLoadsDM Then
                 delWrite.Invoke(MemoryType.DM, mSFSpeedDM, CommonData.FSpeeds)
-            ElseIf mInitial = mSFSpeedDM.ToString Then
+            ElseIf mInitial = mSFSpeedDM Then
                 delWrite.Invoke(MemoryType.DM, mSRSpeedDM, CommonData.RSpeeds)
-            ElseIf mInitial = mSRSpeedDM.ToString Then
+            ElseIf mInitial = mSRSpeedDM Then
                 delWrite.Invoke(MemoryType.DM, mSFFootageDM, CommonData.FEndFootage)
-            ElseIf mInitial = mSFFootageDM.ToString Then
+            ElseIf mInitial = mSFFootageDM Then
                 delWrite.Invoke(MemoryType.DM, mSRFootageDM, CommonData.REndFootage)
-            ElseIf mInitial = mSRFootageDM.ToString Then
+            ElseIf mInitial = mSRFootageDM Then
                 ' PatternSent fires only after the reverse end-footage block, the last link in the
                 ' chain.
                 RaiseEvent PatternSent()
