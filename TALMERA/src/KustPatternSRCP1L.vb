@@ -142,7 +142,7 @@ Public Class KustPatternSRCP1L
     Private Sub mPLC_ReadDone(type As PLCTC.MemoryType, Initial As String, message As String, values() As Integer, stringValue() As String) Handles mPLC.ReadDone
         ' Converted so the reply address can be compared with the computed slot addresses; the two
         ' check addresses are compared as text first.
-        Dim int As Double = CDbl(Initial)
+        Dim dblInitial As Double = CDbl(Initial)
         If Initial = "0073" Then
             ' Any of these three codes passes this check; the model-specific check follows at DM
             ' 0585.
@@ -161,7 +161,7 @@ Public Class KustPatternSRCP1L
             Else
                 mPassword = False
             End If
-        ElseIf int = mInitialSettingsToReadWrite Then
+        ElseIf dblInitial = mInitialSettingsToReadWrite Then
             Dim microliter As Integer = CInt(My.Settings.DefaultMicroliters)
             Select Case mModel
                 Case MachineAndModel.Kustodian9L, MachineAndModel.Kustodian9K
@@ -173,7 +173,7 @@ Public Class KustPatternSRCP1L
             ' default.
             mPattern.FVPB = microliter
             mPattern.Notes = MLString.ml_string(965, "This Pattern Up Loaded From Slot # ") & mSlot & " In Lane Machine On " & Now.ToShortDateString() & " " & Now.ToShortTimeString()
-        ElseIf int = mSRFootageDM And Not mCheckRTravel Then
+        ElseIf dblInitial = mSRFootageDM And Not mCheckRTravel Then
             If mOldMath = False Then
                 ' New math stores travel in tenths, and CInt rounds halves to even, so 415 gives
                 ' 42.
@@ -181,7 +181,7 @@ Public Class KustPatternSRCP1L
             Else
                 mPattern.RTravel = values(0)
             End If
-        ElseIf int >= mSFLeftDM And int <= mSFLeftDM + 28 Then
+        ElseIf dblInitial >= mSFLeftDM And dblInitial <= mSFLeftDM + 28 Then
             mPattern.Forwards.Add()
             ' Each new step is linked to the step before it.
             If mPattern.Forwards.Count > 1 Then mPattern.Forwards(mPattern.Forwards.Count - 1).PreviousLoadScreen = mPattern.Forwards(mPattern.Forwards.Count - 2)
@@ -189,35 +189,35 @@ Public Class KustPatternSRCP1L
             mPattern.Forwards(mPattern.Forwards.Count - 1).Start = values(0) + 2
             mPattern.Forwards(mPattern.Forwards.Count - 1).Stop = values(1)
             mSFLeft += 2
-        ElseIf int >= mSRLeftDM And int <= mSRLeftDM + 28 Then
+        ElseIf dblInitial >= mSRLeftDM And dblInitial <= mSRLeftDM + 28 Then
             mPattern.Reverses.Add()
             If mPattern.Reverses.Count > 1 Then mPattern.Reverses(mPattern.Reverses.Count - 1).PreviousLoadScreen = mPattern.Reverses(mPattern.Reverses.Count - 2)
             mPattern.Reverses(mPattern.Reverses.Count - 1).Start = values(0) + 2
             mPattern.Reverses(mPattern.Reverses.Count - 1).Stop = values(1)
             mSRLeft += 2
-        ElseIf int >= mSFLoadsDM And int <= mSFLoadsDM + 14 Then
+        ElseIf dblInitial >= mSFLoadsDM And dblInitial <= mSFLoadsDM + 14 Then
             mPattern.Forwards(mPattern.Forwards.Count - 1).Loads = values(0)
             ' A step with zero loads gets start 2 and stop 38, replacing the values just read.
             If mPattern.Forwards(mPattern.Forwards.Count - 1).Loads = 0 Then mPattern.Forwards(mPattern.Forwards.Count - 1).Start = 2 : mPattern.Forwards(mPattern.Forwards.Count - 1).Stop = 38
             mSFLoads += 1
-        ElseIf int >= mSRLoadsDM And int <= mSRLoadsDM + 14 Then
+        ElseIf dblInitial >= mSRLoadsDM And dblInitial <= mSRLoadsDM + 14 Then
             mPattern.Reverses(mPattern.Reverses.Count - 1).Loads = values(0)
             If mPattern.Reverses(mPattern.Reverses.Count - 1).Loads = 0 Then mPattern.Reverses(mPattern.Reverses.Count - 1).Start = 2 : mPattern.Reverses(mPattern.Reverses.Count - 1).Stop = 38
             mSRLoads += 1
-        ElseIf int >= mSFSpeedDM And int <= mSFSpeedDM + 14 Then
+        ElseIf dblInitial >= mSFSpeedDM And dblInitial <= mSFSpeedDM + 14 Then
             mPattern.Forwards(mPattern.Forwards.Count - 1).Speed = values(0)
             mSFSpeed += 1
-        ElseIf int >= mSRSpeedDM And int <= mSRSpeedDM + 14 Then
+        ElseIf dblInitial >= mSRSpeedDM And dblInitial <= mSRSpeedDM + 14 Then
             mPattern.Reverses(mPattern.Reverses.Count - 1).Speed = values(0)
             mSRSpeed += 1
-        ElseIf int >= mSFFootageDM And int <= mSFFootageDM + 14 Then
+        ElseIf dblInitial >= mSFFootageDM And dblInitial <= mSFFootageDM + 14 Then
             If mOldMath = False Then
                 mPattern.Forwards(mPattern.Forwards.Count - 1).EndFootage = values(0) / 10
             Else
                 mPattern.Forwards(mPattern.Forwards.Count - 1).EndFootage = values(0)
             End If
             mSFFootage += 1
-        ElseIf int >= mSRFootageDM And int <= mSRFootageDM + 14 Then
+        ElseIf dblInitial >= mSRFootageDM And dblInitial <= mSRFootageDM + 14 Then
             If mOldMath = False Then
                 mPattern.Reverses(mPattern.Reverses.Count - 1).EndFootage = values(0) / 10
             Else
@@ -227,7 +227,7 @@ Public Class KustPatternSRCP1L
         End If
     End Sub
     Private Sub mPLC_AfterReadDone(type As PLCTC.MemoryType, Initial As String) Handles mPLC.AfterReadDone
-        Dim int As Double = CDbl(Initial)
+        Dim dblInitial As Double = CDbl(Initial)
         ' No step runs until DM 0073 has returned one of the accepted machine codes.
         If mCheckMachine = False Then
             RaiseEvent GotError(MLString.ml_string(966, "This is not the correct lane machine"))
@@ -255,26 +255,26 @@ Public Class KustPatternSRCP1L
                 End If
             End If
         ElseIf mPassword Then
-            If int = mInitialSettingsToReadWrite Then
+            If dblInitial = mInitialSettingsToReadWrite Then
                 mPLC.Read(PLCTC.MemoryType.DM, CStr(mSRFootage), 1)
-            ElseIf int >= mSRFootageDM And int <= mSRFootageDM + 14 And mCheckRTravel = False Then
+            ElseIf dblInitial >= mSRFootageDM And dblInitial <= mSRFootageDM + 14 And mCheckRTravel = False Then
                 mPLC.Read(PLCTC.MemoryType.DM, CStr(mSFLeft), 2)
                 ' Set only after ReadDone has stored RTravel, so later reads of the reverse
                 ' footage block are handled as step footages instead.
                 mCheckRTravel = True
-            ElseIf int >= mSFLeftDM And int <= mSFLeftDM + 28 Then
+            ElseIf dblInitial >= mSFLeftDM And dblInitial <= mSFLeftDM + 28 Then
                 mPLC.Read(PLCTC.MemoryType.DM, CStr(mSFLoads), 1)
-            ElseIf int >= mSRLeftDM And int <= mSRLeftDM + 28 Then
+            ElseIf dblInitial >= mSRLeftDM And dblInitial <= mSRLeftDM + 28 Then
                 mPLC.Read(PLCTC.MemoryType.DM, CStr(mSRLoads), 1)
-            ElseIf int >= mSFLoadsDM And int <= mSFLoadsDM + 14 Then
+            ElseIf dblInitial >= mSFLoadsDM And dblInitial <= mSFLoadsDM + 14 Then
                 mPLC.Read(PLCTC.MemoryType.DM, CStr(mSFSpeed), 1)
-            ElseIf int >= mSRLoadsDM And int <= mSRLoadsDM + 14 Then
+            ElseIf dblInitial >= mSRLoadsDM And dblInitial <= mSRLoadsDM + 14 Then
                 mPLC.Read(PLCTC.MemoryType.DM, CStr(mSRSpeed), 1)
-            ElseIf int >= mSFSpeedDM And int <= mSFSpeedDM + 14 Then
+            ElseIf dblInitial >= mSFSpeedDM And dblInitial <= mSFSpeedDM + 14 Then
                 mPLC.Read(PLCTC.MemoryType.DM, CStr(mSFFootage), 1)
-            ElseIf int >= mSRSpeedDM And int <= mSRSpeedDM + 14 Then
+            ElseIf dblInitial >= mSRSpeedDM And dblInitial <= mSRSpeedDM + 14 Then
                 mPLC.Read(PLCTC.MemoryType.DM, CStr(mSRFootage), 1)
-            ElseIf int >= mSFFootageDM And int <= mSFFootageDM + 14 Then
+            ElseIf dblInitial >= mSFFootageDM And dblInitial <= mSFFootageDM + 14 Then
                 ' A forward step whose end footage equals Travel is the last forward step, so
                 ' reading moves on to the reverse start/stop pairs.
                 If mPattern.Forwards(mPattern.Forwards.Count - 1).EndFootage <> mPattern.Travel Then
@@ -282,7 +282,7 @@ Public Class KustPatternSRCP1L
                 Else
                     mPLC.Read(PLCTC.MemoryType.DM, CStr(mSRLeft), 2)
                 End If
-            ElseIf int >= mSRFootageDM And int <= mSRFootageDM + 14 Then
+            ElseIf dblInitial >= mSRFootageDM And dblInitial <= mSRFootageDM + 14 Then
                 ' A reverse end footage of zero ends the pattern; any other value leads to a read
                 ' of the next reverse step.
                 If mPattern.Reverses(mPattern.Reverses.Count - 1).EndFootage <> 0 Then
@@ -303,39 +303,39 @@ Public Class KustPatternSRCP1L
     Private Sub mPLC_AfterWriteDone(type As PLCTC.MemoryType, Initial As String) Handles mPLC.AfterWriteDone
         Dim Write As delWriteDMBlock = AddressOf mPLC.Write
         Dim Values(0) As Integer
-        Dim int As Double = CDbl(Initial)
+        Dim dblInitial As Double = CDbl(Initial)
         ' The write chain continues only after the DM 0585 model check has passed.
         If mPassword Then
-            If int = mInitialSettingsToReadWrite Then
+            If dblInitial = mInitialSettingsToReadWrite Then
                 ' Delays the first start/stop block by 5 ms on the thread that raises this event.
                 Threading.Thread.Sleep(5)
                 ' Start/stop data goes in six 10-word blocks, forward pairs then reverse pairs,
                 ' followed by 15-word blocks of loads, speeds and footages. These values come from
                 ' the CommonData arrays; only the three initial settings come from mPattern.
                 Write(PLCTC.MemoryType.DM, mSFLeftDM.ToString, 10, CommonData.StartStopCPM2A_1F)
-            ElseIf int = mSFLeftDM Then
+            ElseIf dblInitial = mSFLeftDM Then
                 Write(PLCTC.MemoryType.DM, (mSFLeftDM + 10).ToString, 10, CommonData.StartStopCPM2A_2F)
-            ElseIf int = mSFLeftDM + 10 Then
+            ElseIf dblInitial = mSFLeftDM + 10 Then
                 Write(PLCTC.MemoryType.DM, (mSFLeftDM + 20).ToString, 10, CommonData.StartStopCPM2A_3F)
-            ElseIf int = mSFLeftDM + 20 Then
+            ElseIf dblInitial = mSFLeftDM + 20 Then
                 Write(PLCTC.MemoryType.DM, (mSFLeftDM + 30).ToString, 10, CommonData.StartStopCPM2A_1R)
-            ElseIf int = mSFLeftDM + 30 Then
+            ElseIf dblInitial = mSFLeftDM + 30 Then
                 Write(PLCTC.MemoryType.DM, (mSFLeftDM + 40).ToString, 10, CommonData.StartStopCPM2A_2R)
-            ElseIf int = mSFLeftDM + 40 Then
+            ElseIf dblInitial = mSFLeftDM + 40 Then
                 Write(PLCTC.MemoryType.DM, (mSFLeftDM + 50).ToString, 10, CommonData.StartStopCPM2A_3R)
-            ElseIf int = mSFLeftDM + 50 Then
+            ElseIf dblInitial = mSFLeftDM + 50 Then
                 Write(PLCTC.MemoryType.DM, CStr(mSFLoadsDM), 15, CommonData.FLoads)
-            ElseIf int = mSFLoadsDM Then
+            ElseIf dblInitial = mSFLoadsDM Then
                 Write(PLCTC.MemoryType.DM, CStr(mSRLoadsDM), 15, CommonData.RLoads)
-            ElseIf int = mSRLoadsDM Then
+            ElseIf dblInitial = mSRLoadsDM Then
                 Write(PLCTC.MemoryType.DM, CStr(mSFSpeedDM), 15, CommonData.FSpeeds)
-            ElseIf int = mSFSpeedDM Then
+            ElseIf dblInitial = mSFSpeedDM Then
                 Write(PLCTC.MemoryType.DM, CStr(mSRSpeedDM), 15, CommonData.RSpeeds)
-            ElseIf int = mSRSpeedDM Then
+            ElseIf dblInitial = mSRSpeedDM Then
                 Write(PLCTC.MemoryType.DM, CStr(mSFFootageDM), 15, CommonData.FEndFootage)
-            ElseIf int = mSFFootageDM Then
+            ElseIf dblInitial = mSFFootageDM Then
                 Write(PLCTC.MemoryType.DM, CStr(mSRFootageDM), 15, CommonData.REndFootage)
-            ElseIf int = mSRFootageDM Then
+            ElseIf dblInitial = mSRFootageDM Then
                 ' Raised only after the reverse footage block, which is the last write in the
                 ' chain.
                 RaiseEvent PatternSent()
