@@ -275,14 +275,14 @@ Public Class KustPlusPatternSR
                 ' New math stores footage in tenths. For example, 385 becomes 38.5.
                 mPattern.Forwards(mPattern.Forwards.Count - 1).EndFootage = CSng(values(0) / 10)
             Else
-                mPattern.Forwards(mPattern.Forwards.Count - 1).EndFootage = CInt(values(0))
+                mPattern.Forwards(mPattern.Forwards.Count - 1).EndFootage = values(0)
             End If
             mSFFootage += 1
         ElseIf dblInitial >= mSRFootageDM And dblInitial <= mSRFootageDM + 14 Then
             If Not mOldMath Then
                 mPattern.Reverses(mPattern.Reverses.Count - 1).EndFootage = CSng(values(0) / 10)
             Else
-                mPattern.Reverses(mPattern.Reverses.Count - 1).EndFootage = CInt(values(0))
+                mPattern.Reverses(mPattern.Reverses.Count - 1).EndFootage = values(0)
             End If
             mSRFootage += 1
         End If
