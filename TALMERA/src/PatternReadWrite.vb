@@ -25,7 +25,7 @@ Public Class PatternReadWrite
     Dim mOperationMode As Integer
     Dim mPumpVolume As Integer
     Dim mForwardDistance As Integer
-    Dim mLowerBufferBrsuhInReverse As Integer
+    Dim mLowerBufferBrushInReverse As Integer
 
     Dim mSFLeftDM As Integer, mSFRightDM As Integer, mSFLoadsDM As Integer, mSRLoadsDM As Integer, mSFSpeedDM As Integer
     Dim mSRSpeedDM As Integer
@@ -80,7 +80,7 @@ Public Class PatternReadWrite
     ''' Fits the name to exactly 40 characters, turning dots and any underscores already in it into
     ''' spaces, then sends it as hex in 4-digit words.
     ''' </summary>
-    Private Sub WrtitePatternName(ByVal DM As String, ByVal PatternName As String)
+    Private Sub WritePatternName(ByVal DM As String, ByVal PatternName As String)
         PatternName = PatternName.Replace(".", " ")
         If PatternName.Length > 40 Then
             While PatternName.Length > 40
@@ -206,7 +206,7 @@ Public Class PatternReadWrite
         mOperationMode = 1940 + ((mSlot - 1) * 20)
         mPumpVolume = 1943 + ((mSlot - 1) * 20)
         mForwardDistance = 1944 + ((mSlot - 1) * 20)
-        mLowerBufferBrsuhInReverse = 1955 + ((mSlot - 1) * 20)
+        mLowerBufferBrushInReverse = 1955 + ((mSlot - 1) * 20)
         ' Date stamps take 3 words per slot: slot 3 starts at 9476.
         mDateStampStartDM = 9470 + ((mSlot - 1) * 3)
         ' MonthInt, DayInt and YearStr are refreshed here, so the stamp carries the date of
@@ -226,7 +226,7 @@ Public Class PatternReadWrite
             Name = Name.Replace(".", " ")
             mPattern.Pattern = Name
             ' Starts the write chain. Each later step is sent from AfterWriteDone.
-            WrtitePatternName("D" & mPatternName.ToString, mPattern.Pattern)
+            WritePatternName("D" & mPatternName.ToString, mPattern.Pattern)
         Catch ex As Exception
             Dim file As System.IO.StreamWriter
             file = New System.IO.StreamWriter("KosiErrorLog.log", True)
@@ -240,7 +240,7 @@ Public Class PatternReadWrite
     ''' Valid pump settings are 30 to 55 in steps of 5. Any other value shows a balloon and is
     ''' rounded.
     ''' </summary>
-    Private Function CorrectPumnpSetting(ByVal Pumpsetting As Integer) As Integer
+    Private Function CorrectPumpSetting(ByVal Pumpsetting As Integer) As Integer
         ' Filled in ascending order, as BinarySearch requires.
         Dim PumpSettingsArray(5) As Integer
         Dim MultiplierValue As Integer = 30
@@ -282,7 +282,7 @@ Public Class PatternReadWrite
     ''' load. The branch order matters: the reverse-footage range is tested once before the forward
     ''' ranges and once after them.
     ''' </summary>
-    Private Sub PatternRedWrite_AfterReadDone(ByVal Initial As String) Handles Me.AfterReadDone
+    Private Sub PatternReadWrite_AfterReadDone(ByVal Initial As String) Handles Me.AfterReadDone
         Try
             Dim InitialDM As Double = CDbl(Initial)
             If InitialDM = mPatternName Then
@@ -413,8 +413,7 @@ Public Class PatternReadWrite
                     mPattern.DistanceToEndOfLane = CInt(e.Values(1))
                     mPattern.NoOilNearFouline = CInt(e.Values(2))
                     ' Check if pump Setting is a valid value should be between 30 - 55 example 30 , 35 , 40 , 45 , 50 , 55
-                    Dim CorrectPumpSetting As Integer = CorrectPumnpSetting(CInt(e.Values(3)))
-                    mPattern.FVPB = CorrectPumpSetting
+                    mPattern.FVPB = CorrectPumpSetting(CInt(e.Values(3)))
                     mPattern.Travel = CInt(e.Values(4))
                     mPattern.StartOil = CInt(e.Values(5))
                     mPattern.StartCleaner = CInt(e.Values(6))
@@ -556,10 +555,10 @@ Public Class PatternReadWrite
             ElseIf Initial = mForwardDistance.ToString Then
                 valArray = New String(0) {}
                 valArray(0) = mPattern.AdvanceBufferDrop.ToString
-                Dim plcAddress As New OmronPlcAddress("D" & mLowerBufferBrsuhInReverse.ToString, valArray.Length)
+                Dim plcAddress As New OmronPlcAddress("D" & mLowerBufferBrushInReverse.ToString, valArray.Length)
                 mOmron.WriteData(plcAddress, valArray)
-                RaiseEvent AfterWriteDone(mLowerBufferBrsuhInReverse.ToString)
-            ElseIf Initial = mLowerBufferBrsuhInReverse.ToString Then
+                RaiseEvent AfterWriteDone(mLowerBufferBrushInReverse.ToString)
+            ElseIf Initial = mLowerBufferBrushInReverse.ToString Then
                 Threading.Thread.Sleep(5)
                 ' The word counts here are fixed at 60 and 30 and do not depend on the CommonData
                 ' array lengths.

@@ -10,7 +10,7 @@ Public Class PatternValsFromFile
     Private mPath As String
 
     ''' <summary>
-    ''' The machine and model are stored before parsing because OpenPatterAssignValues branches on
+    ''' The machine and model are stored before parsing because OpenPatternAssignValues branches on
     ''' them. Nothing is caught, so a missing file or a bad value makes the constructor throw.
     ''' </summary>
     Sub New(ByVal Path As String, ByVal Machine As Machine, ByVal Model As MachineAndModel)
@@ -18,7 +18,7 @@ Public Class PatternValsFromFile
         mMachine = Machine
         mModel = Model
         mPath = Path
-        OpenPatterAssignValues(Path)
+        OpenPatternAssignValues(Path)
 
     End Sub
 
@@ -189,7 +189,7 @@ Public Class PatternValsFromFile
 
     ''' <summary>
     ''' The constructor always overwrites these initializers. Several fallbacks in
-    ''' OpenPatterAssignValues differ from them, for example 716 against 727 and 50 against 550, so
+    ''' OpenPatternAssignValues differ from them, for example 716 against 727 and 50 against 550, so
     ''' the fallbacks there are what actually take effect.
     ''' </summary>
     Public Property DistanceToEndOfLane As Integer = 727
@@ -212,7 +212,7 @@ Public Class PatternValsFromFile
     Public Property DropBrushInReverse As Integer
 
 
-    Private Sub OpenPatterAssignValues(ByVal Path As String)
+    Private Sub OpenPatternAssignValues(ByVal Path As String)
         Dim test(255) As String
         Dim Counter As Integer = 0
 
