@@ -64,16 +64,16 @@ Public Class PatternLibrary
     Private Sub btnDownloadTxtFile_Click(sender As Object, e As EventArgs) Handles btnDownloadTxtFile.Click
         Dim P As JalmeriaWebService.Pattern = PatList.SelectedItem
         If P Is Nothing Then Exit Sub
-        Dim FlleNme As String = P.BRADATIXFileName
+        Dim ServerFileName As String = P.BRADATIXFileName
         Dim PName As String = P.Name
-        Dim UriS As String = "http://www.patternsource.example/v3/desen/" & FlleNme
+        Dim UriS As String = "http://www.patternsource.example/v3/desen/" & ServerFileName
 
         ' all downloads go to the patterns folder in Kosi
         Dim KosiPatternPath As String = AppPath() & "Patterns\"
 
         ' Both the server file name and the rename target are joined to the folder, so both must
         ' stay inside it before anything is downloaded.
-        If Not IsInsideFolder(KosiPatternPath, FlleNme) OrElse Not IsInsideFolder(KosiPatternPath, PName & ".txt") Then
+        If Not IsInsideFolder(KosiPatternPath, ServerFileName) OrElse Not IsInsideFolder(KosiPatternPath, PName & ".txt") Then
             doBalloon(PName & " is not available from this screen." & Chr(13) & "ry our web site www.patternsource.example", 4)
             Exit Sub
         End If
@@ -96,17 +96,17 @@ Public Class PatternLibrary
         '  download is complete, so download event set PBar to false
         'File comes down with the kosi file name from web server.  change it to pattern name so the will be in Kosi for choosing in designer.
         ' if file name already there, delete the downloaded file (it will be same file)
-        If String.Equals(FlleNme, PName & ".txt", StringComparison.OrdinalIgnoreCase) Then
+        If String.Equals(ServerFileName, PName & ".txt", StringComparison.OrdinalIgnoreCase) Then
             ' The server file already carries the pattern's name, so there is nothing to rename.
         ElseIf IO.File.Exists(KosiPatternPath & PName & ".txt") Then
             MsgBox("File Already exists")
             ' The existing file named after the pattern is kept, and only the freshly downloaded
             ' copy is removed.
-            IO.File.Delete(KosiPatternPath & FlleNme)
+            IO.File.Delete(KosiPatternPath & ServerFileName)
         Else
             ' RenameFile takes only a new name, not a path, so the file stays in the Patterns
             ' folder under the pattern's name.
-            My.Computer.FileSystem.RenameFile(KosiPatternPath & FlleNme, PName & ".txt")
+            My.Computer.FileSystem.RenameFile(KosiPatternPath & ServerFileName, PName & ".txt")
 
         End If
     End Sub
@@ -114,14 +114,14 @@ Public Class PatternLibrary
     Private Sub btnDownloadPDF_Click(sender As Object, e As EventArgs) Handles btnDownloadPDF.Click
         Dim P As JalmeriaWebService.Pattern = PatList.SelectedItem
         If P Is Nothing Then Exit Sub
-        Dim FlleNme As String = P.PDFFileName
+        Dim ServerFileName As String = P.PDFFileName
         Dim PName As String = P.Name
-        Dim UriS As String = "http://www.patternsource.example/v3/desen/" & FlleNme
+        Dim UriS As String = "http://www.patternsource.example/v3/desen/" & ServerFileName
 
         ' all PDF downloads go to the PDF folder in Kosi
         Dim PDFPath As String = AppPath() & "PDF\"
 
-        If Not IsInsideFolder(PDFPath, FlleNme) OrElse Not IsInsideFolder(PDFPath, PName & ".pdf") Then
+        If Not IsInsideFolder(PDFPath, ServerFileName) OrElse Not IsInsideFolder(PDFPath, PName & ".pdf") Then
             doBalloon(PName & " is not available from this screen, try our web site www.patternsource.example", 4)
             Exit Sub
         End If
@@ -143,15 +143,15 @@ Public Class PatternLibrary
         ' download is complete, so download event set PBar to false
         ' File comes down with the kosi file name from web server.  change it to pattern name.
         ' if file name already there, delete the downloaded file
-        If String.Equals(FlleNme, PName & ".pdf", StringComparison.OrdinalIgnoreCase) Then
+        If String.Equals(ServerFileName, PName & ".pdf", StringComparison.OrdinalIgnoreCase) Then
             ' The server file already carries the pattern's name, so there is nothing to rename.
         ElseIf IO.File.Exists(PDFPath & PName & ".pdf") Then
             MsgBox("File Already exists")
-            IO.File.Delete(PDFPath & FlleNme)
+            IO.File.Delete(PDFPath & ServerFileName)
             ' When a same-named PDF already exists, it is not opened.
             Exit Sub
         Else
-            My.Computer.FileSystem.RenameFile(PDFPath & FlleNme, PName & ".pdf")
+            My.Computer.FileSystem.RenameFile(PDFPath & ServerFileName, PName & ".pdf")
         End If
 
         ' activate the PDf after download if PDF downloading.
