@@ -136,7 +136,7 @@ Public Class EmailPattern
 
             ' Returning here skips the success balloon and the settings save, so the next open
             ' shows the earlier values.
-            doBalloon("Possible No Internet Connection " + ep.Message.ToString(), -1)
+            doBalloon("Possible No Internet Connection " + ep.Message, -1)
             Exit Sub
 
         End Try

@@ -773,7 +773,7 @@ Public Class PatternMicsPerLoad
             writer.Close()
 
         Catch exp As Exception
-            MsgBox(exp.Message.ToString)
+            MsgBox(exp.Message)
             Throw exp
         End Try
 
@@ -912,7 +912,7 @@ Public Class PatternMicsPerLoad
             writer.Close()
 
         Catch exp As Exception
-            MsgBox(exp.Message.ToString)
+            MsgBox(exp.Message)
             Throw exp
         End Try
 
