@@ -141,24 +141,24 @@ Public Class frmTransferPatterns
         Me.Close()
     End Sub
     Private Sub ListPatterns(ByVal Folder As String)
-        Dim Str() As String = Directory.GetFiles(AppPath() & Folder)
+        Dim paths() As String = Directory.GetFiles(AppPath() & Folder)
         Dim fn As String
         Dim ext As String
-        Dim i As Integer
-        Dim i2 As Integer
-        For Each File As String In Str
+        Dim nameStart As Integer
+        Dim extStart As Integer
+        For Each File As String In paths
             ' Written before the extension check. A non-txt entry is overwritten by the next file
             ' because index only advances on txt, so Patterns(i) stays the full path of row i in
             ' L2.
             If index > Patterns.GetUpperBound(0) Then ReDim Preserve Patterns(index)
             Patterns(index) = File
-            i = File.LastIndexOf(Path.DirectorySeparatorChar) + 1
+            nameStart = File.LastIndexOf(Path.DirectorySeparatorChar) + 1
             ' Example: "...\Patterns\oil.txt" gives fn "oil.txt" and ext "txt". A name without a
             ' dot yields the whole path as ext, so it is skipped. The test is case-sensitive.
-            i2 = File.LastIndexOf(".") + 1
-            ext = File.Substring(i2)
+            extStart = File.LastIndexOf(".") + 1
+            ext = File.Substring(extStart)
             If ext = "txt" Then
-                fn = File.Substring(i)
+                fn = File.Substring(nameStart)
                 L2.Items.Add(fn)
                 index += 1
             End If
