@@ -28,9 +28,9 @@ Public Class frmProductCalculator
         txtCondPerMonthConatiner.Text = Int(ConditionerPerMonth) + 1
         txtCondPerYearContainer.Text = Int(ConditionerPerYear) + 1
 
-        txtCondPerMonthCase.Text = Int(ConditionerPerMonth / 4) + 1
+        txtCondPerMonthCase.Text = Int(ConditionerPerMonth / CondPerCase) + 1
         ' Yearly cases are derived from ConditionerPerYear.
-        txtCondPerYearCase.Text = Int(ConditionerPerYear / 4) + 1
+        txtCondPerYearCase.Text = Int(ConditionerPerYear / CondPerCase) + 1
 
     End Sub
 
@@ -58,8 +58,8 @@ Public Class frmProductCalculator
         txtCleanByCapPerMonthContainer.Text = Int(CleanerPerMonth) + 1
         txtCleanByCapPerYearContainer.Text = Int(CleanerPerYear) + 1
 
-        txtCleanByCapPerMonthCase.Text = Int(CleanerPerMonth / 2) + 1
-        txtCleanByCapPerYearCase.Text = Int(CleanerPerYear / 2) + 1
+        txtCleanByCapPerMonthCase.Text = Int(CleanerPerMonth / CleanerPerCase) + 1
+        txtCleanByCapPerYearCase.Text = Int(CleanerPerYear / CleanerPerCase) + 1
 
     End Sub
     Private Sub CleanerUsage()
@@ -70,8 +70,8 @@ Public Class frmProductCalculator
         txtCleanPerMonthContainer.Text = Int(CleanerPerMonth) + 1
         txtCleanPerYearContainer.Text = Int(CleanerPerYear) + 1
 
-        txtCleanPerMonthCase.Text = Int(CleanerPerMonth / 2) + 1
-        txtCleanPerYearCase.Text = Int(CleanerPerYear / 2) + 1
+        txtCleanPerMonthCase.Text = Int(CleanerPerMonth / CleanerPerCase) + 1
+        txtCleanPerYearCase.Text = Int(CleanerPerYear / CleanerPerCase) + 1
 
     End Sub
 
