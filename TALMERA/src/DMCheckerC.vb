@@ -45,13 +45,13 @@ Public Class DMCheckerC
 #End Region
 
 #Region "Events"
-    Private Sub DMCheckerT_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub DMCheckerC_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ClosePLC()
         ' With the sleep in ClosePLC, closing blocks the form's thread for about 500 ms.
         Thread.Sleep(250)
     End Sub
 
-    Private Sub DMCheckerT_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub DMCheckerC_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         LoadPLC()
     End Sub
 
@@ -59,7 +59,7 @@ Public Class DMCheckerC
         Try
             ' This only checks that the text converts to an Integer. The raw text is what gets
             ' passed to the read.
-            Dim WriteValue As Integer = CType(txtStartAddress.Text, Integer)
+            Dim startAddress As Integer = CType(txtStartAddress.Text, Integer)
         Catch ex As Exception
             common.doBalloon(MLString.ml_string(1577, "Starting Address Must Be A Number"), 4)
             Exit Sub
@@ -125,7 +125,7 @@ Public Class DMCheckerC
         Dim Array(0) As String
 
         Try
-            Dim WriteNumber As Integer = CType(txtValue.Text, Integer)
+            Dim writeValue As Integer = CType(txtValue.Text, Integer)
             Array(0) = txtValue.Text
         Catch ex As Exception
             common.doBalloon(MLString.ml_string(1580, "Write Value must be a number"), 4)
@@ -133,7 +133,7 @@ Public Class DMCheckerC
         End Try
 
         Try
-            Dim WriteValue As Integer = CType(txtWriteAddress.Text, Integer)
+            Dim writeAddress As Integer = CType(txtWriteAddress.Text, Integer)
         Catch ex As Exception
             common.doBalloon(MLString.ml_string(1581, "Write Address Mus Be A Number"), 4)
             Exit Sub
