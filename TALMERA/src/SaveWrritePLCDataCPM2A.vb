@@ -341,7 +341,7 @@ Public Class SaveWrritePLCDataCPM2A
         saveFileDialog1.InitialDirectory = AppPath() & "Software\"
         saveFileDialog1.Filter = "xml Files (*.xml)|*.xml"
 
-        Dim val As System.Windows.Forms.DialogResult = saveFileDialog1.ShowDialog()
+        saveFileDialog1.ShowDialog()
         Dim newFile As String = Nothing
 
         ' FileName stays empty when the dialog is cancelled, and in that case nothing is saved.
