@@ -349,13 +349,20 @@ Public Class ToolsTests
         DM()(20) = Bcd(100)
         PutText(DM(), 100, "KUSTODIAN  READYLANE 01 OIL ON  ")
         Dim log As New StringWriter
-        mStandIn.Server.Log = TextWriter.Synchronized(log)
+        Dim logWriter = TextWriter.Synchronized(log)
+        mStandIn.Server.Log = logWriter
+        ' The stand-in writes from its own thread; the synchronized writer's lock keeps reads whole.
+        Dim logText = Function()
+                          SyncLock logWriter
+                              Return log.ToString()
+                          End SyncLock
+                      End Function
         Dim f = Open(Of CPM2AKeypad)(MachineAndModel.KustodianWalkerZTR40)
         WaitFor(Function() f.Display2.Text = "LANE 01 OIL ON  ")
         Assert.Equal("KUSTODIAN  READY", f.Display1.Text)
         Click(f.btnEnter)
-        WaitFor(Function() log.ToString().Contains("@00WR02010000"))
-        Assert.Contains("@00WR02010010", log.ToString())
+        WaitFor(Function() logText().Contains("@00WR02010000"))
+        Assert.Contains("@00WR02010010", logText())
     End Sub
 
     <Fact>
