@@ -128,10 +128,7 @@ Partial Public Class DesignerTC
                 drpREnd.Text = mPattern.Reverses.Item(row).EndFootage.ToString
             End If
         Catch ex As Exception
-            drpRStart.SelectedIndex = 0
-            drpRStop.SelectedIndex = 0
-            drpRLoads.SelectedIndex = 1
-            drpRSpeed.SelectedIndex = 0
+            SetLoadScreenCombos(1)
             cmdRAdd.Text = "Add"
             cmdRCancel.Enabled = False
             common.doBalloon(MLString.ml_string(1484, "Invalid row selection"), 3)

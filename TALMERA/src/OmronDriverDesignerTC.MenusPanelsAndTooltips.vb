@@ -381,10 +381,7 @@ Partial Public Class OmronDriverDesignerTC
             If Me.drpRLoads.Text = "0" Then Me.drpREnd.Text = Me.mPattern.Reverses.Item(row).EndFootage.ToString
 
         Catch ex As Exception
-            Me.drpRStart.SelectedIndex = 0
-            Me.drpRStop.SelectedIndex = 0
-            Me.drpRLoads.SelectedIndex = 1
-            Me.drpRSpeed.SelectedIndex = 0
+            SetLoadScreenCombos(Direction.Reverse)
             Me.cmdRAdd.Text = "Add"
             Me.cmdRCancel.Enabled = False
             doBalloon(ml_string(1484, "Invalid row selection"), 3)
