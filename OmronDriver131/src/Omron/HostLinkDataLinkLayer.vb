@@ -39,7 +39,8 @@ Class HostLinkDataLinkLayer
 
     'Thread-related declarations
     Dim OpenSync As New Object
-    Dim SendQue As New Queue(Of Byte())
+    ' Synchronized: SendData enqueues on the caller's thread while the sender thread peeks and dequeues.
+    Dim SendQue As Queue = Queue.Synchronized(New Queue)
     Dim StopThread As Boolean
     Dim ThreadStarted As Boolean
     Dim SendQueueThread As Thread
