@@ -86,6 +86,10 @@ Public Class Move
 
 #Region "PLC Connection"
   Friend Sub LoadPLC()
+    ' A new link starts with nothing outstanding or queued, even if the old one closed mid-command.
+    mReading = False
+    mWriting = False
+    mQueueValue = -1
     mPLC = Nothing
     mPLC = New PLC(PortNumber, 4000)
     Try

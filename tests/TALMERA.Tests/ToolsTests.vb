@@ -183,6 +183,19 @@ Public Class ToolsTests
     End Sub
 
     <Fact>
+    Public Sub MoveMachineWritesACommandAfterReconnecting()
+        ' A command given while the link is down closes it mid-command; a later link must still carry commands.
+        mStandIn.Server.Stop()
+        Dim f = Open(Of Move)(MachineAndModel.KustodianWalkerZTR40)
+        Click(f.btnReverse)
+        Using again As New PlcStandIn
+            Click(f.btnConnect)
+            Click(f.btnReverse)
+            WaitFor(Function() again.Server.Memory("CIO")(13) = 8)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub StartMachineShowsTheLanesAndStartsTheChosenMode()
         DM()(67) = Bcd(3) : DM()(87) = Bcd(4)
         Dim f = Open(Of StartMachine)(MachineAndModel.KustodianWalkerZTR40)
