@@ -769,7 +769,9 @@ Public Class frmAutoPS
         Next i
 
         For i As Integer = 0 To 5
-            arrPrograms(i) = grd.Sheets(0).GetText(i, 1)
+            If grd.Sheets(0).GetText(i, 1) <> "" Then
+                arrPrograms(i) = grd.Sheets(0).GetText(i, 1)
+            End If
         Next i
 
 

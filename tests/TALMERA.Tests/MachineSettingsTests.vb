@@ -227,6 +227,24 @@ Public Class MachineSettingsTests
     End Sub
 
     <Fact>
+    Public Sub AutoProgramSelectSendsAClearedProgramCellAsProgramOne()
+        mSettings.Lanes = "6"
+        PutBcd(4808, 6)
+        PutBcd(3007, 3, 2, 3, 4, 5, 6)
+        PutBcd(3073, 1, 4, 5, 6, 200, 200, 1, 6, 200, 200, 200, 200)
+        Dim f = Open(Of frmAutoPS)(MachineAndModel.PhoenixSModelB2005)
+        f.cboWeekdays.SelectedIndex = 1
+        Click(f.cmdRead)
+        WaitForBox("Read Successful")
+        WaitFor(Function() f.cmdSend.Enabled)
+        ' As the blank first item of the program list leaves the cell.
+        f.grd.Sheets(0).SetText(0, 1, "")
+        Click(f.cmdSend)
+        WaitForBox("Download Complete!")
+        Assert.Equal(Bcd(1), DM()(3007))
+    End Sub
+
+    <Fact>
     Public Sub PlcSetupDataReadsTheDataMemoryAndWritesItBack()
         DM()(25) = &H1A2B : DM()(5999) = &HBEEF
         Dim f = Open(Of SaveWrritePLCDataCPM2A)(MachineAndModel.Kustodian9A)
