@@ -131,11 +131,15 @@ Public Class Clock
         ' and the DateTime is built.
         mCurrentMemory -= 1
         If mCurrentMemory = 17 Then
-            ' The machine keeps a two-digit year, so 25 becomes 2025.
-            mMachineDate = New DateTime(2000 + mYear, mMonth, mDay, mHour, mMinute, mSecond)
-            ' PLC events only set fields. The UI-thread timer copies the result to the labels
-            ' once, then clears this flag.
-            mRead = True
+            Try
+                ' The machine keeps a two-digit year, so 25 becomes 2025.
+                mMachineDate = New DateTime(2000 + mYear, mMonth, mDay, mHour, mMinute, mSecond)
+                ' PLC events only set fields. The UI-thread timer copies the result to the labels
+                ' once, then clears this flag.
+                mRead = True
+            Catch ex As ArgumentOutOfRangeException
+                common.doBalloon(ex.Message, 3)
+            End Try
             SetButtonStates(cmdDisplay, True)
         Else
             mPLC.Read(PLC.MemoryType.AR, mCurrentMemory.ToString, 1)

@@ -66,9 +66,13 @@ Public Class ClockTC
 
     Private Sub mPLC_AfterReadDone(ByVal type As PLCTC.MemoryType, ByVal Initial As String) Handles mPLC.AfterReadDone
         ' The controller keeps a two-digit year, so 2000 is added. Out-of-range parts make the
-        ' Date constructor throw.
-        mMachineDate = New Date(2000 + mYear, mMonth, mDay, mHour, mMinute, mSecond)
-        mRead = True
+        ' Date constructor throw, and the operator is told instead.
+        Try
+            mMachineDate = New Date(2000 + mYear, mMonth, mDay, mHour, mMinute, mSecond)
+            mRead = True
+        Catch ex As ArgumentOutOfRangeException
+            doBalloon(ex.Message, 3)
+        End Try
         SetButtonStates(cmdDisplay, True)
     End Sub
 

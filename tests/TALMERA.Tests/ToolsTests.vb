@@ -307,6 +307,16 @@ Public Class ToolsTests
     End Sub
 
     <Fact>
+    Public Sub ClockTellsOfAnUnsetMachineClockAndLetsDisplayAgain()
+        ' AR 21 bit 14 stops the clock words, so they keep the month 0 of an unset clock.
+        Dim ar = mStandIn.Server.Memory("AR")
+        ar(21) = &H4000 : ar(20) = &H2400 : ar(19) = &H509 : ar(18) = &H704
+        Dim f = Open(Of Clock)(MachineAndModel.Kustodian9A)
+        Click(f.cmdDisplay)
+        WaitFor(Function() f.cmdDisplay.Enabled AndAlso mCloser.Messages.Count = 1)
+    End Sub
+
+    <Fact>
     Public Sub SevenDayPlannerReadsADayAndSendsIt()
         DM()(304) = Bcd(6)
         DM()(1257) = Bcd(3) : DM()(1258) = Bcd(5)
