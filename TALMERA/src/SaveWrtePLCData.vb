@@ -330,8 +330,8 @@ Public Class SaveWrtePLCData
             Invoke(d, [text])
         Else
             TextBox1.Text = [text]
+            ProgressBar1.Value = Val(TextBox1.Text)
         End If
-        ProgressBar1.Value = Val(TextBox1.Text)
     End Sub
     Private Sub SetLabel(ByVal [text] As String)
         If lblFileExists.InvokeRequired Then
