@@ -335,7 +335,7 @@ Public Class LaneToLaneGlobalAdjustTC
         Dim TempDM(89) As String
 
         ' All 90 words are sent, not only the grid rows. Entries past the grid keep whatever the
-        ' last read left there, and every entry must be non-Nothing for the Length check below.
+        ' last read left there; one never read is Nothing and goes out as "0000".
         If ISLeft = True Then
             WritingLRDM = True
             For i As Integer = 0 To 89
@@ -343,8 +343,8 @@ Public Class LaneToLaneGlobalAdjustTC
 
                 ' Pads each value on the left to four characters, e.g. "5" becomes "0005". Longer
                 ' values go out as they are, which shifts every later word in the frame.
-                Do Until TempDM(i).Length >= 4
-                    TempDM(i) = TempDM(i).Insert(0, "0")
+                Do Until Len(TempDM(i)) >= 4
+                    TempDM(i) = "0" & TempDM(i)
                 Loop
                 DmValue = DmValue + TempDM(i)
             Next
@@ -353,8 +353,8 @@ Public Class LaneToLaneGlobalAdjustTC
             For i As Integer = 0 To 89
                 TempDM(i) = SendRL(i)
 
-                Do Until TempDM(i).Length >= 4
-                    TempDM(i) = TempDM(i).Insert(0, "0")
+                Do Until Len(TempDM(i)) >= 4
+                    TempDM(i) = "0" & TempDM(i)
                 Loop
                 DmValue = DmValue + TempDM(i)
             Next

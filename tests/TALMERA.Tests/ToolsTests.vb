@@ -136,6 +136,15 @@ Public Class ToolsTests
     End Sub
 
     <Fact>
+    Public Sub LaneToLaneGlobalAdjustTCSendsBeforeAnyRead()
+        ' Words past the grid rows were never read; the serial line does not open here, so each send ends in the balloon.
+        Dim f = Open(Of LaneToLaneGlobalAdjustTC)(MachineAndModel.KustodianWalkerZTR40)
+        Click(f.btnSendLeftToRight)
+        Click(f.btnSendRightToLeft)
+        WaitFor(Function() mCloser.Messages.Where(Function(m) m = "No connection check Port").Count() = 2)
+    End Sub
+
+    <Fact>
     Public Sub GlobalLaneToLaneOpensASavedFileWhenTheLaneCountWasNeverRead()
         Dim saved As New DataSet
         Dim table = saved.Tables.Add("System")
