@@ -31,6 +31,28 @@ Public Class TapesTests
     End Sub
 
     <Fact>
+    Public Sub TestAndAdjustDatesPutsAYearFirstDateInTheCulturesOrder()
+        Dim readings As New LMReadings
+        readings.Add(New LMReadings.LMReading With {.TapeDate = New Date(2024, 5, 20)})
+        Dim file As String = Path.Combine(Path.GetTempPath(), "TapesTestsDates.xml")
+        Assert.True(readings.SaveFile(file))
+        IO.File.Delete(file)
+        Dim row = CType(GetType(LMReadings).GetField("ds", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(readings), DataSet).Tables("Data").Rows(0)
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            ' Year 2024, day 20, month 05.
+            For Each c In {({"en-GB", "20/05/2024"}), ({"en-US", "05/20/2024"})}
+                row("TapeDate") = "2024/20/05"
+                Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(c(0))
+                readings.TestAndAdjustDates()
+                Assert.Equal(c(1), CStr(row("TapeDate")))
+            Next
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub DownloadedPatternSurvivesSaveAndReload()
         ' AppPath is the test host's folder here; the history file is removed again at the end.
         Dim file As String = common.AppPath() & "Patterns.xml"

@@ -720,16 +720,16 @@ Public Class LMReadings
 
                 ElseIf dayMonthYear1 = "D" And CInt(months) > 12 And month2 Then
                     ' For a year-first string in a day-first culture with the second field above
-                    ' 12, the fields are written in reverse order: third, second, first.
-                    ds.Tables(0).Rows(index)("TapeDate") = years & dateSeparator _
-                                                            & months & dateSeparator _
+                    ' 12, that field is the day: written as second, third, first (day, month, year).
+                    ds.Tables(0).Rows(index)("TapeDate") = months & dateSeparator _
+                                                            & years & dateSeparator _
                                                             & days
 
                 ElseIf dayMonthYear1 = "M" And CInt(months) > 12 And month2 Then
                     ' For a year-first string in a month-first culture with the second field above
-                    ' 12, the fields are written as second, third, first.
-                    ds.Tables(0).Rows(index)("TapeDate") = months & dateSeparator _
-                                                            & years & dateSeparator _
+                    ' 12, the fields are written as third, second, first (month, day, year).
+                    ds.Tables(0).Rows(index)("TapeDate") = years & dateSeparator _
+                                                            & months & dateSeparator _
                                                             & days
 
                 ElseIf dayMonthYear1 = "Y" AndAlso Not month2 Then
