@@ -35,7 +35,7 @@ Public Class MessageBoxEx
       .Buttons = pButtons
       .Icon = pIcon
       .DefaultButton = pDefault
-      .ShowCheckBox = False
+      .ShowCheckBox = pDontShowCode.Trim.Length > 0
       .TimeOut = pTimeOut
     End With
 

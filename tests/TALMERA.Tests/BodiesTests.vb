@@ -1,7 +1,8 @@
+Imports System.Windows.Forms
 Imports TALMERA
 Imports Xunit
 
-''' <summary>Bodies that were empty or stopped short: PLCTC's BCD write, clear and thoughtware check, the mics-per-load pattern's setup.</summary>
+''' <summary>Bodies that were empty or stopped short: PLCTC's BCD write, clear and thoughtware check, the mics-per-load pattern's setup, MessageBoxEx's don't-show-again.</summary>
 Public Class BodiesTests
 
     ''' <summary>Runs check with the machine setting MT set to model, then puts the old value back.</summary>
@@ -45,6 +46,22 @@ Public Class BodiesTests
             Assert.Equal(1, errors)
             Assert.Throws(Of InvalidOperationException)(Sub() plc.Clear())
             Assert.False(plc.IsBusy)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MessageBoxExWithACodeOffersDontShowAgainAndKeepsToIt()
+        ' The box is ticked and closed only when its tick box shows; otherwise it times out after 1 s.
+        Using tmr As New Timer With {.Interval = 50, .Enabled = True}
+            AddHandler tmr.Tick, Sub()
+                                     For Each box In Application.OpenForms.OfType(Of fMessageBox)().Where(Function(f) f.chkDontShowAgain.Visible).ToList()
+                                         box.chkDontShowAgain.Checked = True
+                                         box.DialogResult = DialogResult.OK
+                                     Next
+                                 End Sub
+            Dim show = Function() MessageBoxEx.Show("Tip", "", MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, fMessageBox.enuLanguage.English, 1, "BodiesTip")
+            Assert.Equal(DialogResult.OK, show())
+            Assert.Equal(DialogResult.None, show())
         End Using
     End Sub
 End Class
