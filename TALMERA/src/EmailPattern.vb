@@ -73,7 +73,7 @@ Public Class EmailPattern
         Dim oSmtp As EASendMail.SmtpClient = New EASendMail.SmtpClient()
 
         ' Set sender email address
-        oMail.From = "pattern.sender@mail.example"
+        oMail.From = My.Settings.SmtpUser
 
         ' Set recipient email address
         oMail.To = txtTo.Text
@@ -103,9 +103,9 @@ Public Class EmailPattern
 
         ' User and password for ESMTP authentication
 
-        oServer.User = "pattern.sender@mail.example"
+        oServer.User = My.Settings.SmtpUser
 
-        oServer.Password = "YOUR-SMTP-PASSWORD"
+        oServer.Password = My.Settings.SmtpPassword
 
         'FilePath is the full path of the file that we are going to send
         oMail.AddAttachment(FilePath)
