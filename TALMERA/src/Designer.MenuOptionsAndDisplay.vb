@@ -652,9 +652,10 @@ Partial Public Class Designer
         mPattern.Reverses(i).Speed = 10
       End If
     Next
-    ' Rebinding makes the grids show the new speeds.
+    ' Rebinding makes the grids show the new speeds and clears mChanged, so it is set after.
     SetGrid(FpForward, mPattern.Forwards)
     SetGrid(FpReverse, mPattern.Reverses)
+    mChanged = True
     doBalloon(MLString.ml_string(1483, "Conversion Completed"), 3)
   End Sub
 

@@ -187,6 +187,7 @@ Partial Public Class DesignerCP1L
 
             SetGrid(FpForward, mPattern.Forwards)
             SetGrid(FpReverse, mPattern.Reverses)
+            mChanged = True
             doBalloon(MLString.ml_string(1483, "Conversion Completed"), 3)
         End If
     End Sub

@@ -465,6 +465,7 @@ Partial Public Class DesignerTC
         'settings to display in grid view
         SetGrid(FpForward, mPattern.Forwards)
         SetGrid(FpReverse, mPattern.Reverses)
+        mChanged = True
 
         'inform conversion is complete
         doBalloon(ml_string(1483, "Conversion Completed"), 3)

@@ -704,4 +704,15 @@ Public Class DesignerTests
             Assert.Empty(mCloser.Messages)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub TransferBrushConversionIsSavedBeforeAnotherPatternOpens()
+        WritePattern("Patterns", "vdesign Brush Next")
+        Dim frm = OpenDesigner(MachineAndModel.Kustodian7P, "vdesign Brush Kept")
+        frm.TransferBrushConversionToolStripMenuItem1.PerformClick()
+        mCloser.Messages.Clear()
+        frm.cboPatternsFolder.SelectedItem = "vdesign Brush Next.txt"
+        Assert.Equal("vdesign Brush Next", frm.txtName.Text)
+        Assert.Contains("Pattern has changed, do you want to Save changes?", mCloser.Messages)
+    End Sub
 End Class
