@@ -478,9 +478,9 @@ Public Class CustomSkipping
 
                 RightLeftArray(row) = grdRightToLeft.Sheets(0).GetText(row, 1)
             Next
+            Array.Reverse(RightLeftArray)
 
         End If
-        Array.Reverse(RightLeftArray)
     End Sub
     Private Sub mPLC_ReadDone(ByVal type As PLC.MemoryType, ByVal Initial As String, ByVal message As String, ByVal values() As Integer, ByVal valuesBCD() As Integer, ByVal stringValue As String) Handles mPLC.ReadDone
         If ReadingLRDM = True Then

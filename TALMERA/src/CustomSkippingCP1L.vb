@@ -521,9 +521,9 @@ Public Class CustomSkippingCP1L
                 RightLeftArray(row) = grdRightToLeft.Sheets(0).GetText(row, 1)  ' get the odd value from grid
 
             Next row
+            Array.Reverse(RightLeftArray)
 
         End If
-        Array.Reverse(RightLeftArray)
 
     End Sub
 

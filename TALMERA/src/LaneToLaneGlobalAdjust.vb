@@ -984,9 +984,8 @@ Public Class LaneToLaneGlobalAdjust
             For I = 0 To grdRightToLeft.Sheets(0).Rows.Count - 1
                 RightLeftArray(I) = grdRightToLeft.Sheets(0).GetText(I, 1)
             Next
+            Array.Reverse(RightLeftArray)
         End If
-
-        Array.Reverse(RightLeftArray)
     End Sub
 
     ''' <summary>

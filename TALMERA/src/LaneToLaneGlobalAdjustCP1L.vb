@@ -893,11 +893,10 @@ Public Class LaneToLaneGlobalAdjustCP1L
             For I = 0 To grdRightToLeft.Sheets(0).Rows.Count - 1
                 RightLeftArray(I) = grdRightToLeft.Sheets(0).GetText(I, 1)
             Next
+            ' Undoes the flip made after reading, so grid row 0 goes back to index 89, the last
+            ' word of the 0479 block.
+            Array.Reverse(RightLeftArray)
         End If
-        ' Runs for both directions but flips only RightLeftArray. On a right-to-left send it
-        ' undoes the flip made after reading, so grid row 0 goes back to index 89, the last word
-        ' of the 0479 block.
-        Array.Reverse(RightLeftArray)
     End Sub
 #End Region
     ''' <summary>

@@ -249,13 +249,10 @@ Public Class StandardSkippingCP1L
             For rowIndex As Integer = 0 To grdRightToLeft.Sheets(0).Rows.Count - 1
                 RightLeftArray(rowIndex) = grdRightToLeft.Sheets(0).GetText(rowIndex, 1)
             Next
+            ' Grid row 0 ends up in slot 89, which is the last word of the block at 0479. The read
+            ' path reverses the array again before filling the grid, so both agree on the order.
+            Array.Reverse(RightLeftArray)
         End If
-
-        ' This runs after either branch, so every call reverses RightLeftArray in place. For right
-        ' to left, grid row 0 ends up in slot 89, which is the last word of the block at 0479. The
-        ' read path reverses the array again before filling the grid, so both directions agree on
-        ' the order.
-        Array.Reverse(RightLeftArray)
     End Sub
 
     ''' <summary>

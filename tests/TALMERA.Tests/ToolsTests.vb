@@ -549,4 +549,19 @@ Public Class ToolsTests
             If madeReports Then Directory.Delete(reports)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub LaneToLaneGlobalAdjustSendsRightToLeftAsReadAfterALeftToRightSend()
+        For i = 0 To 89
+            DM()(399 + i) = Bcd(300 + i)
+        Next
+        Dim f = Open(Of LaneToLaneGlobalAdjust)(MachineAndModel.KustodianWalkerZTR40)
+        For Each pair In {(f.btnReadLeftToRight, "Read Successful"), (f.btnReadRightToLeft, "Read Successful"), (f.btnSendLeftToRight, "Data Write Complete"), (f.btnSendRightToLeft, "Data Write Complete")}
+            mCloser.Messages.Clear()
+            Click(pair.Item1)
+            WaitForBox(pair.Item2)
+        Next
+        ' The words past the lane rows still get 227 or 197 by the parity of the word read there.
+        Assert.Equal({197, 227}.Select(AddressOf Bcd), {DM()(483), DM()(482)})
+    End Sub
 End Class
