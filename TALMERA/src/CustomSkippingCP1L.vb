@@ -46,7 +46,7 @@ Public Class CustomSkippingCP1L
     Private NewRightValueRL As Integer
 
     ''' <summary>
-    ''' These delegates are called with .Invoke from the PLC completion handlers.
+    ''' These delegates are called with Me.Invoke from the PLC completion handlers.
     ''' </summary>
     Private SetGridData As delGridData = AddressOf GetGridData
     Private SetInitialzeGridAfterRead As delIntialzeGridAfterRead = AddressOf InitializeGridAfterRead
@@ -448,7 +448,7 @@ Public Class CustomSkippingCP1L
         Lanes = CInt(My.Settings.Lanes)
         PortNumber = CInt(My.Settings.Comm)
 
-        ' The bar gets one step per read row plus two. BarIndex is reset when the bar is hidden.
+        ' The bar gets one step per read row plus three. BarIndex is reset when the bar is hidden.
         LevelBar1.Maximum = Lanes + 2
         SetGridPropertyNames()
         SetGridPropertyNamesR()
@@ -604,10 +604,8 @@ Public Class CustomSkippingCP1L
                     mPLC.Read(PLCTC.MemoryType.DM, "0390", 10)
                 Case "0390"
 
-                    For i = 0 To Lanes - 1
-                        ' SetGridData.Invoke calls the delegate on the current thread. Only
-                        ' LevelBar1.Invoke and the Me.Invoke helpers marshal to the UI thread.
-                        SetGridData.Invoke(0, DMValue_LR(i), rowIndex)
+                    For i = 0 To Lanes - 2
+                        Me.Invoke(SetGridData, 0, DMValue_LR(i), rowIndex)
                         rowIndex += (1)
                         BarIndex += (1)
                         LevelBar1.Invoke(SetLevelBar, BarIndex, True)
@@ -615,7 +613,7 @@ Public Class CustomSkippingCP1L
                     Next i
 
                     ReadingRLDM = False
-                    SetInitialzeGridAfterRead.Invoke(grdLefttoRight)
+                    Me.Invoke(SetInitialzeGridAfterRead, grdLefttoRight)
                     doBalloon(ml_string(841, "Read Successful"), 4)
                     SetButtonStates(btnSendLeftToRight, True)
                     SetControlesVisibleInvisible(LevelBar1, False)
@@ -636,10 +634,10 @@ Public Class CustomSkippingCP1L
                     mPLC.Read(PLCTC.MemoryType.DM, "0479", 10)
                 Case "0479"
                     ' After the reverse, grid row i takes the value read into slot 89 - i. With 12
-                    ' lanes, rows come from slots 89 down to 78.
+                    ' lanes, rows come from slots 89 down to 79.
                     Array.Reverse(RightLeftArray)
-                    For i = 0 To Lanes - 1
-                        SetGridData.Invoke(1, RightLeftArray(i), rowIndex)
+                    For i = 0 To Lanes - 2
+                        Me.Invoke(SetGridData, 1, RightLeftArray(i), rowIndex)
                         rowIndex += (1)
                         BarIndex += (1)
                         LevelBar1.Invoke(SetLevelBar, BarIndex, True)
@@ -647,7 +645,7 @@ Public Class CustomSkippingCP1L
                     Next i
 
                     ReadingLRDM = False
-                    SetInitialzeGridAfterRead.Invoke(grdRightToLeft)
+                    Me.Invoke(SetInitialzeGridAfterRead, grdRightToLeft)
                     doBalloon(ml_string(841, "Read Successful"), 4)
 
 
