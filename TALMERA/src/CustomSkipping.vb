@@ -554,14 +554,14 @@ Public Class CustomSkipping
                 Case "0370"
                     mPLC.Read(PLC.MemoryType.DM, "0390", 10)
                 Case "0390"
-                    For i = 0 To Lanes - 1
-                        SetGridData.Invoke(0, DMValue_LR(i), rowIndex)
+                    For i = 0 To Lanes - 2
+                        Me.Invoke(SetGridData, New Object() {0, DMValue_LR(i), rowIndex})
                         rowIndex += 1
                         BarIndex += 1
                         Me.LevelBar1.Invoke(SetLevelBar, New Object() {BarIndex, True})
                     Next
                     ReadingRLDM = False
-                    SetInitialzeGridAfterRead.Invoke(grdLefttoRight)
+                    Me.Invoke(SetInitialzeGridAfterRead, New Object() {grdLefttoRight})
                     doBalloon(MLString.ml_string(841, "Read Successful"), 4)
                     ' enable buttons
                     SetButtonStates(btnSendLeftToRight, True)
@@ -583,14 +583,14 @@ Public Class CustomSkipping
                     mPLC.Read(PLC.MemoryType.DM, "0479", 10)
                 Case "0479"
                     Array.Reverse(RightLeftArray)
-                    For i = 0 To Lanes - 1
-                        SetGridData.Invoke(1, RightLeftArray(i), rowIndex)
+                    For i = 0 To Lanes - 2
+                        Me.Invoke(SetGridData, New Object() {1, RightLeftArray(i), rowIndex})
                         rowIndex += 1
                         BarIndex += 1
                         Me.LevelBar1.Invoke(SetLevelBar, New Object() {BarIndex, True})
                     Next
                     ReadingLRDM = False
-                    SetInitialzeGridAfterRead.Invoke(grdRightToLeft)
+                    Me.Invoke(SetInitialzeGridAfterRead, New Object() {grdRightToLeft})
                     doBalloon(MLString.ml_string(841, "Read Successful"), 4)
                     ' enable buttons
                     SetButtonStates(btnSendRightToLeft, True)
