@@ -800,7 +800,7 @@ Public Class LaneToLaneGlobalAdjust
                     mPLC.Read(PLC.MemoryType.DM, "0390", 10)
                 Case "0390"
                     For I As Integer = 0 To Lanes - 1
-                        SetGridData(0, DMValue_LR(I), rowIndex)
+                        Me.Invoke(SetGridData, 0, DMValue_LR(I), rowIndex)
                         rowIndex += 1 : BarIndex += 1
                         LevelBar1.Invoke(SetLevelBar, {BarIndex, True})
                     Next
@@ -829,7 +829,7 @@ Public Class LaneToLaneGlobalAdjust
                     ' reads do not stack reversals.
                     Array.Reverse(RightLeftArray)
                     For I As Integer = 0 To Lanes - 1
-                        SetGridData(1, RightLeftArray(I), rowIndex)
+                        Me.Invoke(SetGridData, 1, RightLeftArray(I), rowIndex)
                         rowIndex += 1 : BarIndex += 1
                         LevelBar1.Invoke(SetLevelBar, {BarIndex, True})
                     Next

@@ -721,10 +721,9 @@ Public Class LaneToLaneGlobalAdjustCP1L
                     mPLC.Read(PLCTC.MemoryType.DM, "0390", 10)
                 Case "0390"
                     For I = 0 To Lanes - 1
-                        ' SetGridData.Invoke is a plain delegate call on the thread that raised
-                        ' the event. LevelBar1.Invoke runs IndexLevelBar on the form's thread and
-                        ' waits for it.
-                        SetGridData.Invoke(0, DMValue_LR(I), rowIndex)
+                        ' Me.Invoke and LevelBar1.Invoke run GetGridData and IndexLevelBar on the
+                        ' form's thread and wait for them.
+                        Me.Invoke(SetGridData, 0, DMValue_LR(I), rowIndex)
                         rowIndex += 1
                         BarIndex += 1
                         LevelBar1.Invoke(SetLevelBar, BarIndex, True)
@@ -751,7 +750,7 @@ Public Class LaneToLaneGlobalAdjustCP1L
                     ' PreparearrforWriteDM reverses again before sending.
                     Array.Reverse(RightLeftArray)
                     For I = 0 To Lanes - 1
-                        SetGridData.Invoke(1, RightLeftArray(I), rowIndex)
+                        Me.Invoke(SetGridData, 1, RightLeftArray(I), rowIndex)
                         rowIndex += 1
                         BarIndex += 1
                         LevelBar1.Invoke(SetLevelBar, BarIndex, True)

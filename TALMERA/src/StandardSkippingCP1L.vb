@@ -331,11 +331,10 @@ Public Class StandardSkippingCP1L
                 Case "0390"
                     'Read the local array into the form
                     For i As Integer = 0 To Lanes - 1
-                        ' SetGridData is called directly on this thread. The bar update goes
-                        ' through Control.Invoke, which runs on the control's owning thread and
-                        ' waits for it. rowIndex starts at 0 from the read button and advances one
-                        ' row per lane.
-                        SetGridData.Invoke(0, DMValue_LR(i), rowIndex)
+                        ' SetGridData and the bar update go through Control.Invoke, which runs on
+                        ' the control's owning thread and waits for it. rowIndex starts at 0 from
+                        ' the read button and advances one row per lane.
+                        Me.Invoke(SetGridData, 0, DMValue_LR(i), rowIndex)
                         rowIndex += 1
                         BarIndex += 1
                         Dim o(1) As Object
@@ -363,7 +362,7 @@ Public Class StandardSkippingCP1L
                     'Read the local array into the form
                     Array.Reverse(RightLeftArray)
                     For i As Integer = 0 To Lanes - 1
-                        SetGridData.Invoke(1, RightLeftArray(i), rowIndex)
+                        Me.Invoke(SetGridData, 1, RightLeftArray(i), rowIndex)
                         rowIndex += 1
                         BarIndex += 1
                         Dim o(1) As Object
