@@ -171,4 +171,19 @@ Public Class TapesTests
         settings.InitialDirectory = oldFolder
         settings.Save()
     End Sub
+
+    <Fact>
+    Public Sub SaveFileTakesTheLayoutOfANewTapeSampleSize()
+        Dim readings As New LMReadings
+        readings.Add(New LMReadings.LMReading With {.TapeDate = New Date(2024, 5, 20)})
+        Dim file As String = Path.Combine(Path.GetTempPath(), "TapesTestsLayout.xml")
+        Assert.True(readings.SaveFile(file))
+        readings.TapeSampleSize = 20
+        Assert.True(readings.SaveFile(file))
+        Dim saved As New DataSet
+        saved.ReadXml(file)
+        IO.File.Delete(file)
+        Assert.True(saved.Tables(0).Columns.Contains("RE-20"))
+        Assert.False(saved.Tables(0).Columns.Contains("R1"))
+    End Sub
 End Class

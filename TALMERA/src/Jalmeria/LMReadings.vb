@@ -174,9 +174,9 @@ Public Class LMReadings
 
             Return True
         Catch ex As Exception
-            ' Every failure becomes False with no message, whether it is a bad path, a column
-            ' mismatch or an overflow. Rows added before the failure stay in ds until the next
-            ' MakeWorkTable clears it.
+            ' Every failure becomes False with no message, whether it is a bad path or an
+            ' overflow. Rows added before the failure stay in ds until the next MakeWorkTable
+            ' clears it.
             Return False
         End Try
 
@@ -186,12 +186,9 @@ Public Class LMReadings
 
         Dim j As Integer
 
-        'clear dataset
-        ds.Clear()
-
-        ' Clear removes rows but keeps the table, so the columns are built only on the first save,
-        ' from mSize at that moment. If TapeSampleSize changes later, the old columns remain, the
-        ' missing RE-n or R/C/L column throws, and SaveFile returns False.
+        ' The table is dropped and built again on each save, so its columns follow TapeSampleSize
+        ' as it is now.
+        ds.Tables.Clear()
         If ds.Tables.Count = 0 Then
 
             'create table
