@@ -329,6 +329,10 @@ Public Class CPM2A_C200_Extract
 
     End Sub
 
+    Private Sub mDownloader_WritingMemoriesDone() Handles mDownloader.WritingMemoriesDone
+        CloseDownloader()
+    End Sub
+
     Private Sub btnWriteProgram_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         mDownloader.WriteProgram()
     End Sub
@@ -380,7 +384,7 @@ Public Class CPM2A_C200_Extract
         System.Windows.Forms.Application.DoEvents()
         Thread.Sleep(100)
         ' Loads memories from S3008.xml, not from MyData.xml or the path shown in lblDataFilePath.
-        mDownloader.LoadMemoriesCPM2A_C200(common.AppPath & "Software\S3008.xml")
+        If Not mDownloader.LoadMemoriesCPM2A_C200(common.AppPath & "Software\S3008.xml") Then CloseDownloader() : Exit Sub
 
         Thread.Sleep(500)
 

@@ -37,6 +37,7 @@ Public Class PLCSoftwareX
     Public Event ReadingProgramDone(ByVal Program As ArrayList)
     Public Event WritingProgram(ByVal counter As Integer)
     Public Event WritingProgramDone()
+    Public Event WritingMemoriesDone()
 
     Public Sub New(ByVal portNumber As Integer, ByVal CP1H As Boolean)
         mCP1H = CP1H
@@ -93,7 +94,7 @@ Public Class PLCSoftwareX
         Send("@00SC00", True)
     End Sub
 
-    ''' <summary>Writes the data memory LoadMemoriesCPM2A_C200 loaded, a WD frame a block.</summary>
+    ''' <summary>Writes the data memory LoadMemoriesCPM2A_C200 loaded, a WD frame a block; WritingMemoriesDone reports the end.</summary>
     Public Sub WriteMemories()
         If mMemories.Count = 0 Then Exit Sub
         mIndex = 0
@@ -247,6 +248,7 @@ Public Class PLCSoftwareX
                 Else
                     mAction = CurrentAction.None
                     common.doBalloon(ml_string(1502, "Data Write Complete"), 5)
+                    RaiseEvent WritingMemoriesDone()
                 End If
         End Select
     End Sub

@@ -564,4 +564,15 @@ Public Class ToolsTests
         ' The words past the lane rows still get 227 or 197 by the parity of the word read there.
         Assert.Equal({197, 227}.Select(AddressOf Bcd), {DM()(483), DM()(482)})
     End Sub
+
+    <Fact>
+    Public Sub PlcExtractorFreesThePortWhenWriteDataIsDone()
+        Dim software = Directory.CreateDirectory(Path.Combine(Application.StartupPath, "Software")).FullName
+        File.WriteAllText(Path.Combine(software, "S3008.xml"), "<NewDataSet><Data><Values>@00RD00123400*</Values></Data></NewDataSet>")
+        Dim f = Open(Of CPM2A_C200_Extract)(MachineAndModel.Kustodian9A)
+        Click(f.btnWriteData)
+        WaitForBox("Data Write Complete")
+        Assert.Equal(&H1234, Mem("DM", 0))
+        WaitFor(Function() f.btnExtractData.Enabled AndAlso f.btnExtractProgram.Enabled)
+    End Sub
 End Class
