@@ -199,6 +199,7 @@ Public Class SSKPIO_CP1L
         Select Case mCheckMachine
             Case False
                 doBalloon(ml_string(1674, "This is not the correct Lane Machine"), -1)
+                EndRunAfterError()
                 Exit Sub
         End Select
         Select Case Initial
@@ -208,6 +209,7 @@ Public Class SSKPIO_CP1L
                 Select Case mPassword
                     Case False
                         doBalloon(ml_string(1674, "This is not the correct Lane Machine"), -1)
+                        EndRunAfterError()
                         Exit Sub
                 End Select
                 Select Case mAction
@@ -255,19 +257,24 @@ Public Class SSKPIO_CP1L
     End Sub
 
     ''' <summary>
-    ''' Completion of a single read. Any reply from 0073 or 0585 sets the check flags when the
-    ''' configured model is one of the four listed. The returned values are not examined.
+    ''' Completion of a single read. The ION machines (I23, I24) must report "I" at 0073 and "3 " or
+    ''' "4 " at 0585, as KustIONPatternSRCP1L checks. For the Plus models any reply from 0073 or 0585
+    ''' sets the check flags; the returned values are not examined.
     ''' </summary>
     Private Sub mPLC_ReadDone(type As PLCTC.MemoryType, Initial As String, message As String, values() As Integer, stringValue() As String) Handles mPLC.ReadDone
         Select Case Initial
             Case "0073"
                 Select Case mMachine
-                    Case MachineAndModel.KustodianION225, MachineAndModel.KustodianION225CVS, MachineAndModel.KPLUS9K9L9M9S, MachineAndModel.KPLUS9T9U9W
+                    Case MachineAndModel.KustodianION225, MachineAndModel.KustodianION225CVS
+                        mCheckMachine = Trim(stringValue(0)) = "I"
+                    Case MachineAndModel.KPLUS9K9L9M9S, MachineAndModel.KPLUS9T9U9W
                         mCheckMachine = True
                 End Select
             Case "0585"
                 Select Case mMachine
-                    Case MachineAndModel.KustodianION225, MachineAndModel.KustodianION225CVS, MachineAndModel.KPLUS9K9L9M9S, MachineAndModel.KPLUS9T9U9W
+                    Case MachineAndModel.KustodianION225, MachineAndModel.KustodianION225CVS
+                        mPassword = stringValue(0) = "3 " Or stringValue(0) = "4 "
+                    Case MachineAndModel.KPLUS9K9L9M9S, MachineAndModel.KPLUS9T9U9W
                         mPassword = True
                 End Select
             Case Else
