@@ -274,7 +274,7 @@ Public Class SaveWrtePLCData
 
     End Sub
     Private Function ReadFileForWriting() As Boolean
-        'Returns false if no file is selected.
+        'Returns false if no file is selected, or if it does not hold the 256 values SaveFile writes.
         Dim strFilePath As String = Nothing
         Dim mySFD As New OpenFileDialog
 
@@ -300,7 +300,7 @@ Public Class SaveWrtePLCData
             MyReader.TextFieldType = FileIO.FieldType.Delimited
             MyReader.SetDelimiters(",")
             k = 0
-            While Not MyReader.EndOfData
+            While Not MyReader.EndOfData And k < DMValue.Length
                 Try
                     ' Only the first field of each row is used, so the quotes that WriteLine puts
                     ' around each value are removed by the parser.
@@ -311,14 +311,12 @@ Public Class SaveWrtePLCData
                     k = k + 1
 
                 Catch ex As Microsoft.VisualBasic.FileIO.MalformedLineException
-                    ' A skipped line does not advance k, so every later row moves up one slot.
-                    ' More than 257 rows throws IndexOutOfRangeException, which this method does
-                    ' not catch. With fewer rows, the remaining entries keep their earlier values.
+                    ' A skipped line does not advance k, so the file then holds too few values.
                     MsgBox(MLString.ml_string(1664, "Line ") & ex.Message & MLString.ml_string(1665, "is not valid and will be skipped."))
                 End Try
             End While
         End Using
-        Return True
+        Return k = 256
     End Function
     Private Sub SetText(ByVal [text] As String)
 
