@@ -481,10 +481,12 @@ Class HostLinkDataLinkLayer
         ' started yet.
         If ThreadStarted Then StopThread = True
         SyncLock CloseSync
-            If SerialPort IsNot Nothing AndAlso SerialPort.IsOpen() Then
-                SerialPort.DiscardInBuffer()
-                SerialPort.Close()
-                ' SerialPort is set to Nothing so OpenCom creates a new one.
+            If SerialPort IsNot Nothing Then
+                If SerialPort.IsOpen() Then
+                    SerialPort.DiscardInBuffer()
+                    SerialPort.Close()
+                End If
+                ' SerialPort is set to Nothing, also after a failed open, so OpenCom creates a new one.
                 SerialPort.Dispose()
                 SerialPort = Nothing
             End If
