@@ -178,6 +178,17 @@ Public Class DriverTests
     End Sub
 
     <Fact>
+    Public Sub NetworkPathOpensWithoutBaudRateAndSerialPortWithoutOneFails()
+        Using plc As New FakePlc("127.0.0.30", Function(f) FakePlc.FinsReply(f, "0000" & "0001")), d = NewFins("127.0.0.30")
+            d.BaudRate = 0
+            Assert.Equal({"0001"}, d.ReadAny("D1", 1))
+            d.PortName = "COM1"
+            Dim ex As PlcDriverException = Assert.Throws(Of PlcDriverException)(Function() d.ReadAny("D1", 1))
+            Assert.Contains("Failed To Open COM1", ex.Message)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ControllerClosingTheConnectionLeavesNoBusyReceiveLoop()
         ' This controller answers one frame and then closes the connection.
         Dim listener As New TcpListener(IPAddress.Parse("127.0.0.29"), 5000)

@@ -295,8 +295,8 @@ Class HostLinkDataLinkLayer
         SyncLock OpenSync
             If SerialPort Is Nothing OrElse Not SerialPort.IsOpen Then
 
-                ' With no baud rate set, nothing is opened and 0 is returned.
-                If m_BaudRate > 0 Then
+                ' A network port name needs no baud rate. A serial one without a baud rate fails to open.
+                If m_BaudRate > 0 OrElse m_PortName.Contains(".") Then
                     Try
 
                         If SerialPort Is Nothing Then
@@ -322,7 +322,7 @@ Class HostLinkDataLinkLayer
                     If i Then
                         If SerialPort.IsOpen Then SerialPort.Close()
                     End If
-                    Return i
+                    Throw New PlcDriverException("Failed To Open " & m_PortName & ". No baud rate set.")
                 End If
                 ' Stale input is dropped so an old partial reply is not parsed after opening.
                 SerialPort.DiscardInBuffer()
