@@ -469,6 +469,7 @@ Class HostLinkDataLinkLayer
                 sw.WriteLine("SendQueProcessor-" & ex.Message)
                 sw.Close()
                 SendQue.Dequeue()
+                RaiseEvent ComError(Me, New PlcComErrorEventArgs(0, ex.Message))
             End Try
         End While
         ' Resetting both flags lets a later SendData start a new thread.
