@@ -178,6 +178,18 @@ Public Class DriverTests
     End Sub
 
     <Fact>
+    Public Sub SerialPortThatCannotOpenFailsOnceAndAtOnce()
+        Using d As New FINSHostLinkCom With {.PortName = "COM9"}
+            Dim errors As Integer
+            AddHandler d.ComError, Sub(s, e) errors += 1
+            Dim watch As Stopwatch = Stopwatch.StartNew()
+            Assert.Throws(Of PlcDriverException)(Function() d.ReadAny("D1", 1))
+            Assert.True(watch.ElapsedMilliseconds < 5000)
+            Assert.Equal(0, errors)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub NetworkPathOpensWithoutBaudRateAndSerialPortWithoutOneFails()
         Using plc As New FakePlc("127.0.0.30", Function(f) FakePlc.FinsReply(f, "0000" & "0001")), d = NewFins("127.0.0.30")
             d.BaudRate = 0

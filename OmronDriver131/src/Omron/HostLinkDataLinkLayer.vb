@@ -338,10 +338,10 @@ Class HostLinkDataLinkLayer
             SendQue.Enqueue(data)
             SyncLock LockObject
                 ' While this wait (up to 100 x 100 ms) holds LockObject, the receive handler
-                ' cannot run.
+                ' cannot run. It ends early when the sender thread has already ended (a failed open).
                 If Not (ThreadStarted Or StopThread) Then
                     Dim iterations As Integer
-                    While iterations < 100 And Not ThreadStarted
+                    While iterations < 100 And Not ThreadStarted And (iterations = 0 OrElse SendQueueThread.IsAlive)
                         Try
                             If SendQueueThread Is Nothing OrElse Not SendQueueThread.IsAlive Then
                                 SendQueueThread = New Thread(AddressOf SendQueProcessor)
